@@ -1,0 +1,44 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class uRs232cControl
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.bgwRecieved = New System.ComponentModel.BackgroundWorker()
+        Me.SuspendLayout()
+        '
+        'bgwRecieved
+        '
+        Me.bgwRecieved.WorkerSupportsCancellation = True
+        '
+        'uRs232cControl
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackgroundImage = Global.Rs232cControl.My.Resources.Resources.Rs232cContorl
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Me.Name = "uRs232cControl"
+        Me.Size = New System.Drawing.Size(167, 197)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents bgwRecieved As System.ComponentModel.BackgroundWorker
+End Class

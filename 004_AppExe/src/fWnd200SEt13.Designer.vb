@@ -1,0 +1,165 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class fWnd200SEt13
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナーで必要です。
+    'Windows フォーム デザイナーを使用して変更できます。  
+    'コード エディターを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(fWnd200SEt13))
+        Me.grpBase = New System.Windows.Forms.GroupBox()
+        Me.pnlEditIf = New System.Windows.Forms.Panel()
+        Me.ctrlValue00 = New AppExe.uEditIfControl()
+        Me.ctrlValue01 = New AppExe.uEditIfControl()
+        Me.ctrlBlind = New AppExe.uCheckBlindControl()
+        Me.ctrlFunction = New AppExe.uFunctionControl()
+        Me.pnlBase = New System.Windows.Forms.Panel()
+        Me.grpBase.SuspendLayout()
+        Me.pnlEditIf.SuspendLayout()
+        Me.pnlBase.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'grpBase
+        '
+        Me.grpBase.Controls.Add(Me.pnlEditIf)
+        Me.grpBase.Controls.Add(Me.ctrlBlind)
+        Me.grpBase.Controls.Add(Me.ctrlFunction)
+        resources.ApplyResources(Me.grpBase, "grpBase")
+        Me.grpBase.Name = "grpBase"
+        Me.grpBase.TabStop = False
+        '
+        'pnlEditIf
+        '
+        Me.pnlEditIf.Controls.Add(Me.ctrlValue00)
+        Me.pnlEditIf.Controls.Add(Me.ctrlValue01)
+        resources.ApplyResources(Me.pnlEditIf, "pnlEditIf")
+        Me.pnlEditIf.Name = "pnlEditIf"
+        '
+        'ctrlValue00
+        '
+        Me.ctrlValue00.BlindEnabled = True
+        Me.ctrlValue00.BlindVisible = True
+        Me.ctrlValue00.CaptionButton = "XXXX"
+        Me.ctrlValue00.CaptionTitle = "lblTitle"
+        Me.ctrlValue00.ChangeMessage = 0
+        Me.ctrlValue00.ComboCount = 4
+        Me.ctrlValue00.ComboPosition = 1
+        Me.ctrlValue00.ComboValue = New String(-1) {}
+        Me.ctrlValue00.ControlVisible = True
+        resources.ApplyResources(Me.ctrlValue00, "ctrlValue00")
+        Me.ctrlValue00.HelpVisible = True
+        Me.ctrlValue00.IsBlindChecked = False
+        Me.ctrlValue00.IsComboSelectedIndex = -1
+        Me.ctrlValue00.IsComboSingleValue = -1!
+        Me.ctrlValue00.IsComboText = "-1"
+        Me.ctrlValue00.IsComboValue = -1
+        Me.ctrlValue00.IsComboValueString = "-1"
+        Me.ctrlValue00.IsLabelValue = "lblValue"
+        Me.ctrlValue00.IsNumericValue = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.ctrlValue00.IsSelectChecked = False
+        Me.ctrlValue00.IsTextValue = ""
+        Me.ctrlValue00.IsUnit = "lblUnit"
+        Me.ctrlValue00.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
+        Me.ctrlValue00.ItemType = 1
+        Me.ctrlValue00.LimitMessage = 0
+        Me.ctrlValue00.LocationButtion = 176
+        Me.ctrlValue00.Name = "ctrlValue00"
+        Me.ctrlValue00.SelectEnabled = True
+        Me.ctrlValue00.SelectVisible = True
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.None
+        Me.ctrlValue00.SetValueEnabled = True
+        Me.ctrlValue00.Tag = ""
+        Me.ctrlValue00.TextLength = 32767
+        '
+        'ctrlValue01
+        '
+        Me.ctrlValue01.BlindEnabled = True
+        Me.ctrlValue01.BlindVisible = True
+        Me.ctrlValue01.CaptionButton = "XXXX"
+        Me.ctrlValue01.CaptionTitle = "lblTitle"
+        Me.ctrlValue01.ChangeMessage = 0
+        Me.ctrlValue01.ComboCount = 4
+        Me.ctrlValue01.ComboPosition = 1
+        Me.ctrlValue01.ComboValue = New String(-1) {}
+        Me.ctrlValue01.ControlVisible = True
+        resources.ApplyResources(Me.ctrlValue01, "ctrlValue01")
+        Me.ctrlValue01.HelpVisible = True
+        Me.ctrlValue01.IsBlindChecked = False
+        Me.ctrlValue01.IsComboSelectedIndex = -1
+        Me.ctrlValue01.IsComboSingleValue = -1!
+        Me.ctrlValue01.IsComboText = "-1"
+        Me.ctrlValue01.IsComboValue = -1
+        Me.ctrlValue01.IsComboValueString = "-1"
+        Me.ctrlValue01.IsLabelValue = "lblValue"
+        Me.ctrlValue01.IsNumericValue = New Decimal(New Integer() {0, 0, 0, 0})
+        Me.ctrlValue01.IsSelectChecked = False
+        Me.ctrlValue01.IsTextValue = ""
+        Me.ctrlValue01.IsUnit = "lblUnit"
+        Me.ctrlValue01.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
+        Me.ctrlValue01.ItemType = 1
+        Me.ctrlValue01.LimitMessage = 0
+        Me.ctrlValue01.LocationButtion = 176
+        Me.ctrlValue01.Name = "ctrlValue01"
+        Me.ctrlValue01.SelectEnabled = True
+        Me.ctrlValue01.SelectVisible = True
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.None
+        Me.ctrlValue01.SetValueEnabled = True
+        Me.ctrlValue01.Tag = ""
+        Me.ctrlValue01.TextLength = 32767
+        '
+        'ctrlBlind
+        '
+        Me.ctrlBlind.IsBlindChecked = False
+        resources.ApplyResources(Me.ctrlBlind, "ctrlBlind")
+        Me.ctrlBlind.Name = "ctrlBlind"
+        Me.ctrlBlind.SetNo = "0"
+        '
+        'ctrlFunction
+        '
+        Me.ctrlFunction.BlindVisible = True
+        resources.ApplyResources(Me.ctrlFunction, "ctrlFunction")
+        Me.ctrlFunction.Name = "ctrlFunction"
+        Me.ctrlFunction.SelectVisible = True
+        '
+        'pnlBase
+        '
+        resources.ApplyResources(Me.pnlBase, "pnlBase")
+        Me.pnlBase.Controls.Add(Me.grpBase)
+        Me.pnlBase.Name = "pnlBase"
+        '
+        'fWnd200SEt13
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        resources.ApplyResources(Me, "$this")
+        Me.Controls.Add(Me.pnlBase)
+        Me.Name = "fWnd200SEt13"
+        Me.grpBase.ResumeLayout(False)
+        Me.pnlEditIf.ResumeLayout(False)
+        Me.pnlBase.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents grpBase As System.Windows.Forms.GroupBox
+    Friend WithEvents ctrlBlind As AppExe.uCheckBlindControl
+    Friend WithEvents ctrlFunction As AppExe.uFunctionControl
+    Friend WithEvents ctrlValue00 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue01 As AppExe.uEditIfControl
+    Friend WithEvents pnlEditIf As System.Windows.Forms.Panel
+    Friend WithEvents pnlBase As System.Windows.Forms.Panel
+End Class
