@@ -148,7 +148,7 @@ Public Class uRs232cControl
                 mblnCtrlEnabled = False
                 If intNoErr = 0 Then
                     Dim strErrMsg As String
-                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.CL_JAPAN Then
+                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         strErrMsg = "シリアルポートを確認してください。"
                     Else
                         strErrMsg = "Please check The RS232C Port."
@@ -248,7 +248,7 @@ Public Class uRs232cControl
                 Return 1
             Else
                 Dim strErrMsg As String
-                If mintOsLanguage = cSystemDef.OS_LANGUAGE.CL_JAPAN Then
+                If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strErrMsg = "シリアルポートを確認してください。"
                 Else
                     strErrMsg = "Please check The RS232C Port."
