@@ -29,4 +29,5 @@ trap 'kill $SOCAT 2>/dev/null || true' EXIT
 for _ in $(seq 100); do [ -e COM1 ] && break; sleep 0.1; done
 
 if [ -z "$DISPLAY" ]; then RUN="xvfb-run -a"; else RUN=""; fi
-LD_PRELOAD="$LIB" MONO_IOMAP=all $RUN mono "$APP"
+# The PDF reader that Help starts is a stand-in too (stubs/pdfreader).
+PATH="$ROOT/stubs/pdfreader:$PATH" LD_PRELOAD="$LIB" MONO_IOMAP=all $RUN mono "$APP"
