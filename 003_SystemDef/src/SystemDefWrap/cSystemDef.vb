@@ -57,6 +57,9 @@ Namespace SystemDefWrap
         ''' <remarks>START DATE 2014/01/07</remarks>
         Public Const CSV_SEPARATOR As String = ","
 
+        ''' <summary> 単位(gstrUnitCFD)のインデックス：温度入力以外(dig)</summary>
+        Public Const CF_WIDE As Integer = 2
+
 #End Region
 
 
@@ -443,6 +446,24 @@ Namespace SystemDefWrap
 
             For intIdx As Integer = 0 To obj1.Length - 1
                 If obj1(intIdx) <> obj2(intIdx) Then Return False
+            Next
+
+            Return True
+
+        End Function
+
+        ''' <summary>２つの配列の内容（順番与全て）を判断し、一致だったらTrueを返します</summary>
+        ''' <param name="obj1">比較元の配列</param>
+        ''' <param name="obj2">比較先の配列</param>
+        ''' <returns>一致：true 、不一致：false</returns>
+        Public Shared Function ArrayEquals(Of T)(ByVal obj1() As T, ByVal obj2() As T) As Boolean
+
+            If obj1.Length <> obj2.Length Then
+                Return False
+            End If
+
+            For intIdx As Integer = 0 To obj1.Length - 1
+                If Not Object.Equals(obj1(intIdx), obj2(intIdx)) Then Return False
             Next
 
             Return True
@@ -1196,6 +1217,61 @@ Namespace SystemDefWrap
             ''' <summary>NG</summary>
             NG
 
+        End Enum
+
+        ''' <summary>設定画面(出力)の項目インデックス：コントロール名称末尾の番号(IsContorlNo)</summary>
+        Public Enum IDX_SETTING As Integer
+            IDX_OxF = 0
+            IDX_Ex1 = 1
+            IDX_ExH = 2
+            IDX_ExL = 3
+            IDX_ExC = 4
+            IDX_ExT = 5
+            IDX_Ex2 = 6
+            IDX_Ex3 = 7
+            IDX_Ex4 = 8
+            IDX_ExP = 9
+            IDX_TRx = 10
+            IDX_THx = 11
+            IDX_TLx = 12
+        End Enum
+
+        ''' <summary>範囲設定メッセージの状態(SetLimitMessageState)</summary>
+        Public Enum LIMIT_MODE As Integer
+            LIMIT_CLEAR = 0
+            LIMIT_SET = 1
+        End Enum
+
+        ''' <summary>選択状態(SelectState)：選択チェックON=1</summary>
+        Public Enum SELECT_STATE As Integer
+            STATE_SELECT_OFF = 0
+            STATE_SELECT_ON = 1
+        End Enum
+
+        ''' <summary>ブラインド状態(BlindState)：ブラインドチェックON=0、OFF=1</summary>
+        Public Enum BLIND_STATE As Integer
+            STATE_BLIND_OFF = 0
+            STATE_BLIND_ON = 1
+        End Enum
+
+        ''' <summary>キーロック状態(OnKeyLocStatusChanged)：0=キーロックなし</summary>
+        Public Enum KEYLOCK As Integer
+            KEY_ON = 1
+        End Enum
+
+        ''' <summary>INPに応じたタイプ(cLimitParam200.IsInpType の戻り値)</summary>
+        Public Enum INP_TYPE As Integer
+            TC = 0
+        End Enum
+
+        ''' <summary>IsInpType の引数：-1 は現在のINP設定値</summary>
+        Public Enum SPAN_STEP As Integer
+            All_Range = -1
+        End Enum
+
+        ''' <summary>処理結果</summary>
+        Public Enum RETCODE As Integer
+            SUCCESS = 1
         End Enum
 
         Public Structure TrendInfo
