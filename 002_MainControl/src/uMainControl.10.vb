@@ -86,6 +86,11 @@ Partial Public Class uMainControl
         CheckLDWState = 24
     End Enum
 
+    'メインステータス(公開用: MainStatus と比較する)
+    Public Enum MainControlState
+        DoNothing = MAIN_STATE.Idle
+    End Enum
+
     'ワークサイズ
     Public Enum WORK_SIZE
         Size204 = 0

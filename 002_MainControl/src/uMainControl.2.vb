@@ -73,7 +73,7 @@ Partial Public Class uMainControl
         mstrCurrentBankNo = String.Empty
         mintTrendInit = 0
         mintSetMdSkip = 0
-        mintVerType = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.EZCONTROL
+        mintVerType = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper
     End Sub
 
 #Region "プロパティ"
@@ -456,10 +456,10 @@ Partial Public Class uMainControl
                     flg = True
                 End If
             Case 16
-                ' For a Controller the cycle ends after OM1: the count goes back to 0, so the kick
+                ' For TTM04SP the cycle ends after OM1: the count goes back to 0, so the kick
                 ' restarts at " DP" and OM2 and EM1 are never read. Other work types go on to step
                 ' 20.
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.Controller Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                     mintDoPooling = 0
                 End If
                 Me.BeginInvoke(delKick)
@@ -527,15 +527,15 @@ Partial Public Class uMainControl
             ReDim mstrReadData(mstrSndCmd.Length - 1)
             ReDim mintBlindState(mstrSndCmd.Length - 1)
             ReDim mintNakState(mstrSndCmd.Length - 1)
-            ' A Controller reads parameters directly. Other types store GetParam as the next state
+            ' TTM04SP reads parameters directly. Other types store GetParam as the next state
             ' and first go through a bank H read or a status check.
-            If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.Controller Then
+            If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                 mintMainStatus = MAIN_STATE.GetParam
                 DoGetParam("", "", False)
             Else
                 mintNextStatus = MAIN_STATE.GetParam
                 ' This compares the enum values, so it depends on how WORK_VER is ordered.
-                If mintVerType >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.EZCONTROL Then
+                If mintVerType >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
                     mintbANKHVal = 0
                     ' ReadBANKH sends only from Idle.
                     mintMainStatus = MAIN_STATE.Idle

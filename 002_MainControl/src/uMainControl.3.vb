@@ -144,7 +144,7 @@ Partial Public Class uMainControl
                 End If
 
                 '停止時ﾃﾞｰﾀのｺﾏﾝﾄﾞならlist読込
-                If mintWorkType = cSystemDef.WORK_TYPE.ADJ AndAlso _
+                If mintWorkType = cSystemDef.WORK_TYPE.TTM200 AndAlso _
                     mRWmode = READ_WRITE_MODE.NORMAL AndAlso _
                     (Not mclsStopProcManager Is Nothing) AndAlso _
                     mclsStopProcManager.Contains(mstrSndCmd(mintCmdIdx)) AndAlso _
@@ -159,7 +159,7 @@ Partial Public Class uMainControl
 
                 If mintExecState(mintCmdIdx) = 1 Then   '実行対象の場合
                     '1ｺﾏﾝﾄﾞ送信
-                    If ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintCmdIdx)) = RS232C_RET.NORMAL Then
+                    If ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintCmdIdx)) = COM_RESULT.SEND_OK Then
                         intComRet = COM_RESULT.SEND_OK
                         'ﾊﾟｽが開いている時は次ｺﾏﾝﾄﾞ送信時にﾛｯｸｸﾛｰｽﾞ状態に遷移
                         If mintPassEnabled = PASS.LOCK_OPEN Then
@@ -199,8 +199,8 @@ Partial Public Class uMainControl
                 'LBD確認処理
             Case 3
                 'SV1(サウンド確認の場合は無視し次コマンドへ
-                If mintWorkType = cSystemDef.WORK_TYPE.PG AndAlso mstrSndCmd(mintCmdIdx) = "SV1" Then
-                    ' No LBD request is sent for SV1. The kick lands on case 4, whose PG SV1
+                If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP AndAlso mstrSndCmd(mintCmdIdx) = "SV1" Then
+                    ' No LBD request is sent for SV1. The kick lands on case 4, whose TTM04SP SV1
                     ' branch advances the index.
                     Me.BeginInvoke(delDoKicker)
                     Exit Sub
@@ -225,7 +225,7 @@ Partial Public Class uMainControl
                     End If
                 End If
 
-                If ctrlRs232c.SendReadBlindRequest(ADDR, mstrSndCmd(mintCmdIdx)) = RS232C_RET.NORMAL Then
+                If ctrlRs232c.SendReadBlindRequest(ADDR, mstrSndCmd(mintCmdIdx)) = COM_RESULT.SEND_OK Then
                     intComRet = COM_RESULT.SEND_OK
                 Else
                     intComRet = COM_RESULT.SEND_ERROR
@@ -240,18 +240,18 @@ Partial Public Class uMainControl
                         RaiseEvent OnProgresStatusChanged(mintCmdIdx, mstrSndCmd.Length - 1)
                         If mintCmdIdx >= mstrSndCmd.Length - 1 Then
                             '全取得終了
-                            If mintWorkType = cSystemDef.WORK_TYPE.PG Then
+                            If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                                 mintMainStatus = MAIN_STATE.IDLE
                                 'Partｸﾗｽへ処理結果を返す
                                 RaiseEvent OnParamReceivedComplete(mstrReadData, mintBlindState, mintExecState)
                             End If
                             'ADJの場合はBank処理へ
-                            If mintWorkType = cSystemDef.WORK_TYPE.ADJ Then
+                            If mintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                                 mintLoopCount = 6
                                 Me.BeginInvoke(delDoKicker)
                             End If
                         Else
-                            'PG LBDコマンド終了後ASC確認まで終了
+                            'TTM04SP LBDコマンド終了後ASC確認まで終了
                             mintCmdIdx = mintCmdIdx + 1
                             mintLoopCount = 0
                             Me.BeginInvoke(delDoKicker)
@@ -262,30 +262,30 @@ Partial Public Class uMainControl
                         mintLoopCount = 0
                         Me.BeginInvoke(delDoKicker)
                     Else    'ASC11の未応答は終了
-                        If mintWorkType = cSystemDef.WORK_TYPE.PG Then
+                        If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                             mintMainStatus = MAIN_STATE.IDLE
                             'Partｸﾗｽへ処理結果を返す
                             RaiseEvent OnParamReceivedComplete(mstrReadData, mintBlindState, mintExecState)
                         End If
                         'ADJの場合はBank処理へ
-                        If mintWorkType = cSystemDef.WORK_TYPE.ADJ Then
+                        If mintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                             mintLoopCount = 6
                             Me.BeginInvoke(delDoKicker)
                         End If
                     End If
                     'LBD 	203,210コマンドの場合(SV1, PV1共に処理は同じ)
-                ElseIf mintWorkType = cSystemDef.WORK_TYPE.PG AndAlso mstrSndCmd(mintCmdIdx) = "SV1" Then
+                ElseIf mintWorkType = cSystemDef.WORK_TYPE.TTM04SP AndAlso mstrSndCmd(mintCmdIdx) = "SV1" Then
                     '進捗表示値更新
                     RaiseEvent OnProgresStatusChanged(mintCmdIdx, mstrSndCmd.Length - 1)
                     If mintCmdIdx >= mstrSndCmd.Length - 1 Then
                         '全取得終了
-                        If mintWorkType = cSystemDef.WORK_TYPE.PG Then
+                        If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                             mintMainStatus = MAIN_STATE.IDLE
                             'Partｸﾗｽへ処理結果を返す
                             RaiseEvent OnParamReceivedComplete(mstrReadData, mintBlindState, mintExecState)
                         End If
                     Else
-                        'PG LBDコマンド終了後ASC確認まで終了
+                        'TTM04SP LBDコマンド終了後ASC確認まで終了
                         mintCmdIdx = mintCmdIdx + 1
                         mintLoopCount = 0
                         Me.BeginInvoke(delDoKicker)
@@ -297,7 +297,7 @@ Partial Public Class uMainControl
             Case 5
                 If mintExecState(mintCmdIdx) = 1 Then
                     ' The key goes out with a leading "0". The default "0000" is sent as "00000".
-                    If ctrlRs232c.SendWriteRequest(ADDR, "PAS", "0" & mstrPassword) = RS232C_RET.NORMAL Then
+                    If ctrlRs232c.SendWriteRequest(ADDR, "PAS", "0" & mstrPassword) = COM_RESULT.SEND_OK Then
                         mintPassEnabled = PASS.LOCK_OPENING
                         intComRet = COM_RESULT.SEND_OK
                     Else
@@ -443,7 +443,7 @@ Partial Public Class uMainControl
             mintSEt20ModCount = 0
             mstrSEt20ModOFFCmdList.Clear()
 
-            If mintWorkType = cSystemDef.WORK_TYPE.ADJ Then
+            If mintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                 Dim intCnt As Integer
                 Dim intStart As Integer
                 Dim intEnd As Integer
@@ -481,9 +481,9 @@ Partial Public Class uMainControl
 
             mintNextStatus = MAIN_STATE.SetParam
 
-            ' Version types 0 and 1 and every PG work start with the status check and bANKH = 7.
-            ' Later ADJ versions read bANKH first, starting from 0.
-            If mintVerType <= 1 OrElse mintWorkType = cSystemDef.WORK_TYPE.PG Then
+            ' Version types 0 and 1 and every TTM04SP work start with the status check and bANKH = 7.
+            ' Later TTM200 versions read bANKH first, starting from 0.
+            If mintVerType <= 1 OrElse mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                 mintbANKHVal = 7
                 'ｽﾃｰﾀｽ確認のためADL:014からとる
                 mintMainStatus = MAIN_STATE.ChkState

@@ -161,7 +161,7 @@ Partial Public Class uMainControl
                 End If
 
                 '処理中止コマンド最後の1回だけコマンド送信して以降はキャッシュへ
-                If mintWorkType = cSystemDef.WORK_TYPE.NORMAL AndAlso _
+                If mintWorkType = cSystemDef.WORK_TYPE.TTM200 AndAlso _
                    mRWmode = READ_WRITE_MODE.NORMAL AndAlso _
                    mclsStopProcManager.Contains(mstrSndCmd(mintCmdIdx)) AndAlso _
                    mintExecState(mintCmdIdx) = 1 Then
@@ -255,8 +255,8 @@ Partial Public Class uMainControl
                 BeginInvoke(delKicker)
             Case 3
                 If mintExecState(mintCmdIdx) = 1 Then
-                    ' In the SPEC work type, SV1 gets no blind write.
-                    If mintWorkType = cSystemDef.WORK_TYPE.SPEC AndAlso _
+                    ' For TTM04SP, SV1 gets no blind write.
+                    If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP AndAlso _
                        mstrSndCmd(mintCmdIdx).Equals("SV1") Then
 
                         mintCmdIdx += 1
@@ -329,7 +329,7 @@ Partial Public Class uMainControl
 
             Case 5
                 ' Other work types send nothing here and leave the result IDLE.
-                If mintWorkType = cSystemDef.WORK_TYPE.SPEC Then
+                If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                     If ctrlRs232c.SendCmdRequest(ADDR, "STR") = 1 Then
                         enumResult = COM_RESULT.SEND_OK
                     Else
@@ -337,7 +337,7 @@ Partial Public Class uMainControl
                     End If
                 End If
             Case 6
-                If mintWorkType = cSystemDef.WORK_TYPE.SPEC Then
+                If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                     mintMainStatus = MAIN_STATE.Idle
                     RaiseEvent OnParamSendComplete()
                 End If

@@ -36,14 +36,14 @@ Partial Public Class uMainControl
         Dim strSendCmd As String
         Dim strTitle As String
 
-        strTitle = IIf(mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE, "読取り/書込み", "Read/Write").ToString
+        strTitle = IIf(mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN, "読取り/書込み", "Read/Write").ToString
 
         ' Odd steps send a request. Even steps handle the reply passed in through strCmd and
-        ' strData. Steps 3 to 6 and 9 to 16 act only for CHECK, and steps 7 and 8 only for ALL.
+        ' strData. Steps 3 to 6 and 9 to 16 act only for TTM200, and steps 7 and 8 only for TTM04SP.
         Select Case mintLoopCount
             Case 1
                 'ウェイト解除状態を確認する場合
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.ALL Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                     strSendCmd = " MD"
                 Else
                     'ウェイト解除状態を無視する場合
@@ -57,7 +57,7 @@ Partial Public Class uMainControl
 
             Case 2
                 'ARが1になるでコンストラクタ制御中に運転した場合
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.ALL Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                     ' A mode reply of 3 ends the sequence here. The auto-tune event is raised and
                     ' the control goes back to Idle with no further communication.
                     If strCmd.Equals(" MD") AndAlso CInt(strData) = 3 Then
@@ -85,7 +85,7 @@ Partial Public Class uMainControl
                 End If
             Case 3
                 'TTM確認
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     If ctrlRs232c.SendReadRequest(ADDR, "TTM") = 1 Then
                         intResult = COM_RESULT.SEND_OK
                     Else
@@ -99,7 +99,7 @@ Partial Public Class uMainControl
 
             Case 4
                 ' TTMの応答からワークサイズを設定
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     Dim strTemp As String = String.Empty
                     Try
                         ' The size digit is the second character, or the third when the second is
@@ -140,7 +140,7 @@ Partial Public Class uMainControl
                     End Try
                 End If
             Case 5
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     mstrVerVal = String.Empty
 
                     If ctrlRs232c.SendReadRequest(ADDR, "VER") = 1 Then
@@ -150,16 +150,16 @@ Partial Public Class uMainControl
                     End If
                 End If
             Case 6
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     intResult = COM_RESULT.RECIEVED_OK
                     mstrVerVal = strData.Trim
                     'バージョン情報が数値でなければ、エラー通知
                     If Not IsNumeric(mstrVerVal) Then
-                        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                             cMesage.AppendLine("バージョン情報の読取りに失敗しました。")
                         Else
                             cMesage.AppendLine("The reading of the version information failed.")
-                        End If  'End If mintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+                        End If  'End If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         RaiseEvent OnCommunicationError()
                         MessageBox.Show(cMesage.ToString, strTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Exit Sub
@@ -173,10 +173,10 @@ Partial Public Class uMainControl
                     mintVerType = SystemDef.SystemDefWrap.cSystemDef.CreateVerFlg(decVerVal)
 
 
-                    ' Loader mode needs both mblnUseLDW and a version of at least VER3_12. In
+                    ' Loader mode needs both mblnUseLDW and a version of at least Ver3_10Upper. In
                     ' every other case the normal functions are used, along with the confirmation
                     ' dialogs below.
-                    If mblnUseLDW AndAlso mintVerType >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.VER3_12 Then
+                    If mblnUseLDW AndAlso mintVerType >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_10Upper Then
                         'ローダー関数の使用
                         mRWmode = READ_WRITE_MODE.LOADER
                     Else
@@ -219,7 +219,7 @@ Partial Public Class uMainControl
                 End If
             Case 7
                 'ウェイト解除状態
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.ALL Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                     strSendCmd = "TMO"
                     If ctrlRs232c.SendReadRequest(ADDR, strSendCmd) = 1 Then
                         intResult = COM_RESULT.SEND_OK
@@ -228,7 +228,7 @@ Partial Public Class uMainControl
                     End If
                 End If
             Case 8
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.ALL Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
                     If strCmd.Equals("TMO") AndAlso CInt(strData) = 1 Then
                         ' A TMO reply of 1 is kept in mintSetMdSkip. Any other reply, or another
                         ' command echo, gives 0.
@@ -238,7 +238,7 @@ Partial Public Class uMainControl
                     End If
 
                     intResult = COM_RESULT.RECIEVED_OK
-                    ' The ALL sequence ends here. The requested state takes over, and the counter
+                    ' The TTM04SP sequence ends here. The requested state takes over, and the counter
                     ' goes back to 0 for the next run.
                     mintMainStatus = mintNextStatus
                     '通信完了
@@ -247,7 +247,7 @@ Partial Public Class uMainControl
                 End If
 
             Case 9
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     'TTM値確認
                     If mintSEt20CheckCount >= 16 Then
                         mintLoopCount = 10
@@ -262,7 +262,7 @@ Partial Public Class uMainControl
                     End If
                 End If
             Case 10
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     ' The reply must echo the command just sent. Otherwise it counts as a receive
                     ' error, and the same command is sent again.
                     If strCmd.Equals(SET20CMD_LIST(mintSEt20CheckCount)) Then
@@ -278,7 +278,7 @@ Partial Public Class uMainControl
                     End If
                 End If
             Case 11
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     ' The work is done on a copy so that mstrSEt20CheckReadBuff keeps the values
                     ' as read, while strCheck gets OFF put in for each item that is about to be
                     ' switched off.
@@ -302,7 +302,7 @@ Partial Public Class uMainControl
                                 End If
                             Else
                                 Dim strErrMsg As String = String.Empty
-                                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                                     strErrMsg = "SEt20[B**]コマンドが見つかりません。"
                                 Else
                                     strErrMsg = "A SEt20[B**] command is not found."
@@ -320,7 +320,7 @@ Partial Public Class uMainControl
                     If mRWmode <> READ_WRITE_MODE.LOADER AndAlso Array.IndexOf(strCheck, "  dIF") >= 0 Then
                         '製品のバンクに機能設定が存在する
                         '警告メッセージを出してあげる
-                        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                             cMesage.AppendLine("製品のバンクに機能設定(dIF)が設定されています。")
                             cMesage.AppendLine("正しくバンクの情報を読取り/書込みができない可能性があります。")
                             cMesage.AppendLine("処理を続行しますか？")
@@ -355,7 +355,7 @@ Partial Public Class uMainControl
 
                 End If
             Case 12
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     Dim intSndCmdIndex As Integer
 ' Entries whose exec state is not 1 are skipped here with no round trip. Only the first entry with
 ' exec state 1 gets an OFF write on each pass through this step.
@@ -379,7 +379,7 @@ ChkLoop:
                             End If
                         Else
                             Dim strErrMsg As String = String.Empty
-                            If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                            If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                                 strErrMsg = "SEt19[PR*]コマンドが見つかりません。"
                             Else
                                 strErrMsg = "A SEt19[PR*] command is not found."
@@ -391,7 +391,7 @@ ChkLoop:
                 End If
 
             Case 13
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     intResult = COM_RESULT.RECIEVED_OK
                     mintSEt19CheckCount += 1
                     ' The next step is taken from CHECK_STATUS_GOTO_WRITE_PRxOFF.
@@ -399,7 +399,7 @@ ChkLoop:
                     Me.BeginInvoke(delDoKicker)
                 End If
             Case 14
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     ' When every queued SEt20 command has had its OFF write, the next step is
                     ' taken from CHECK_STATUS_GOTO_NEXT_METHOD.
                     If mintSEt20ModCount > mstrSEt20ModOFFCmdList.Count - 1 Then
@@ -414,7 +414,7 @@ ChkLoop:
                     End If
                 End If
             Case 15
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     intResult = COM_RESULT.RECIEVED_OK
                     mintSEt20ModCount += 1
                     ' Going back to 13 makes the next entry step 14, which writes OFF to the next
@@ -423,7 +423,7 @@ ChkLoop:
                     Me.BeginInvoke(delDoKicker)
                 End If
             Case 16
-                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+                If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
                     mintMainStatus = MAIN_STATE.Idle
                     mintLoopCount = 0
                     If mRWmode = READ_WRITE_MODE.LOADER Then
@@ -490,7 +490,7 @@ ChkLoop:
                                      ByVal RorWStatus As MAIN_STATE)
         '本文の作成
         Dim cMesage As New StringBuilder
-        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             cMesage.AppendLine("通信中は、コントローラ設定を一時的に変更する為、")
             cMesage.AppendLine("意図しない動きをすることがあります。")
             cMesage.AppendLine("制御対象への配慮をお願いします。")
@@ -504,19 +504,19 @@ ChkLoop:
         ' The message body is the same in every case.
         Select Case RorWStatus
             Case MAIN_STATE.GetParam
-                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                     strCap = "読取"
                 Else
                     strCap = "Read"
                 End If
             Case MAIN_STATE.SetParam
-                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                     strCap = "書込"
                 Else
                     strCap = "Write"
                 End If
             Case Else
-                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                     strCap = "読取/書込"
                 Else
                     strCap = "Read/Write"
@@ -532,7 +532,7 @@ ChkLoop:
         '1.バンクにDIFの設定がされている
         If RorWStatus = MAIN_STATE.SetParam AndAlso Not mstrBankInfo Is Nothing _
             AndAlso Array.IndexOf(mstrBankInfo, "DIF") >= 0 Then
-            If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 cMesage.AppendLine("バンク設定モード(SEt20)に機能設定(dIF)を設定しています。")
                 cMesage.AppendLine("正しくバンクに値を設定できない可能性があります。")
             Else
@@ -546,7 +546,7 @@ ChkLoop:
         If cMesage.Length > 0 Then
             Select Case RorWStatus
                 Case MAIN_STATE.SetParam
-                    If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                    If mintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                         strCap = "書込"
                         cMesage.AppendLine("設定値の書込みを行ってもよろしいですか？")
                     Else
@@ -633,7 +633,7 @@ ChkLoop:
 
         RaiseEvent OnReadTypeCompleteToFile(strWorkVer, strWorktype)
 
-        If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.CHECK Then
+        If mintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             RaiseEvent OnTypeReflesh(strNotUse)
         End If
 

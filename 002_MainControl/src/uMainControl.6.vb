@@ -388,7 +388,7 @@ Partial Public Class uMainControl
         eComRet = COM_RESULT.IDLE
         delDoKicker = AddressOf Me.DoKicker
         ' IIf returns Object, so ToString is needed under Option Strict.
-        strTitle = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.LNG_JAPANESE, _
+        strTitle = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN, _
                        "読取り/書込み", "Read/Write").ToString
 
         Select Case mintLoopCount
@@ -473,7 +473,7 @@ Partial Public Class uMainControl
                     End If
                 Else
 
-                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.LNG_JAPANESE Then
+                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         msb.AppendLine("バンクの切替に失敗しました。")
                         ' CInt needs a numeric bank entry and drops leading zeros, so "03" is
                         ' shown as 3.
@@ -485,7 +485,7 @@ Partial Public Class uMainControl
 
                     msb.AppendLine(vbCrLf)
 
-                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.LNG_JAPANESE Then
+                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         msb.AppendLine("Yes:次のバンクに切替える")
                         msb.AppendLine("No:バンク切替え処理をスキップ")
                     Else

@@ -39,7 +39,7 @@ Partial Public Class uMainControl
         Dim kickDel As New DoKickerDelegate(AddressOf DoKicker)
         Dim sbErrMsg As New StringBuilder
         ' IIf returns Object, hence ToString.
-        Dim strCapMsg As String = IIf(mintOsLanguage = OS_LANGUAGE.OS_JP, "読取り/書込み", "Read/Write").ToString
+        Dim strCapMsg As String = IIf(mintOsLanguage = OS_LANGUAGE.JPN, "読取り/書込み", "Read/Write").ToString
 
         ' Each call that is not a retry raises mintLoopCount by one before this Select, so setting
         ' mintLoopCount to N inside a step makes the next call run step N+1.
@@ -96,7 +96,7 @@ Partial Public Class uMainControl
                         Else
                             Dim sbMsg As New StringBuilder
                             Dim strCaption As String = String.Empty
-                            If mintOsLanguage = OS_LANGUAGE.OS_JP Then
+                            If mintOsLanguage = OS_LANGUAGE.JPN Then
                                 sbMsg.AppendLine("コントローラーのバンク設定とアプリケーションのバンク設定が")
                                 sbMsg.AppendLine("異なっている為、バンクの書き込みは行えません。")
                                 strCaption = "書込みエラー"
@@ -177,7 +177,7 @@ Partial Public Class uMainControl
                     ' ここまで 
 
                 Else
-                    If mintOsLanguage = OS_LANGUAGE.OS_JP Then
+                    If mintOsLanguage = OS_LANGUAGE.JPN Then
                         sbMsg.AppendLine("バンクの切替に失敗しました。")
                         ' CInt shows the bank command as a number, for example "03" as 3. A
                         ' non-numeric entry would throw here.
@@ -446,6 +446,118 @@ Partial Public Class uMainControl
         DoGetTrend("", "")
     End Sub
 
+    ''' <summary>
+    ''' トレンド取得。1～7: 各スロットのアドレスの型式(TTM)・バージョン(VER)・小数点(DP)を読む
+    ''' (読済みのアドレスは CheckTrendAddr で写す)。8～10: 各スロットのコマンドを読んで
+    ''' mTransferTrend に格納し、1巡毎に gushtTrendAliveCount を進め、最初の1巡で OnGetTrendInfo。
+    ''' strData が CL_NAK / CL_UNCONNECT の時、情報取得中は OnGetTrendInfoError、読取り中はその値を格納。
+    ''' </summary>
+    Private Sub DoGetTrend(ByVal strCmd As String, ByVal strData As String)
+        If mintMainStatus <> MAIN_STATE.GetTrend Then Exit Sub
+
+        Dim delKicker As New DoKickerDelegate(AddressOf DoKicker)
+        Dim intRet As Integer = COM_RESULT.SEND_OK
+        Dim decVer As Decimal
+        Dim blnErrCode As Boolean = (strData = CL_NAK.ToString() OrElse strData = CL_UNCONNECT.ToString())
+
+        mintLoopCount += 1
+        Select Case mintLoopCount
+            Case 1  '型式読込み(未使用スロット・読済みアドレスは省略)
+                If String.IsNullOrEmpty(mstrTrendCmd(mintCmdIdx)) OrElse CheckTrendAddr(mintCmdIdx) = 0 Then
+                    mintLoopCount = GET_TREND_GOTO_INFO_CHECK
+                    Me.BeginInvoke(delKicker)
+                    Exit Sub
+                End If
+                mudtTrendInfo(mintCmdIdx).intAddr = mintTrendAdr(mintCmdIdx)
+                mudtTrendInfo(mintCmdIdx).strType = String.Empty
+                If mintWorkType = WORK_TYPE.TTM200 Then
+                    intRet = ctrlRs232c.SendReadRequest(mintTrendAdr(mintCmdIdx), "TTM")
+                Else
+                    mintLoopCount = 2
+                    Me.BeginInvoke(delKicker)
+                End If
+            Case 2  '型式(TTMは応答の先頭3文字がコマンド位置に入る)
+                If blnErrCode Then
+                    TrendInfoError()
+                    Exit Sub
+                End If
+                mudtTrendInfo(mintCmdIdx).strType = strCmd & strData
+                Me.BeginInvoke(delKicker)
+            Case 3  'バージョン読込み
+                intRet = ctrlRs232c.SendReadRequest(mintTrendAdr(mintCmdIdx), "VER")
+            Case 4
+                If blnErrCode OrElse strCmd <> "VER" Then
+                    TrendInfoError()
+                    Exit Sub
+                End If
+                If Decimal.TryParse(strData.Trim, Globalization.NumberStyles.Number, Globalization.CultureInfo.InvariantCulture, decVer) Then
+                    mudtTrendInfo(mintCmdIdx).workVer = CreateVerFlg(decVer)
+                End If
+                Me.BeginInvoke(delKicker)
+            Case 5  '小数点読込み
+                intRet = ctrlRs232c.SendReadRequest(mintTrendAdr(mintCmdIdx), " DP")
+            Case 6
+                If blnErrCode OrElse strCmd <> " DP" OrElse Not Integer.TryParse(strData, mudtTrendInfo(mintCmdIdx).intValDP) Then
+                    TrendInfoError()
+                    Exit Sub
+                End If
+                Me.BeginInvoke(delKicker)
+            Case 7  '次スロットの情報へ、全スロット終了で読取りへ
+                mintCmdIdx += 1
+                If mintCmdIdx <= mstrTrendCmd.Length - 1 Then
+                    mintLoopCount = GET_TREND_GOTO_READ_TYPE
+                Else
+                    mintCmdIdx = 0
+                End If
+                Me.BeginInvoke(delKicker)
+            Case 8  'トレンドデータ読込み
+                If String.IsNullOrEmpty(mstrTrendCmd(mintCmdIdx)) Then
+                    mTransferTrend.SetTrendData(mintCmdIdx, String.Empty, mudtTrendInfo(mintCmdIdx).intValDP)
+                    mintLoopCount = GET_TREND_GOTO_DP_CHECK
+                    Me.BeginInvoke(delKicker)
+                    Exit Sub
+                End If
+                intRet = ctrlRs232c.SendReadRequest(mintTrendAdr(mintCmdIdx), mstrTrendCmd(mintCmdIdx))
+            Case 9  '読取り値(エラーコードもそのまま)を小数点と共に格納
+                If Not blnErrCode AndAlso strCmd <> mstrTrendCmd(mintCmdIdx) Then
+                    strData = CL_UNCONNECT.ToString()
+                End If
+                mTransferTrend.SetTrendData(mintCmdIdx, strData, mudtTrendInfo(mintCmdIdx).intValDP)
+                Me.BeginInvoke(delKicker)
+            Case 10 '次コマンドへ、1巡したら生存カウントを進める
+                mintCmdIdx += 1
+                If mintCmdIdx > mstrTrendCmd.Length - 1 Then
+                    mintCmdIdx = 0
+                    gushtTrendAliveCount = CUShort((gushtTrendAliveCount + 1) Mod (UShort.MaxValue + 1))
+                    If mintTrendInit = 1 Then
+                        mintTrendInit = 0
+                        RaiseEvent OnGetTrendInfo(mudtTrendInfo)
+                    End If
+                End If
+                mintLoopCount = GET_TREND_GOTO_READ_PARAM
+                Me.BeginInvoke(delKicker)
+        End Select
+
+        '送信失敗は未接続の応答として扱う
+        If intRet <> COM_RESULT.SEND_OK Then
+            DoGetTrend(String.Empty, CL_UNCONNECT.ToString())
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' トレンド情報取得エラー。Idleに戻して OnGetTrendInfoError を発生する。
+    ''' </summary>
+    Private Sub TrendInfoError()
+        Dim strMsg As String
+        If mintOsLanguage = OS_LANGUAGE.JPN Then
+            strMsg = "トレンド情報の取得に失敗しました。"
+        Else
+            strMsg = "Failed to get the trend information."
+        End If
+        mintMainStatus = MAIN_STATE.Idle
+        RaiseEvent OnGetTrendInfoError(strMsg & " ADR = " & mintTrendAdr(mintCmdIdx))
+    End Sub
+
     Private Function FinalizeSetting() As Integer
         mdelRetry = New RetryDelegate(AddressOf FinalizeSetting)
 
@@ -514,7 +626,7 @@ Partial Public Class uMainControl
             ' The user is told how to leave loader mode by hand only if it was switched on.
             ' Otherwise only OnSendErrorMessage is raised and the state stays LDW.
             If mblnNowUseLDW = True Then
-                If mintOsLanguage = OS_LANGUAGE.OS_JP Then
+                If mintOsLanguage = OS_LANGUAGE.JPN Then
                     sbMsg.AppendLine("ローダモードを解除するには、MODEキーを5秒以上長押しするか、")
                     sbMsg.AppendLine("製品の電源をOFFして下さい。")
                     strCaption = "通信エラー"

@@ -61,7 +61,7 @@ Partial Public Class uMainControl
 
         Dim sMsg As String
         Dim msgAppend As New System.Text.StringBuilder
-        sMsg = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.OS_JPN, "書込み", "Write").ToString
+        sMsg = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN, "書込み", "Write").ToString
 
         ' Each call that is not a retry advances mintLoopCount by one before this Select, so
         ' setting it to N makes the next call run step N+1. Send steps return and wait for the
@@ -69,7 +69,7 @@ Partial Public Class uMainControl
         ' runs after this call returns.
         Select Case mintLoopCount
             Case 1
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -87,7 +87,7 @@ Partial Public Class uMainControl
                 mstrTUNVal = strData
                 Me.BeginInvoke(delKicker)
             Case 3
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -106,7 +106,7 @@ Partial Public Class uMainControl
                 ' After the last step the flow goes to step 11 to restore the bank. Exit Sub
                 ' bypasses the result handling, so the retry count is left as it is.
                 If mintExecState(mintSSxIdxList(mintStepIdxCount)) = 1 Then
-                    If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrSetData(mintSBxIdxList(mintStepIdxCount))) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                    If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrSetData(mintSBxIdxList(mintStepIdxCount))) = COM_RESULT.SEND_OK) Then
                         intResult = COM_RESULT.SEND_ERROR
                         Exit Select
                     End If
@@ -133,7 +133,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 7
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -159,7 +159,7 @@ Partial Public Class uMainControl
 
                     End If
                 Else
-                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.OS_JPN Then
+                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         msgAppend.AppendLine("バンクの切替に失敗しました。")
                         msgAppend.AppendLine("バンク番号=" & CInt(mstrSetData(mintSBxIdxList(mintStepIdxCount))))
                         msgAppend.AppendLine(vbCrLf)
@@ -189,7 +189,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 9
-                If Not (ctrlRs232c.SendWriteRequest(ADDR, mstrSndCmd(mintSSxIdxList(mintStepIdxCount)), mstrSetData(mintSSxIdxList(mintStepIdxCount))) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendWriteRequest(ADDR, mstrSndCmd(mintSSxIdxList(mintStepIdxCount)), mstrSetData(mintSSxIdxList(mintStepIdxCount))) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 Else
@@ -209,7 +209,7 @@ Partial Public Class uMainControl
                     Me.BeginInvoke(delKicker)
                 End If
             Case 11
-                If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrCurrentBankNo) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrCurrentBankNo) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -218,7 +218,7 @@ Partial Public Class uMainControl
                 intResult = COM_RESULT.RECIEVED_OK
                 Me.BeginInvoke(delKicker)
             Case 13
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -236,7 +236,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 15
-                If Not (ctrlRs232c.SendWriteRequest(ADDR, "TUN", mstrTUNVal) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendWriteRequest(ADDR, "TUN", mstrTUNVal) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 Else
@@ -372,12 +372,12 @@ Partial Public Class uMainControl
 
         Dim msgAppend As New System.Text.StringBuilder
 
-        sMsg = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.OS_JPN, "読取り", "Read").ToString
+        sMsg = IIf(mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN, "読取り", "Read").ToString
 
 
         Select Case mintLoopCount
             Case 1
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -391,7 +391,7 @@ Partial Public Class uMainControl
                 mstrTUNVal = strData
                 Me.BeginInvoke(delKicker)
             Case 3
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -411,7 +411,7 @@ Partial Public Class uMainControl
                     ' skipped. VB string comparison treats Nothing as equal to String.Empty, so an
                     ' unset entry is also read from the device.
                     If mstrReadData(mintSBxIdxList(mintStepIdxCount)) = String.Empty Then
-                        If Not (ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintSBxIdxList(mintStepIdxCount))) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                        If Not (ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintSBxIdxList(mintStepIdxCount))) = COM_RESULT.SEND_OK) Then
                             intResult = COM_RESULT.SEND_ERROR
                             Exit Select
                         Else
@@ -445,7 +445,7 @@ Partial Public Class uMainControl
                 ' The bank is written only while mintbANKHVal is not below mintBankNoCount.
                 ' Otherwise the kick moves on to step 8 without a write.
                 If mintbANKHVal >= mintBankNoCount Then
-                    If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrReadData04) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                    If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrReadData04) = COM_RESULT.SEND_OK) Then
                         intResult = COM_RESULT.SEND_ERROR
                         Exit Select
                     Else
@@ -464,7 +464,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 9
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "BNK") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -487,7 +487,7 @@ Partial Public Class uMainControl
                     End If
 
                 Else
-                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.OS_JPN Then
+                    If mintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         msgAppend.AppendLine("バンクの切替に失敗しました。")
                         msgAppend.AppendLine("バンク番号=" & CInt(BANK_SELECT_CMD_LIST(mintBankNoCount)).ToString)
                         msgAppend.AppendLine(vbCrLf)
@@ -517,7 +517,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 11
-                If Not (ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintSSxIdxList(mintStepIdxCount))) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, mstrSndCmd(mintSSxIdxList(mintStepIdxCount))) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -542,7 +542,7 @@ Partial Public Class uMainControl
                 ' be retried.
                 RaiseEvent OnProgresStatusChanged(mintStepIdxCount, mintSSxIdxList.Count - 1)
             Case 13
-                If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrCurrentBankNo) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendWriteRequest(ADDR, "BNK", mstrCurrentBankNo) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -551,7 +551,7 @@ Partial Public Class uMainControl
                 intResult = COM_RESULT.RECIEVED_OK
                 Me.BeginInvoke(delKicker)
             Case 15
-                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendReadRequest(ADDR, "TUN") = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -568,7 +568,7 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(delKicker)
             Case 17
-                If Not (ctrlRs232c.SendWriteRequest(ADDR, "TUN", mstrTUNVal) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                If Not (ctrlRs232c.SendWriteRequest(ADDR, "TUN", mstrTUNVal) = COM_RESULT.SEND_OK) Then
                     intResult = COM_RESULT.SEND_ERROR
                     Exit Select
                 End If
@@ -658,7 +658,7 @@ Partial Public Class uMainControl
                 ' Steps 1 and 2 read each manager entry in turn. At the end of the list the
                 ' counter is rewound and the flow goes to step 3.
                 If Not mclsStopProcManager.IsEndOfData() Then
-                    If Not (ctrlRs232c.SendReadRequest(ADDR, mclsStopProcManager.GetValue()) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                    If Not (ctrlRs232c.SendReadRequest(ADDR, mclsStopProcManager.GetValue()) = COM_RESULT.SEND_OK) Then
                         intResult = COM_RESULT.SEND_ERROR
                         Exit Select
                     End If
@@ -695,7 +695,7 @@ Partial Public Class uMainControl
                 ' flow goes to step 6.
                 If Not mclsStopProcManager.IsEndOfData() Then
                     If Not mclsStopProcManager.IsDataWithInitial() Then
-                        If Not (ctrlRs232c.SendWriteRequest(ADDR, mclsStopProcManager.GetValue(), mclsStopProcManager.InitializeData) = cBccControl.cBccCtrl.COM_RESULT.SEND_OK) Then
+                        If Not (ctrlRs232c.SendWriteRequest(ADDR, mclsStopProcManager.GetValue(), mclsStopProcManager.InitializeData) = COM_RESULT.SEND_OK) Then
                             intResult = COM_RESULT.SEND_ERROR
                             Exit Select
                         End If

@@ -49,7 +49,7 @@ Partial Public Class uMainControl
                     Me.BeginInvoke(del) '繰り返し処理。スタックオーバーフローを防ぐために非同期で実行
                 Else
                     If mclsStopProcManager.IsDataWithReflexive = True Then
-                        If ctrlRs232c.SendWriteRequest(ADDR, mclsStopProcManager.Command, mclsStopProcManager.TempData) <> COM_SENDED Then
+                        If ctrlRs232c.SendWriteRequest(ADDR, mclsStopProcManager.Command, mclsStopProcManager.TempData) <> COM_RESULT.SEND_OK Then
                             enmResult = COM_RESULT.SEND_ERROR
                         End If
                     Else
@@ -196,7 +196,7 @@ Partial Public Class uMainControl
                         'TTM-200のローダーモードが通信中に強制解除された
                         Dim strMSG As String = String.Empty
                         Dim strCAP As String = String.Empty
-                        If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                        If mintOsLanguage = OS_LANGUAGE.JPN Then
                             strMSG = "ローダーモードが通信中に強制解除され、" & vbCrLf & _
                                      "正しく設定を読取りできませんでした。" & vbCrLf & _
                                      "やり直しを行って下さい。"
@@ -316,14 +316,14 @@ Partial Public Class uMainControl
         strMsg = "NAKを受信しました。" & vbCrLf & _
                  "エラーコード = " & intErrCode.ToString()
         strCaption = "通信エラー"
-        If mintOsLanguage <> OS_LANGUAGE.LNG_JAPANESE Then
+        If mintOsLanguage <> OS_LANGUAGE.JPN Then
             strMsg = "Received NAK." & vbCrLf & _
                      "Error Code = " & intErrCode.ToString()
             strCaption = "Communication error"
         End If
 
         If Not strErrCmd.Equals(String.Empty) Then
-            If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+            If mintOsLanguage = OS_LANGUAGE.JPN Then
                 strMsg &= vbCrLf & "識別子 = " & strErrCmd
             Else
                 strMsg &= vbCrLf & "ID = " & strErrCmd
@@ -344,7 +344,7 @@ Partial Public Class uMainControl
             strMsg &= vbCrLf & NAK_ERR_MSG(mintOsLanguage, intErrCode) & vbCrLf
         Else
             Select Case mintOsLanguage
-                Case OS_LANGUAGE.LNG_JAPANESE
+                Case OS_LANGUAGE.JPN
                     strMsg &= vbCrLf & "予期せぬエラー" & vbCrLf
                 Case Else
                     strMsg &= vbCrLf & "unexpected error" & vbCrLf
@@ -362,7 +362,7 @@ Partial Public Class uMainControl
                     Me.BeginInvoke(mdelRetry, True)
                 Else
                     RaiseEvent OnGetParamError(strErrCmd) '読込みエラー
-                    If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                    If mintOsLanguage = OS_LANGUAGE.JPN Then
                         strMsg &= vbCrLf & "処理を継続しますか？"
                     Else
                         strMsg &= vbCrLf & "Continue processing?"
@@ -422,7 +422,7 @@ Partial Public Class uMainControl
                             DoSetParam(False)            '再トライ
                         Else
                             RaiseEvent OnSetParamError(strErrCmd) '書込みエラー
-                            If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                            If mintOsLanguage = OS_LANGUAGE.JPN Then
                                 strMsg &= vbCrLf & "処理を継続しますか？"
                             Else
                                 strMsg &= vbCrLf & "Continue processing?"
@@ -441,7 +441,7 @@ Partial Public Class uMainControl
                         End If
                     Else
                         RaiseEvent OnSetParamError(strErrCmd) '書込みエラー
-                        If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                        If mintOsLanguage = OS_LANGUAGE.JPN Then
                             strMsg &= vbCrLf & "処理を継続しますか？"
                         Else
                             strMsg &= vbCrLf & "Continue processing?"
@@ -518,7 +518,7 @@ Partial Public Class uMainControl
                         End If
                     End If
 
-                    If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                    If mintOsLanguage = OS_LANGUAGE.JPN Then
                         strMsg &= vbCrLf & "処理を継続しますか？"
                     Else
                         strMsg &= vbCrLf & "Continue processing?"
@@ -551,7 +551,7 @@ Partial Public Class uMainControl
                             End If
                         End If
                     End If
-                    If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                    If mintOsLanguage = OS_LANGUAGE.JPN Then
                         strMsg &= vbCrLf & "処理を継続しますか？"
                     Else
                         strMsg &= vbCrLf & "Continue processing?"
@@ -603,7 +603,7 @@ Partial Public Class uMainControl
                             End If
                         Next
 
-                        If mintOsLanguage = OS_LANGUAGE.LNG_JAPANESE Then
+                        If mintOsLanguage = OS_LANGUAGE.JPN Then
                             sbdMsg.AppendLine("設定が変更されている可能性があります。")
                             sbdMsg.AppendLine("設定値を確認してください。")
                             sbdMsg.AppendLine(sbdCmd.ToString)

@@ -34,7 +34,7 @@ Partial Class uMainControl
         Me.ctrlRs232c.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
         Me.ctrlRs232c.Location = New System.Drawing.Point(216, 152)
         Me.ctrlRs232c.Name = "ctrlRs232c"
-        Me.ctrlRs232c.OsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.eJPJ
+        Me.ctrlRs232c.OsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN
         Me.ctrlRs232c.Size = New System.Drawing.Size(168, 200)
         Me.ctrlRs232c.TabIndex = 0
         Me.ctrlRs232c.Visible = False
