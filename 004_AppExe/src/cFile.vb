@@ -263,7 +263,7 @@ Public Class cFile
                 srCSV.WriteLine(strLine)
 
                 '機種判別かつ、型式・について
-                If gintWorkType = cSystemDef.WORK_TYPE.NewType Then
+                If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                     ' The loaders read this line whenever it is present, but it is written only
                     ' for NewType.
                     strLine = "Type and Version" & gstrOsCsvSeparator &
@@ -285,7 +285,7 @@ Public Class cFile
                 Next
 
                 '機種判別かつ、BANKデータの書込み
-                If gintWorkType = cSystemDef.WORK_TYPE.NewType Then
+                If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
 
                     strLine = "BANK Info"
                     srCSV.WriteLine(strLine)
@@ -356,7 +356,7 @@ Public Class cFile
             Dim strText As String = "ファイルが他のアプリケーションで使用されています。" & vbCrLf &
                                       "他のアプリケーションでのファイルの使用を終了させて下さい。"
             Dim strTitle As String = "保存エラー"
-            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strText = "File is used by other applications." & vbCrLf &
                           "Close programs using the file and try again."
                 strTitle = "File save error"
@@ -411,7 +411,7 @@ Public Class cFile
                         End If
 
                         ' HID
-                        If gintWorkType = cSystemDef.WORK_TYPE.Standard Then
+                        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
 
                             If Array.IndexOf(strSndCmd, strElement(0)) >= 0 Then
                                 ' 5桁である事
@@ -432,7 +432,7 @@ Public Class cFile
 
                         End If
 
-                        If gintWorkType = cSystemDef.WORK_TYPE.NewType Then
+                        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                             If intNo = 0 Then
                                 If Array.IndexOf(strSndCmd, strElement(0)) >= 0 Then
                                     ' 4 ~ 6桁である事
@@ -537,7 +537,7 @@ Public Class cFile
                 srCSV.Close()
                 If intCount = 1 Then
                     mstrFilePath = strFileName
-                    If gintWorkType = cSystemDef.WORK_TYPE.NewType Then
+                    If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                         ' The bounds come from the last bank row read. The flat Array.Copy keeps
                         ' rows aligned only when that row's second index is 7, the width of
                         ' strBankData. With no bank rows this gives a 1×1 array.
@@ -547,7 +547,7 @@ Public Class cFile
                 Else
                     Dim strText As String = "ALRELIA Loaderのﾌｧｲﾙではありませんので、読込めません。"
                     Dim strTitle As String = "読取りエラー"
-                    If gintOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+                    If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                         strText = "Not ALRELIA loader file, unable to read."
                         strTitle = "File read error"
                     End If
@@ -562,7 +562,7 @@ Public Class cFile
             Dim strTitle As String = "読取りエラー"
             Dim strText As String = "ファイルが他のアプリケーションで使用されています。" & vbCrLf &
                                            "他のアプリケーションでのファイルの使用を終了させて下さい。"
-            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strText = "File is used by other applications." & vbCrLf &
                           "Close programs using the file and try again."
                 strTitle = "File read error"
@@ -730,14 +730,14 @@ Public Class cFile
                 ' Unlike LoadFile, success does not depend on how many commands matched.
                 If intCheck = 1 Then
                     mstrFilePath = strFileName
-                    If gintWorkType = cSystemDef.WORK_TYPE.NewType Then
+                    If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                         ReDim mstrBankData(intBankXNo, intBankYNo)
                         Array.Copy(strBankData, mstrBankData, mstrBankData.Length)
                     End If
                 Else
                     Dim strText As String = "ALRELIA Loaderのﾌｧｲﾙではありませんので、読取れません。"
                     Dim strTitle As String = "読取りエラー"
-                    If gintOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+                    If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                         strText = "Not ALRELIA loader file, unable to read."
                         strTitle = "File read error"
                     End If
@@ -751,7 +751,7 @@ Public Class cFile
             Dim strTitle As String = "読取りエラー"
             Dim strText As String = "ファイルが他のアプリケーションで使用されています。" & vbCrLf &
                                            "他のアプリケーションでのファイルの使用を終了させて下さい。"
-            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strText = "File is used by other applications." & vbCrLf &
                           "Close programs using the file and try again."
                 strTitle = "File read error"
@@ -786,7 +786,7 @@ Public Class cFile
             ' not rewrite it.
             If Not File.Exists(mstrLogFile) Then
                 'ログファイルがなければ項目を入れる
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strText = cSystemDef.CreateCSVOneLine("Date Time",
                                                           "PV",
                                                           "SV",

@@ -18,7 +18,7 @@ Partial Public Class cLimitParam200
         Set(ByVal value As Integer())
             ' Unchanged input returns before any rescale or state change, so no limit events are
             ' raised.
-            If cLimitParam200.IsIntArryEquals(mintBnkDP, value) Then
+            If Me.IsIntArryEquals(mintBnkDP, value) Then
                 Return
             End If
 
@@ -37,7 +37,7 @@ Partial Public Class cLimitParam200
                         ' mintValDP = 1 and value(ii) = 2 turn 12.3 into 123 and then 1.23. 10 ^ n
                         ' is a Double, so each product is formed in Double and converted back to
                         ' Decimal.
-                        If cLimitParam200.IsInpType(mintBnkINP1(ii)) = 1 Then
+                        If Me.IsInpType(mintBnkINP1(ii)) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintValDP
@@ -58,7 +58,7 @@ Partial Public Class cLimitParam200
 
                         ' 今回の設定値が入力条件になっていない場合
                     Else
-                        If cLimitParam200.IsInpType(-1) = 1 Then
+                        If Me.IsInpType(-1) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintValDP
@@ -84,7 +84,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLH.Length - 1
                         ' 入力条件になっている場合
                         If Not mintBnkINP1 Is Nothing Then
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintValDP
@@ -102,7 +102,7 @@ Partial Public Class cLimitParam200
                             End If
                             '入力条件になっていない場合
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintValDP
@@ -125,7 +125,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLL.Length - 1
                         ' 入力条件になっている場合
                         If Not mintBnkINP1 Is Nothing Then
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintValDP
@@ -144,7 +144,7 @@ Partial Public Class cLimitParam200
                             End If
                             ' 入力条件になっていない場合
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintValDP
@@ -180,7 +180,7 @@ Partial Public Class cLimitParam200
 
                     ' 今回の設定値が入力条件になっていた場合
                     If Not mintBnkINP1 Is Nothing Then
-                        If cLimitParam200.IsInpType(mintBnkINP1(ii)) = 1 Then
+                        If Me.IsInpType(mintBnkINP1(ii)) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
@@ -200,7 +200,7 @@ Partial Public Class cLimitParam200
 
                         ' 今回の設定値が入力条件になっていない場合
                     Else
-                        If cLimitParam200.IsInpType(-1) = 1 Then
+                        If Me.IsInpType(-1) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
@@ -225,7 +225,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLH.Length - 1
                         ' 今回の設定値が入力条件になっていた場合
                         If Not mintBnkINP1 Is Nothing Then
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintBnkDP(i)
@@ -245,7 +245,7 @@ Partial Public Class cLimitParam200
 
                             ' 今回の設定値が入力条件になっていない場合
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintBnkDP(i)
@@ -271,7 +271,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLL.Length - 1
                         ' 今回の設定値が入力条件になっていた場合
                         If Not mintBnkINP1 Is Nothing Then
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintBnkDP(i)
@@ -291,7 +291,7 @@ Partial Public Class cLimitParam200
 
                             ' 今回の設定値が入力条件になっていない場合
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintBnkDP(i)
@@ -325,7 +325,7 @@ Partial Public Class cLimitParam200
                     ' 現在の設定をキャンセルしてから、今回の設定に切り替える
                     If Not mintBnkINP1 Is Nothing Then
 
-                        If cLimitParam200.IsInpType(mintBnkINP1(ii)) = 1 Then
+                        If Me.IsInpType(mintBnkINP1(ii)) = 1 Then
 
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
@@ -337,8 +337,8 @@ Partial Public Class cLimitParam200
                         ' When the bank's IsInpEvt result differs from the default one, a fixed DP
                         ' replaces mintValDP: 0 gives 1, 1 gives 0 and 2 gives 3. Any other result
                         ' keeps mintValDP.
-                        If cLimitParam200.IsInpEvt(mintBnkINP1(ii)) <> cLimitParam200.IsInpEvt(-1) Then
-                            Select Case cLimitParam200.IsInpEvt(-1)
+                        If Me.IsInpEvt(mintBnkINP1(ii)) <> Me.IsInpEvt(-1) Then
+                            Select Case Me.IsInpEvt(-1)
                                 Case 0 : intTempDP = 1
                                 Case 1 : intTempDP = 0
                                 Case 2 : intTempDP = 3
@@ -347,7 +347,7 @@ Partial Public Class cLimitParam200
 
                         ' When the default type is not 1 nothing is scaled, and the value passes
                         ' through MathFix only when the chosen DP is 0.
-                        If cLimitParam200.IsInpType(-1) = 1 Then
+                        If Me.IsInpType(-1) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ -intTempDP
@@ -362,7 +362,7 @@ Partial Public Class cLimitParam200
                     Else
                         ' Without mintBnkINP1 the bank scale is swapped for mintValDP only when
                         ' the default type is 1. Values of any other type are left as they are.
-                        If cLimitParam200.IsInpType(-1) = 1 Then
+                        If Me.IsInpType(-1) = 1 Then
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
                             mdecValSSx(i) *= 10 ^ -mintValDP
@@ -375,7 +375,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLH.Length - 1
                         If Not mintBnkINP1 Is Nothing Then
                             ' 現在の設定をキャンセルしてから、今回の設定に切り替える
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintBnkDP(i)
                             End If
@@ -383,15 +383,15 @@ Partial Public Class cLimitParam200
                             ' 小数点を設定
                             Dim intTempDP As Integer = mintValDP
 
-                            If cLimitParam200.IsInpEvt(mintBnkINP1(i)) <> cLimitParam200.IsInpEvt(-1) Then
-                                Select Case cLimitParam200.IsInpEvt(-1)
+                            If Me.IsInpEvt(mintBnkINP1(i)) <> Me.IsInpEvt(-1) Then
+                                Select Case Me.IsInpEvt(-1)
                                     Case 0 : intTempDP = 1
                                     Case 1 : intTempDP = 0
                                     Case 2 : intTempDP = 3
                                 End Select
                             End If
 
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ -intTempDP
@@ -405,7 +405,7 @@ Partial Public Class cLimitParam200
 
                             End If
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ mintBnkDP(i)
                                 mdecBnkSLH(i) *= 10 ^ -mintValDP
@@ -418,7 +418,7 @@ Partial Public Class cLimitParam200
                     For i = 0 To mdecBnkSLL.Length - 1
                         If Not mintBnkINP1 Is Nothing Then
                             ' 現在の設定をキャンセルしてから、今回の設定に切り替える
-                            If cLimitParam200.IsInpType(mintBnkINP1(i)) = 1 Then
+                            If Me.IsInpType(mintBnkINP1(i)) = 1 Then
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintBnkDP(i)
                             End If
@@ -426,15 +426,15 @@ Partial Public Class cLimitParam200
                             ' 小数点を設定
                             Dim intTempDP As Integer = mintValDP
 
-                            If cLimitParam200.IsInpEvt(mintBnkINP1(i)) <> cLimitParam200.IsInpEvt(-1) Then
-                                Select Case cLimitParam200.IsInpEvt(-1)
+                            If Me.IsInpEvt(mintBnkINP1(i)) <> Me.IsInpEvt(-1) Then
+                                Select Case Me.IsInpEvt(-1)
                                     Case 0 : intTempDP = 1
                                     Case 1 : intTempDP = 0
                                     Case 2 : intTempDP = 3
                                 End Select
                             End If
 
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ -intTempDP
@@ -446,7 +446,7 @@ Partial Public Class cLimitParam200
                                 End If
                             End If
                         Else
-                            If cLimitParam200.IsInpType(-1) = 1 Then
+                            If Me.IsInpType(-1) = 1 Then
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ mintBnkDP(i)
                                 mdecBnkSLL(i) *= 10 ^ -mintValDP
@@ -475,7 +475,7 @@ Partial Public Class cLimitParam200
             Return mdecBnkSLH
         End Get
         Set(ByVal value As Decimal())
-            If cLimitParam200.IsDecArryEquals(mdecBnkSLH, value) Then
+            If Me.IsDecArryEquals(mdecBnkSLH, value) Then
                 Return
             End If
 
@@ -518,7 +518,7 @@ Partial Public Class cLimitParam200
             Return mdecBnkSLL
         End Get
         Set(ByVal value As Decimal())
-            If cLimitParam200.IsDecArryEquals(mdecBnkSLL, value) Then
+            If Me.IsDecArryEquals(mdecBnkSLL, value) Then
                 Return
             End If
 
@@ -565,7 +565,7 @@ Partial Public Class cLimitParam200
         ' does not check the current state, so callers only invoke it in Normal state; a second
         ' call in Bank state would scale twice. For example, mintValDP = 1 and a bank DP of 2 turn
         ' 12.3 into 123 and then 1.23.
-        If cLimitParam200.IsInpType(-1) = 1 Then
+        If Me.IsInpType(-1) = 1 Then
             For i As Integer = 0 To mdecValSSx.Length - 1
                 mdecValSSx(i) *= 10 ^ mintValDP
             Next
@@ -575,11 +575,11 @@ Partial Public Class cLimitParam200
             Dim ii As Integer = Integer.Parse(mstrIdxSBx(i))
 
             If Not mintBnkINP1 Is Nothing Then
-                If cLimitParam200.IsInpType(mintBnkINP1(ii)) = 1 Then
+                If Me.IsInpType(mintBnkINP1(ii)) = 1 Then
                     mdecValSSx(i) *= 10 ^ -mintBnkDP(ii)
                 End If
             Else
-                If cLimitParam200.IsInpType(-1) = 1 Then
+                If Me.IsInpType(-1) = 1 Then
                     mdecValSSx(i) *= 10 ^ -mintBnkDP(ii)
                 End If
             End If
@@ -597,15 +597,15 @@ Partial Public Class cLimitParam200
             Dim ii As Integer = Integer.Parse(mstrIdxSBx(i))
 
             If Not mintBnkINP1 Is Nothing Then
-                If cLimitParam200.IsInpType(mintBnkINP1(ii)) = 1 Then
+                If Me.IsInpType(mintBnkINP1(ii)) = 1 Then
                     mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
                 End If
 
-                If cLimitParam200.IsInpType(-1) = 1 Then
+                If Me.IsInpType(-1) = 1 Then
                     mdecValSSx(i) *= 10 ^ -mintValDP
                 End If
             Else
-                If cLimitParam200.IsInpType(-1) = 1 Then
+                If Me.IsInpType(-1) = 1 Then
                     mdecValSSx(i) *= 10 ^ mintBnkDP(ii)
                     mdecValSSx(i) *= 10 ^ -mintValDP
                 End If
@@ -745,11 +745,6 @@ Partial Public Class cLimitParam200
     End Property
 
     ' SBXデフォルト入力条件ステップ
-    Public ReadOnly Property IdxSBx(ByVal intStepNo As Integer) As String
-        Get
-            Return mstrIdxSBx(intStepNo)
-        End Get
-    End Property
 #End Region
 
 #End Region

@@ -3,16 +3,7 @@ Imports SystemDef.SystemDefWrap
 Partial Public Class cLimitParam200
 	Implements ICloneable
 
-	Private mstrIdxFUx()() As String
 
-	Private mstrIdxEx1()() As String
-    Private mstrIdxEx2()() As String
-    Private mstrIdxEx3()() As String
-    Private mstrIdxEx4()() As String
-	Private mstrIdxTRx()() As String
-	Private mstrIdxONx()() As String
-    Private mstrIdxOFx()() As String
-    Private mstrIdxSTx()() As String
     Private Enum CF As Integer
         C = 0
         F = 1
@@ -34,6 +25,12 @@ Partial Public Class cLimitParam200
         Normal = 0
         Bank = 1
     End Enum
+    ''' <summary>IsInpEvt result: 0 thermocouple, 1 event, 2 analog input.</summary>
+    Public Enum INPU_EVT As Integer
+        MODE1 = 0
+        MODE2 = 1
+        MODE3 = 2
+    End Enum
     Public Delegate Sub OnComboIndexChangedEventHandler(ByVal sender As Object, ByVal strCap As String)
     Public Delegate Sub OnLowerLimitOverEventHandler(ByVal sender As Object, ByVal strCap As String, ByVal decLimit As Decimal)
     Public Delegate Sub OnRefleshBankEventHandler()
@@ -46,7 +43,10 @@ Partial Public Class cLimitParam200
     ''' limit event for each clamp. Assigning the current index does nothing. Both the old and the
     ''' new text must parse as integers that index the bank tables.
     ''' </summary>
-    Public WriteOnly Property IdxSBx(ByVal intStepNo As Integer) As String
+    Public Property IdxSBx(ByVal intStepNo As Integer) As String
+        Get
+            Return mstrIdxSBx(intStepNo)
+        End Get
         Set(ByVal value As String)
             If mstrIdxSBx(intStepNo) <> value Then
                 Dim intNewBank As Integer

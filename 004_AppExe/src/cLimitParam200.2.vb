@@ -13,7 +13,6 @@ Partial Public Class cLimitParam200
 
 
 
-    Private mstrIdxFUx()() As String
 
 
     '追加 0729

@@ -34,7 +34,7 @@ Partial Public Class cLimitParam200
         ' whatever the DP setting. For other inputs, the table value is in counts and is scaled by
         ' 10^-DP. For example, with a table value of 10000 and DP = 2, the maximum is 100.00, the
         ' minimum is SLL + 0.50 and the step is 0.01.
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             infoItem.LimitParam.decMax = mintSlhTable(mintValCF, mintValINP)
             ' SLH's minimum depends on SLL and SLL's maximum depends on SLH, which keeps a span of
             ' at least 5 (or 50 counts). Editing either value changes the other's limits.
@@ -58,7 +58,7 @@ Partial Public Class cLimitParam200
         hashParam("SLH") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             ' This mirrors the SLH rule: the maximum stays 5 (or 50 counts) below SLH, and the
             ' minimum comes from the low-limit table indexed the same way as mintSlhTable.
             infoItem.LimitParam.decMax = mdecValSLH - 5
@@ -135,7 +135,7 @@ Partial Public Class cLimitParam200
         ' still follows 10^-DP. Other inputs allow 9999 counts, so DP = 2 gives a maximum of 99.99
         ' in 0.01 steps. The same pattern repeats for 1TS, 1PS, C1, 2TS, 2PS and C2.
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -282,7 +282,7 @@ Partial Public Class cLimitParam200
         hashParam("FA2") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -308,7 +308,7 @@ Partial Public Class cLimitParam200
         hashParam("1MS") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -338,7 +338,7 @@ Partial Public Class cLimitParam200
         hashParam("CMD") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -358,7 +358,7 @@ Partial Public Class cLimitParam200
         ' CP1 and CP2 are symmetric around zero: ±999 or ±999.9 for a thermocouple, and ±9999
         ' counts scaled by 10^-DP for other inputs.
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = -999
@@ -467,7 +467,7 @@ Partial Public Class cLimitParam200
         hashParam("OD2") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -493,7 +493,7 @@ Partial Public Class cLimitParam200
         hashParam("2MS") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -519,7 +519,7 @@ Partial Public Class cLimitParam200
         hashParam("LP2") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = 0
@@ -537,7 +537,7 @@ Partial Public Class cLimitParam200
         hashParam(" C2") = infoItem
 
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = -999
@@ -593,7 +593,7 @@ Partial Public Class cLimitParam200
 
         ' DB allows negative values with the same symmetric range as CP1.
         infoItem = ITEM_INFO.Init()
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             If mintValDP = 0 Then
                 infoItem.LimitParam.decMax = 999
                 infoItem.LimitParam.decMin = -999
@@ -613,7 +613,7 @@ Partial Public Class cLimitParam200
         infoItem = ITEM_INFO.Init()
         ' For a thermocouple, RMP always uses one decimal place and a 0.1 step, even when DP = 0.
         ' Only other inputs follow DP here.
-        If IsInpType = cConstDef.Rsp10Type.Thermocouple Then
+        If IsInpType = INP_TYPE.TC Then
             infoItem.LimitParam.decMax = 999.9
             infoItem.LimitParam.decMin = 0.0
             infoItem.LimitParam.decIncriment = 0.1

@@ -6,7 +6,6 @@ Imports SystemDef.SystemDefWrap.cSystemDef
 Partial Public Class cLimitParam200
     Implements System.ICloneable
 
-    Private mstrIdxSTx()() As String
 
     ''' <summary>
     ''' SET21のリミット設定を返す

@@ -28,15 +28,15 @@ Partial Public Class cLimitParam200
             Dim decLimitLL As Decimal = mintSllTable(mintValCF, mintValINP)
 
             '温度種類かを判断する
-            decLimitUL = IIf(IsInpType(-1) <> InpType.TEMPER, decLimitUL, decLimitUL * 10 ^ -mintValDP)
-            decLimitLL = IIf(IsInpType(-1) <> InpType.TEMPER, decLimitLL, decLimitLL * 10 ^ -mintValDP)
+            decLimitUL = IIf(IsInpType(-1) <> SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, decLimitUL, decLimitUL * 10 ^ -mintValDP)
+            decLimitLL = IIf(IsInpType(-1) <> SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, decLimitLL, decLimitLL * 10 ^ -mintValDP)
 
             '上側リミット超え 
             If decLimitUL < mdecValPX1 Then
                 ' PX1 is clamped one step below the upper limit while PX2 takes the limit itself,
                 ' so PX1 stays below PX2. The step is 10 × 10^-DP for temperature (1.0 at DP = 1)
                 ' and 1 otherwise. For example, a limit of 1370.0 gives PX1 = 1369.0.
-                ValPX1 = decLimitUL - CDec(IIf(IsInpType(-1) = InpType.TEMPER, 10.0@ * 10 ^ -mintValDP, 1.0@))
+                ValPX1 = decLimitUL - CDec(IIf(IsInpType(-1) = SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 10.0@ * 10 ^ -mintValDP, 1.0@))
                 '上限オーバーイベント
                 RaiseEvent OnUpperLimitOver(Me, "PX1", decLimitUL)
             End If
@@ -47,7 +47,7 @@ Partial Public Class cLimitParam200
                 RaiseEvent OnUpperLimitOver(Me, "PX2", decLimitUL)
             End If
             If decLimitUL < mdecValPY1 Then
-                ValPY1 = decLimitUL - CDec(IIf(IsInpType(-1) = InpType.TEMPER, 10.0@ * 10 ^ -mintValDP, 1.0@))
+                ValPY1 = decLimitUL - CDec(IIf(IsInpType(-1) = SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 10.0@ * 10 ^ -mintValDP, 1.0@))
                 RaiseEvent OnUpperLimitOver(Me, "PY1", decLimitUL)
             End If
             If decLimitUL < mdecValPY2 Then
@@ -75,7 +75,7 @@ Partial Public Class cLimitParam200
                 ' SLL is pushed below the upper limit with a wider gap than PX1/PY1. The gap is 5
                 ' for non-temperature inputs and 50 × 10^-DP for temperature (5.0 at DP = 1). This
                 ' keeps SLL under SLH after both are clamped.
-                ValSLL = decLimitUL - CDec(IIf(IsInpType(-1) <> InpType.TEMPER, 5D, 50.0@ * 10 ^ -mintValDP))
+                ValSLL = decLimitUL - CDec(IIf(IsInpType(-1) <> SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 5D, 50.0@ * 10 ^ -mintValDP))
                 RaiseEvent OnUpperLimitOver(Me, "SLL", decLimitUL)
             End If
 
@@ -87,7 +87,7 @@ Partial Public Class cLimitParam200
             If decLimitLL > mdecValPX2 Then
                 ' PX2 is raised one step above the lower limit while PX1 takes the limit itself,
                 ' so PX2 stays above PX1. The step is the same as in the upper-limit case.
-                ValPX2 = decLimitLL + CDec(IIf(IsInpType(-1) = InpType.TEMPER, 10.0@ * 10 ^ -mintValDP, 1.0@))
+                ValPX2 = decLimitLL + CDec(IIf(IsInpType(-1) = SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 10.0@ * 10 ^ -mintValDP, 1.0@))
                 RaiseEvent OnLowerLimitOver(Me, "PX2", decLimitLL)
             End If
             If decLimitLL > mdecValPY1 Then
@@ -96,7 +96,7 @@ Partial Public Class cLimitParam200
                 RaiseEvent OnLowerLimitOver(Me, "PY1", decLimitLL)
             End If
             If decLimitLL > mdecValPY2 Then
-                ValPY2 = decLimitLL + CDec(IIf(IsInpType(-1) = InpType.TEMPER, 10.0@ * 10 ^ -mintValDP, 1.0@))
+                ValPY2 = decLimitLL + CDec(IIf(IsInpType(-1) = SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 10.0@ * 10 ^ -mintValDP, 1.0@))
                 RaiseEvent OnLowerLimitOver(Me, "PY2", decLimitLL)
             End If
             If decLimitLL > mdecValFH2 Then
@@ -110,7 +110,7 @@ Partial Public Class cLimitParam200
             If decLimitLL > mdecValSLH Then
                 ' SLH is lifted above the lower limit by the same gap that SLL uses below the
                 ' upper limit, so SLH stays above SLL.
-                ValSLH = decLimitLL + CDec(IIf(IsInpType(-1) <> InpType.TEMPER, 5D, 50.0@ * 10 ^ -mintValDP))
+                ValSLH = decLimitLL + CDec(IIf(IsInpType(-1) <> SystemDef.SystemDefWrap.cSystemDef.INP_TYPE.TC, 5D, 50.0@ * 10 ^ -mintValDP))
                 RaiseEvent OnLowerLimitOver(Me, "SLH", decLimitLL)
             End If
             If decLimitLL > mdecValSLL Then
@@ -905,15 +905,6 @@ Partial Public Class cLimitParam200
                 TryChangeFA1andFA2()
             End If
         End Set
-    End Property
-    ''' <summary>
-    ''' This property is read-only, so no limit checks or events come from it. Both indexes must be
-    ''' in range for the jagged array.
-    ''' </summary>
-    Public ReadOnly Property IdxEx1(ByVal intOutNo As Integer, ByVal intCboNo As Integer) As String
-        Get
-            Return mstrIdxEx1(intOutNo)(intCboNo)
-        End Get
     End Property
 #End Region
 

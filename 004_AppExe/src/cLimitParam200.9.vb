@@ -816,16 +816,16 @@ Partial Public Class cLimitParam200
                         End If
 
                         'MODE1->MODE3−>MODE2のどれかに移動した場合
-                        If cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.AUTO AndAlso _
+                        If Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.TC AndAlso _
                            intDP = 0 AndAlso _
-                           cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.MODE1 Then
+                           Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.ANALOG Then
                             ' AUTO to MODE1 with no decimal places shifts one digit up, so 25
                             ' becomes 250. This step uses intDP before the event step below
                             ' overwrites it.
                             Me.mdecValSSx(intLoop) *= 10
-                        ElseIf cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.MODE1 AndAlso _
+                        ElseIf Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.ANALOG AndAlso _
                             intDP = 0 AndAlso _
-                            cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.AUTO Then
+                            Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.TC Then
                             ' MODE1 to AUTO with no decimal places shifts back, so 250 becomes 25.
                             ' 0.1 and 10 ^ n are Double, so these products are computed as Double
                             ' and converted back to Decimal on assignment.
@@ -834,12 +834,12 @@ Partial Public Class cLimitParam200
 
 
                         'MODE2の入力の場合はEventを持たない
-                        If cLimitParam200.IsInpEvt(mintBnkINP1(Idx)) <> cLimitParam200.IsInpEvt(Value(Idx)) Then
+                        If Me.IsInpEvt(mintBnkINP1(Idx)) <> Me.IsInpEvt(Value(Idx)) Then
 
                             ' Moving into a different event class sets the decimal places for the
                             ' steps below: MODE1 gives 1, MODE2 gives 0, MODE3 gives 3. Any other
                             ' result keeps the value chosen above.
-                            Select Case cLimitParam200.IsInpEvt(Value(Idx))
+                            Select Case Me.IsInpEvt(Value(Idx))
                                 Case cLimitParam200.INPU_EVT.MODE1
                                     intDP = 1
                                 Case cLimitParam200.INPU_EVT.MODE2
@@ -852,7 +852,7 @@ Partial Public Class cLimitParam200
                             '上限小数点とユーザー設定の小数点を確認
                             If mintBnkDP Is Nothing Then
                                 'MODE1の場合
-                                If cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.MODE1 Then
+                                If Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.ANALOG Then
                                     '上限小数点とユーザー設定の小数点を比較
                                     If intDP < mintValDP Then
                                         ' With the next line this multiplies by 10 to the power
@@ -867,7 +867,7 @@ Partial Public Class cLimitParam200
 
                                 '現在の数値がMODE2またはユーザー定数の場合
                                 '        mdecValSSx整数化
-                                If cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.AUTO Then
+                                If Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.TC Then
                                     ' Switching to AUTO with no shared decimal places makes the
                                     ' value whole through MathFix.
                                     If mintValDP = 0 Then
@@ -916,20 +916,20 @@ Partial Public Class cLimitParam200
                     End If
 
                     'MODE1->MODE3−>MODE2のどれかに移動した場合
-                    If cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.AUTO AndAlso _
-                       intDP = 0 AndAlso cLimitParam200.IsInpType(Me.ValDP) = cLimitParam200.INPU_TYPE.MODE1 Then
+                    If Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.TC AndAlso _
+                       intDP = 0 AndAlso Me.IsInpType(Me.ValDP) = cSystemDef.INP_TYPE.ANALOG Then
                         Me.mdecValSSx(intLoop) *= 10
-                    ElseIf cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.MODE1 AndAlso _
-                        intDP = 0 AndAlso cLimitParam200.IsInpType(Me.ValDP) = cLimitParam200.INPU_TYPE.AUTO Then
+                    ElseIf Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.ANALOG AndAlso _
+                        intDP = 0 AndAlso Me.IsInpType(Me.ValDP) = cSystemDef.INP_TYPE.TC Then
                         Me.mdecValSSx(intLoop) *= 0.1
                     End If
 
 
                     'MODE2の入力の場合はEventを持たない
-                    If cLimitParam200.IsInpEvt(mintBnkINP1(Idx)) <> cLimitParam200.IsInpEvt(-1) Then
+                    If Me.IsInpEvt(mintBnkINP1(Idx)) <> Me.IsInpEvt(-1) Then
 
                         '上限小数点とユーザー設定の小数点を確認
-                        Select Case cLimitParam200.IsInpEvt(-1)
+                        Select Case Me.IsInpEvt(-1)
                             Case cLimitParam200.INPU_EVT.MODE1
                                 intDP = 1
                             Case cLimitParam200.INPU_EVT.MODE2
@@ -941,7 +941,7 @@ Partial Public Class cLimitParam200
                         'Bank1対応
                         If mintBnkDP Is Nothing Then
                             'MODE1の場合
-                            If cLimitParam200.IsInpType(mintBnkINP1(Idx)) = cLimitParam200.INPU_TYPE.MODE1 Then
+                            If Me.IsInpType(mintBnkINP1(Idx)) = cSystemDef.INP_TYPE.ANALOG Then
                                 '上限小数点とユーザー設定の小数点を比較
                                 If intDP < mintValDP Then
                                     ' Same net factor as in the first case: 10 to the power
@@ -954,7 +954,7 @@ Partial Public Class cLimitParam200
 
                             '現在の数値がMODE2またはユーザー定数の場合
                             '        mdecValSSx整数化
-                            If cLimitParam200.IsInpType(-1) = cLimitParam200.INPU_TYPE.AUTO Then
+                            If Me.IsInpType(-1) = cSystemDef.INP_TYPE.TC Then
                                 If intDP = 0 Then
                                     ' Here the whole value is written through the ValSSx property
                                     ' rather than straight into mdecValSSx, and the test is on
@@ -996,23 +996,23 @@ Partial Public Class cLimitParam200
                     End If
 
                     'MODE1->MODE3−>MODE2のどれかに移動した場合
-                    If cLimitParam200.IsInpType(-1) = cLimitParam200.INPU_TYPE.AUTO AndAlso _
-                       intDP = 0 AndAlso cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.MODE1 Then
+                    If Me.IsInpType(-1) = cSystemDef.INP_TYPE.TC AndAlso _
+                       intDP = 0 AndAlso Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.ANALOG Then
                         ' Same one-digit shift as in the first case, with code -1 standing for the
                         ' old input.
                         Me.mdecValSSx(intLoop) *= 10
-                    ElseIf cLimitParam200.IsInpType(-1) = cLimitParam200.INPU_TYPE.MODE1 AndAlso _
-                        intDP = 0 AndAlso cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.AUTO Then
+                    ElseIf Me.IsInpType(-1) = cSystemDef.INP_TYPE.ANALOG AndAlso _
+                        intDP = 0 AndAlso Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.TC Then
                         Me.mdecValSSx(intLoop) *= 0.1
                     End If
 
 
                     'MODE2の入力の場合はEventを持たない
-                    If cLimitParam200.IsInpEvt(-1) <> cLimitParam200.IsInpEvt(Value(Idx)) Then
+                    If Me.IsInpEvt(-1) <> Me.IsInpEvt(Value(Idx)) Then
 
 
                         '上限小数点とユーザー設定の小数点を確認
-                        Select Case cLimitParam200.IsInpEvt(Value(Idx))
+                        Select Case Me.IsInpEvt(Value(Idx))
                             Case cLimitParam200.INPU_EVT.MODE1
                                 intDP = 1
                             Case cLimitParam200.INPU_EVT.MODE2
@@ -1025,7 +1025,7 @@ Partial Public Class cLimitParam200
                         'Bank1対応
                         If mintBnkDP Is Nothing Then
                             'MODE1の場合
-                            If cLimitParam200.IsInpType(-1) = cLimitParam200.INPU_TYPE.MODE1 Then
+                            If Me.IsInpType(-1) = cSystemDef.INP_TYPE.ANALOG Then
                                 '上限小数点とユーザー設定の小数点を比較
                                 If intDP < mintValDP Then
                                     ' Reached only when code -1 counts as MODE1. The net factor is
@@ -1037,7 +1037,7 @@ Partial Public Class cLimitParam200
 
                             '現在の数値がMODE2またはユーザー定数の場合
                             '        mdecValSSx整数化
-                            If cLimitParam200.IsInpType(Value(Idx)) = cLimitParam200.INPU_TYPE.AUTO Then
+                            If Me.IsInpType(Value(Idx)) = cSystemDef.INP_TYPE.TC Then
                                 If intDP = 0 Then
                                     ' As in the previous case, the whole value goes through the
                                     ' ValSSx property and the test is on intDP.

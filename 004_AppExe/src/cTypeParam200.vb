@@ -48,7 +48,7 @@ Public Class cTypeParam200
     ''' <summary>
     ''' Reported until ValVer parses a version.
     ''' </summary>
-    Private mintWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.VER_4
+    Private mintWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.Ver3_xxUpper
 
     ''' <summary>
     ''' Stays None only until ValOut1 is first set. After that the output is always Analog or
@@ -438,8 +438,8 @@ Public Class cTypeParam200
         End Get
         Set(ByVal Value As String)
             mstrValVer = Value
-            ' Sets mintWorkVer and raises OnValChanged_Ver. Bands: "2.06" gives VER_1, "2.5" gives
-            ' VER_3, "3.00" gives VER_4. Text that does not parse counts as 3, so it gives VER_4.
+            ' Sets mintWorkVer and raises OnValChanged_Ver. Bands: "2.06" gives Ver2_06Under, "2.5" gives
+            ' Ver2_xx, "3.00" gives Ver3_xxUpper. Text that does not parse counts as 3, so it gives Ver3_xxUpper.
             Dim mdecVal As Decimal
 
             Try
@@ -452,14 +452,14 @@ Public Class cTypeParam200
                     mdecVal = 3
                 End If
 
-                Dim intWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.VER_4
+                Dim intWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.Ver3_xxUpper
                 Select Case mdecVal
                     Case Is <= 2.06D
-                        intWorkVer = cSystemDef.WORK_VER.VER_1
+                        intWorkVer = cSystemDef.WORK_VER.Ver2_06Under
                     Case Is <= 2.99D
-                        intWorkVer = cSystemDef.WORK_VER.VER_3
+                        intWorkVer = cSystemDef.WORK_VER.Ver2_xx
                     Case Else
-                        intWorkVer = cSystemDef.WORK_VER.VER_4
+                        intWorkVer = cSystemDef.WORK_VER.Ver3_xxUpper
                 End Select
                 mintWorkVer = intWorkVer
 
@@ -492,7 +492,7 @@ Public Class cTypeParam200
 
             ' Sub-work Type2 adds "1" after the leading "2" and leaves out the colour field. The
             ' sub-work type is read each time the code is built, not when the fields are set.
-            If mMemo.gintSubWorkType = cSystemDef.SUBWORK_TYPE.Type2 Then
+            If mMemo.gintSubWorkType = cSystemDef.SUBWORK_TYPE.TTM210 Then
                 strWork += "1"
             End If
 
@@ -502,7 +502,7 @@ Public Class cTypeParam200
                 strWork += mstrValSize
             End If
 
-            If mMemo.gintSubWorkType <> cSystemDef.SUBWORK_TYPE.Type2 Then
+            If mMemo.gintSubWorkType <> cSystemDef.SUBWORK_TYPE.TTM210 Then
                 If mstrValColor = "" Then
                     strWork += "-"
                 Else

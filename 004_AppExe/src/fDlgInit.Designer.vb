@@ -27,7 +27,7 @@ Partial Class fDlgInit
         Me.rdoType2 = New System.Windows.Forms.RadioButton
         Me.rdoType3 = New System.Windows.Forms.RadioButton
         Me.rdoType1 = New System.Windows.Forms.RadioButton
-        Me.ctrlButton = New ButtonControl.uButtonControl
+        Me.ctrlButton = New AppExe.uButtonControl
         Me.grpBase.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -63,7 +63,7 @@ Partial Class fDlgInit
         'ctrlButton
         '
         Me.ctrlButton.ApplyEnabled = False
-        Me.ctrlButton.ButtonType = ButtonControl.uButtonControl.enumButtonType.OkCancel
+        Me.ctrlButton.ButtonType = AppExe.uButtonControl.enumButtonType.OkCancel
         resources.ApplyResources(Me.ctrlButton, "ctrlButton")
         Me.ctrlButton.Name = "ctrlButton"
         '
@@ -86,6 +86,6 @@ Partial Class fDlgInit
     Friend WithEvents grpBase As System.Windows.Forms.GroupBox
     Friend WithEvents rdoType3 As System.Windows.Forms.RadioButton
     Friend WithEvents rdoType1 As System.Windows.Forms.RadioButton
-    Friend WithEvents ctrlButton As ButtonControl.uButtonControl
+    Friend WithEvents ctrlButton As AppExe.uButtonControl
     Friend WithEvents rdoType2 As System.Windows.Forms.RadioButton
 End Class

@@ -31,7 +31,7 @@ Public Class fDlgInit
         Dim strTitle As String = "終了"
 
         '表示言語日本語以外？
-        If gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             ' Any OS language other than Japanese falls back to English.
             strMessage = "Ok to exit?"
             strTitle = "Exit"
@@ -59,7 +59,7 @@ Public Class fDlgInit
     Private Sub fDlgInit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'タイトル設定(日本語)
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             Me.Text = "機種選択"
         Else 'タイトル設定(英語)
             Me.Text = "Select Model"
@@ -83,19 +83,19 @@ Public Class fDlgInit
                 '機種設定
                 If rdoType1.Checked Then
                     ' rdoType1 and rdoType2 both select PCB and differ only in the sub type.
-                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.PCB '一体型
-                    gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.BYPASS
+                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 '一体型
+                    gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM200
                 ElseIf rdoType2.Checked Then
-                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.PCB '一体型
-                    gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.FRONT_BYPASS
+                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 '一体型
+                    gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210
                 ElseIf rdoType3.Checked Then
                     ' KICKER leaves gintSubWorkType at whatever value it already had.
-                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.KICKER '連動キッカー
+                    gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP '連動キッカー
                 Else
 
                     'メッセージ表示（製品の種類が選択されていません）
                     'タイトル設定(日本語)
-                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                         StrMsg = "製品の種類が選択されていません。"
                         StrTitle = "選択エラー"
                     Else 'タイトル設定(英語)
@@ -117,7 +117,7 @@ Public Class fDlgInit
             Case 2 'キャンセル
 
                 'タイトル/メッセージ設定(日本語)
-                If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                     StrMsg = "終了します。" & vbNewLine & "よろしいですか？"
                     StrTitle = "終了"
                 Else 'タイトル/メッセージ設定(英語)

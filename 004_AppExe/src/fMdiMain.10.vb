@@ -108,27 +108,27 @@ Partial Public Class fMdiMain
 
         'NAK状態取得
         Array.Clear(iIdx, 0, iIdx.Length - 1)
-        If frmSpSet.SendState("SLH") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("SLH") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "SLH")
             iIdx(iH) = 1
         End If
-        If frmSpSet.SendState("SLL") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("SLL") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "SLL")
             iIdx(iH) = 1
         End If
-        If frmSpSet.SendState("MH1") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("MH1") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "MH1")
             iIdx(iH) = 1
         End If
-        If frmSpSet.SendState("ML1") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("ML1") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "ML1")
             iIdx(iH) = 1
         End If
-        If frmSpSet.SendState("MH2") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("MH2") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "MH2")
             iIdx(iH) = 1
         End If
-        If frmSpSet.SendState("ML2") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("ML2") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "ML2")
             iIdx(iH) = 1
         End If
@@ -151,27 +151,27 @@ Partial Public Class fMdiMain
 
         'NAK状態取得
         Array.Clear(strRet, 0, strRet.Length - 1)
-        If frmSpSet.SendState("SLH") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("SLH") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "SLH")
             strRet(iH) = frmSpSet("SLH")
         End If
-        If frmSpSet.SendState("SLL") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("SLL") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "SLL")
             strRet(iH) = frmSpSet("SLL")
         End If
-        If frmSpSet.SendState("MH1") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("MH1") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "MH1")
             strRet(iH) = frmSpSet("MH1")
         End If
-        If frmSpSet.SendState("ML1") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("ML1") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "ML1")
             strRet(iH) = frmSpSet("ML1")
         End If
-        If frmSpSet.SendState("MH2") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("MH2") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "MH2")
             strRet(iH) = frmSpSet("MH2")
         End If
-        If frmSpSet.SendState("ML2") = cSystemDef.SEND_STATUS.NAK Then
+        If frmSpSet.SendState("ML2") = cSystemDef.SEND_STATUS.SET_NG Then
             iH = Array.IndexOf(Me.ctrlMain.SendCommand, "ML2")
             strRet(iH) = frmSpSet("ML2")
         End If
@@ -209,7 +209,7 @@ Partial Public Class fMdiMain
         udtSettings.intRetryInterval = intInterval
 
         'Watch Dog　Timer設定
-        If gintWorkType = cSystemDef.WORK_TYPE.Type_NAME Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             ' Only the default differs by work type, 1000 for Type_NAME against 400 otherwise. A
             ' stored TimeOut value is used as-is for both.
             udtSettings.intTimeOut = CInt(gclsXml.GetParameter("SETTINGS", "RS232C", "TimeOut", CStr(1000)))
@@ -222,7 +222,7 @@ Partial Public Class fMdiMain
         ' read.
         Me.ctrlMain.ComSettings = udtSettings
 
-        If gintWorkType = cSystemDef.WORK_TYPE.Type_LOADER Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             '読込書込設定
             Me.ctrlMain.UseLDW = Boolean.Parse(gclsXml.GetParameter("SETTINGS", "APPLICATION", "ReadWriteMode", "True"))
 
@@ -240,7 +240,7 @@ Partial Public Class fMdiMain
 
         ' The OS language picks only the default file names. A path already stored in the XML is
         ' used for either language.
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             '操作説明書
             gstrHelpFilePdf = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_PDF", Application.StartupPath & "\TTM04SP_HELP.pdf")
 
@@ -298,7 +298,7 @@ Partial Public Class fMdiMain
         If gclsXml.SetParameter("SETTINGS", "RS232C", "Address", CStr(udtSettings.intAddr)) <> 1 Then Return 0
 
         ' Only loader work writes these keys, the same ones GetXmlFile reads only for loader work.
-        If gintWorkType = cSystemDef.WORK_TYPE.Type_LOADER Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             '読込書込順序
             If gclsXml.SetParameter("SETTINGS", "APPLICATION", "ReadWriteMode", Me.ctrlMain.UseLDW.ToString()) <> 1 Then Return 0
             '自動読込
@@ -353,7 +353,7 @@ Partial Public Class fMdiMain
     ''' </summary>
     Private Function IsSendCommand(ByVal intWorkType As cSystemDef.WORK_TYPE) As String()
         Select Case intWorkType
-            Case cSystemDef.WORK_TYPE.Type_LOADER
+            Case cSystemDef.WORK_TYPE.TTM200
                 Return New String() {"BNK", "INP", " CF", " DP", "IN2", _
                     "SLH", "SLL", "SV1", "FSH", "FSL", "FH2", "FL2", "O1F", "TH1", "TL1", "O2F", "TH2", "TL2", "O3F", "O4F", "O5F", "O6F", "O7F", _
                     "CNT", " MD", "MH1", "ML1", "MH2", "ML2", "TUN", "TYP", "PVF", "PVG", "PVS", "PX1", "PX2", "PY1", "PY2", "PDF", "PG2", "PS2", "PF2", " LR", " FU", "FU2", "FU3", "FU4", "FU5", _
@@ -380,7 +380,7 @@ Partial Public Class fMdiMain
                     "ASC", _
                     "PV1", "TB1", "TB2", "TB3", "STS", "STM", "PRM"}
 
-            Case cSystemDef.WORK_TYPE.Type_NAME
+            Case cSystemDef.WORK_TYPE.TTM04SP
                 Return New String() {"PR1", "PR2", "PR3", "PR4", "PR5", "PR6", "PR7", "PR8", "PR9", _
                       "INP", " DP", " CF", _
                       "SLH", "SLL", "SV1", "CNT", "TUN", "PBB", " MD", _

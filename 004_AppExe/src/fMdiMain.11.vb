@@ -53,7 +53,7 @@ Partial Public Class fMdiMain
         ' Only 1 reports a start. Every other value, including 0 and negatives, reports a stop.
         If intSw = 1 Then
             ' Any language other than Japanese falls back to the English text.
-            If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then  '日本語表示
+            If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then  '日本語表示
                 strMsg = "AT起動しました。"
                 strCaption = "オートチューニング"
             Else            '英語表示
@@ -61,7 +61,7 @@ Partial Public Class fMdiMain
                 strCaption = "Auto-Tuning"
             End If
         Else
-            If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then  '日本語表示
+            If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then  '日本語表示
                 strMsg = "AT停止しました。"
                 strCaption = "オートチューニング"
             Else            '英語表示
@@ -85,7 +85,7 @@ Partial Public Class fMdiMain
 
         Dim strMsg As String
         Dim strCaption As String
-        If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then  '日本語表示
+        If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then  '日本語表示
             strMsg = "AT起動中の為、終了または停止してから行って下さい。"
             strCaption = "オートチューニング中"
         Else            '英語表示
@@ -285,7 +285,7 @@ Partial Public Class fMdiMain
 
         Dim strMsg As String
         Dim strCaption As String
-        If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then  '日本語表示
+        If mMemo.gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then  '日本語表示
             strMsg = "製品初期化が完了しました。"
             strCaption = "製品初期化"
         Else            '英語表示
@@ -311,7 +311,7 @@ Partial Public Class fMdiMain
 
         ' Names exist only for the Temperature work type. ReDim strCaption(314) gives 315 entries,
         ' indices 0 to 314, because the VB upper bound is inclusive.
-        If mMemo.gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.Temperature Then
+        If mMemo.gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             '機能名称 315個
             ReDim strCaption(314)
             ' The names line up by index with the values from IsInitData200, which also holds 315
@@ -723,6 +723,7 @@ Partial Public Class fMdiMain
         strResult.Add("00000")      ' -- インデックス[0]
         strResult.Add("00000")      ' -- インデックス[1]
         strResult.Add("00000")      ' -- インデックス[2]
+        strResult.Add("00000")      ' -- " DP" (the labels [3] to [47] below are one less than the index)
         ' Numbers are written as five digits with leading zeros. For example, 18 is written as
         ' "00018" and 1200 as "01200".
         strResult.Add("00018")      ' -- インデックス[3]
@@ -772,7 +773,6 @@ Partial Public Class fMdiMain
         strResult.Add("00000")      ' -- インデックス[45]
         strResult.Add("00000")      ' -- インデックス[46]
         strResult.Add("00000")      ' -- インデックス[47]
-        strResult.Add("00000")      ' -- インデックス[48]
         strResult.Add("00007")      ' -- インデックス[49]
         strResult.Add("00001")      ' -- インデックス[50]
         strResult.Add("00000")      ' -- インデックス[51]

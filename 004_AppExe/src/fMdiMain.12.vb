@@ -26,7 +26,7 @@ Partial Public Class fMdiMain
 
         Dim i As Integer
         '200施工者/200管理者の場合
-        If gintWorkType = gint200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             Dim Frm02 As fWnd200SEt01 = CType(gfrmMdiChild(2), fWnd200SEt01)
             i = Array.IndexOf(Frm02.CommandString, strCommand)
             If i >= 0 Then
@@ -145,7 +145,7 @@ Partial Public Class fMdiMain
             If i >= 0 Then
                 mrdoFunc(25).BackColor = Color.Red
             End If
-        ElseIf gintWorkType = gint04 Then
+        ElseIf gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim Frm00S As fWnd04SpSEt00 = CType(gfrmMdiChild(1), fWnd04SpSEt00)
             i = Array.IndexOf(Frm00S.CommandString, strCommand)
             If i >= 0 Then
@@ -204,7 +204,7 @@ Partial Public Class fMdiMain
         '※ 内容は、この後のメインコントロールからのデリゲートで設定する
 
         Dim ii As Integer
-        If gintWorkType = gint04 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim Wnd01 As fWndComSettings = CType(gfrmMdiChild(0), fWndComSettings)
             Dim Wnd02 As fWnd04SpSEt00 = CType(gfrmMdiChild(1), fWnd04SpSEt00)
             Dim Wnd03 As fWnd04SpSEt01 = CType(gfrmMdiChild(2), fWnd04SpSEt01)
@@ -262,7 +262,7 @@ Partial Public Class fMdiMain
             Dim strTitle As String = "読取り処理が完了しました。"
             Dim strCaption As String = "読取り"
             ' Any OS language other than Japanese gets the English text.
-            If gintOsLanguage <> gintJAPANESE Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strTitle = "Reading process completed."
                 strCaption = "Read"
             End If
@@ -276,7 +276,7 @@ Partial Public Class fMdiMain
         ' this handler, and child 24 is not fetched at all. Calls run in the order below, with
         ' child 5 after children 6 and 7, not in index order. This branch neither clears the
         ' status bar nor sets ControlEnabled.
-        If gintWorkType = gint200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
 
             Dim Wnd01 As fWndComSettings = CType(gfrmMdiChild(0), fWndComSettings)
             Dim Wnd02 As fWnd200SEt00 = CType(gfrmMdiChild(1), fWnd200SEt00)
@@ -366,7 +366,7 @@ Partial Public Class fMdiMain
             Wnd022.RefleshValue()
             Wnd024.RefleshValue(0)
             Wnd025.RefleshValue(0)
-        ElseIf gintWorkType = gint04 Then
+        ElseIf gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim WndRetX As fWndComSettings = CType(gfrmMdiChild(0), fWndComSettings)
 
             WndRetX.ParamReceivedComplete(strData, intBlind, intExec)
@@ -382,7 +382,7 @@ Partial Public Class fMdiMain
     Private Sub ctrlMain_OnParamReceivedCompleteToFile(ByVal strData() As String, ByVal intBlind() As Integer, ByVal intExec() As Integer, ByVal strNotUse As List(Of String)) Handles ctrlMain.OnParamReceivedCompleteToFile
         '※ 内容は、この後のメインコントロールからのデリゲートで設定する
 
-        If gintWorkType = gint04 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim prgBar As ToolStripProgressBar = CType(stbMain.Items("prgStatus"), ToolStripProgressBar)
             prgBar.Minimum = 0
             prgBar.Maximum = 0
@@ -392,7 +392,7 @@ Partial Public Class fMdiMain
 
             Dim strTitle As String = "読取り処理が完了しました。"
             Dim strCaption As String = "読取り"
-            If gintOsLanguage <> gintJAPANESE Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strTitle = "Reading process completed."
                 strCaption = "Read"
             End If
@@ -401,7 +401,7 @@ Partial Public Class fMdiMain
             Me.ControlEnabled = True
         End If
 
-        If gintWorkType = gint200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
 
             Dim Wnd01 As fWndComSettings = CType(gfrmMdiChild(0), fWndComSettings)
             Dim Wnd02 As fWnd200SEt00 = CType(gfrmMdiChild(1), fWnd200SEt00)
@@ -479,7 +479,7 @@ Partial Public Class fMdiMain
             Wnd022.RefleshValue()
             Wnd024.RefleshValue(iSw)
             Wnd025.RefleshValue(iSw)
-        ElseIf gintWorkType = gint04 Then
+        ElseIf gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim WndRetX As fWndComSettings = CType(gfrmMdiChild(0), fWndComSettings)
             WndRetX.ParamReceivedComplete(strData, intBlind, intExec)
 
@@ -496,7 +496,7 @@ Partial Public Class fMdiMain
     ''' </summary>
     Private Sub ctrlMain_OnParamSendComplete() Handles ctrlMain.OnParamSendComplete
         '※ 内容は、この後のメインコントロールからのデリゲートで設定する
-        If gintWorkType = gint04 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Dim prgBar As ToolStripProgressBar = CType(stbMain.Items("prgStatus"), ToolStripProgressBar)
             prgBar.Minimum = 0
             prgBar.Maximum = 0
@@ -506,7 +506,7 @@ Partial Public Class fMdiMain
 
             Dim strTitle As String = "書込み処理が完了しました。"
             Dim strCaption As String = "書込み"
-            If gintOsLanguage <> gintJAPANESE Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strTitle = "Writing process completed."
                 strCaption = "Write"
             End If
@@ -524,7 +524,7 @@ Partial Public Class fMdiMain
         Dim strTitle As String = String.Empty
         Dim strCaption As String = String.Empty
 
-        If gintOsLanguage = gintJAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strTitle = "送信に失敗しました。"
             strCaption = "通信エラー"
         Else
@@ -537,7 +537,7 @@ Partial Public Class fMdiMain
     End Sub
 
     Private Sub ctrlMain_OnSetBankComplete() Handles ctrlMain.OnSetBankComplete
-        If gintWorkType = gint200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             Dim prgBar As ToolStripProgressBar = CType(stbMain.Items("prgStatus"), ToolStripProgressBar)
             prgBar.Minimum = 0
             prgBar.Maximum = 0
@@ -547,7 +547,7 @@ Partial Public Class fMdiMain
 
             Dim strTitle As String = "書込み処理が完了しました。"
             Dim strCaption As String = "書込み"
-            If gintOsLanguage <> gintJAPANESE Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strTitle = "Writing process completed."
                 strCaption = "Write"
             End If

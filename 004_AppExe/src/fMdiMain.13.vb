@@ -34,7 +34,7 @@ Partial Public Class fMdiMain
         End If
         Dim blnAllSelect As Boolean = mnuSelect.Checked
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
 
             'サブ番号のインデックス取得
             inthCnt = CInt(mnuSelect.ToString.Substring(3, 2)) - 1
@@ -58,7 +58,7 @@ Partial Public Class fMdiMain
             Next
         End If
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_04SP Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             'サブ番号のインデックス取得
             inthCnt = CInt(mnuSelect.ToString.Substring(3, 1))
 
@@ -169,7 +169,7 @@ Partial Public Class fMdiMain
         Dim inti As Integer
         Dim mnuSelect As ToolStripMenuItem = DirectCast(sender, ToolStripMenuItem)
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
 
             ' The whole item text is matched as a prefix of the names in row 0 of mstrFunc200. The
             ' column found indexes mrdoFunc directly, so both must keep the same order.
@@ -179,7 +179,7 @@ Partial Public Class fMdiMain
 
         End If
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_04SP Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
 
             ' Digits 0 to 4 click radio button d+1, while digits 6 and 7 click buttons 6 and 7.
             ' Button 0 is never clicked from here, and digit 5 does nothing.
@@ -355,7 +355,7 @@ Partial Public Class fMdiMain
         Dim strMsg As String = "ローダーを初期値に設定します。" & ControlChars.NewLine & "よろしいですか？"
         Dim strTitle As String = "初期値設定"
 
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsg = "Loader will be set to initial value, OK?"
             strTitle = "Initial value setting"
         End If
@@ -374,10 +374,10 @@ Partial Public Class fMdiMain
         Me.InitRdoFuncBackColor()
 
         'ローダー初期化
-        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.WORK_TYPE_200 Then
+        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             ' Any work type other than 200 or 04SP gets only the radio button colour reset.
             InitLoader200()
-        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.WORK_TYPE_04SP Then
+        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
             InitLoader04SP()
         End If
     End Sub
@@ -644,7 +644,7 @@ Partial Public Class fMdiMain
     Private Sub mnuInitWork_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuInitWork.Click
         Dim strMsg As String = "製品を初期値に設定します。" & ControlChars.NewLine & "よろしいですか？"
         Dim strTitle As String = "初期値設定"
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsg = "Product will be set to initial value, OK?"
             strTitle = "Initial value setting"
         End If
@@ -658,7 +658,7 @@ Partial Public Class fMdiMain
                 ControlEnabled = False
             Else
                 'メッセージの表示
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JP Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strMsg = "製品の初期化に失敗しました。"
                 Else
                     strMsg = "Product initialization failed."
@@ -729,7 +729,7 @@ Partial Public Class fMdiMain
 
         ' For 04SP this always reports no selection, and btnRead_Click consults it only on the 200
         ' path.
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_04SP Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             Return False
         End If
 
@@ -833,7 +833,7 @@ Partial Public Class fMdiMain
     ''' <remarks></remarks>
     Private Sub btnRead_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRead.Click
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_200 _
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 _
             AndAlso Me.ctrlMain.BankReadWrite = True Then
             ' With bank read/write on and no other setting selected, the user is offered a full
             ' selection. Answering No still leads to the normal read prompt, so the read can go
@@ -842,7 +842,7 @@ Partial Public Class fMdiMain
                 Dim msg As New System.Text.StringBuilder
                 Dim title As String = String.Empty
 
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JP Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     msg.AppendLine("バンクデータの更新のみ選択されています。")
                     msg.AppendLine("正しく更新できない可能性がありますので")
                     msg.AppendLine("全設定の再読込を行う必要があります。")
@@ -869,7 +869,7 @@ Partial Public Class fMdiMain
         ' 読取確認メッセージを表示する
         Dim strMsg As String
         Dim strTitle As String
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strMsg = "製品の設定値を読取ります。" & ControlChars.NewLine & "よろしいですか？"
             strTitle = "読取り"
         Else
@@ -902,7 +902,7 @@ Partial Public Class fMdiMain
         Dim inti() As Integer = IsExecState(0)
 
         'コマンド処理
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_200 Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             ' For 200 the password is taken from the SEt18 form in slot 19, through its default
             ' indexer with key "PAS".
             Dim Set13 As fWnd200SEt18 = Nothing
@@ -913,7 +913,7 @@ Partial Public Class fMdiMain
 
         End If
 
-        If gintWorkType = cSystemDef.WORK_TYPE.WORK_TYPE_04SP Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             ' For 04SP a fixed string is passed in place of a password.
             errRslt = Me.ctrlMain.GetParam(inti, "0000")
         End If
@@ -930,7 +930,7 @@ Partial Public Class fMdiMain
             Dim strTitle As String
 
             '読取り要求に失敗
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JP Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "読取り要求に失敗しました。"
                 strTitle = "通信エラー"
             Else

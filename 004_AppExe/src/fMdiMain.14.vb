@@ -13,6 +13,10 @@ Partial Public Class fMdiMain
     '上下限チェック
     'キーロック状態変更イベント
     Public Delegate Sub OnKeyLocStatusChangedEventHandler(ByVal intKeyLoc As Integer)
+    'gfrmMdiChild の画面番号
+    Public Enum WndIndex
+        WND_C_PARAMSET = 0
+    End Enum
     'メニュー選択状態変更イベント(パラメータチェックボックス・ファンクションチェックボックス)
     Public Delegate Sub OnMenuCheckedStatusChangedEventHandler(ByVal strCaption As String, ByVal blnChecked As Boolean)
     'メニュー選択状態変更イベント(パラメータ)
@@ -37,12 +41,12 @@ Partial Public Class fMdiMain
         Dim intBlindList() As Integer               'ﾌﾞﾘｰﾄﾞｺﾏﾝﾄﾞリスト
 
         '通信状態が一括書込みの場合
-        If (gintWorkType = cSystemDef.WORK_TYPE.HEAT_COOL) Then
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             'バンク設定チェック（選択されているものには全書込コマンドが必要）
             If (ctrlMain.BankReadWrite AndAlso (Not IsSelectedCheck())) Then
                 Dim strBuf As System.Text.StringBuilder = New System.Text.StringBuilder
                 Dim strMsgCap As String = String.Empty
-                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                     strBuf.AppendLine("バンクデータの更新のみ選択されています。")
                     strBuf.AppendLine("正しく更新できない可能性がありますので")
                     strBuf.AppendLine("全設定の書込みを行う必要があります。")
@@ -70,7 +74,7 @@ Partial Public Class fMdiMain
         strMsgBoxStr = String.Empty
         strMsgBoxCaption = String.Empty
         '書込み開始メッセージ設定
-        If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
             strMsgBoxStr = "設定値を製品に書込みます。" & vbNewLine & "よろしいですか？"
             strMsgBoxCaption = "書込み"
         Else
@@ -86,7 +90,7 @@ Partial Public Class fMdiMain
             intBlindList = IsBlindState()
 
             '通信状態が一括書込みの場合
-            If (gintWorkType = cSystemDef.WORK_TYPE.HEAT_COOL) Then
+            If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
                 ' The AT command is removed from the execution list so it is not sent with this
                 ' write. The other selected values are still sent.
                 If (Not MainControl.cExceptCancelCheck.IsWriteAt(ctrlMain.SendCommand, intExecList, strDataList)) Then
@@ -102,7 +106,7 @@ Partial Public Class fMdiMain
                     intExecList(intMV1) = 0
                     If (Not strWarning Is Nothing AndAlso strWarning.Length > 0) Then
                         ' IIf returns Object, so ToString is needed to get a String.
-                        Dim strCaption As String = IIf(gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE, "注意", "Attention").ToString
+                        Dim strCaption As String = IIf(gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN, "注意", "Attention").ToString
                         MessageBox.Show(strWarning, strCaption, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     End If
                 End If
@@ -117,7 +121,7 @@ Partial Public Class fMdiMain
                 intSendCmdResult = ctrlMain.SetParam(strDataList, intExecList, intBlindList, frmSEt18("PAS"))
             End If
             '起動時メニューの場合
-            If (gintWorkType = cSystemDef.WORK_TYPE.MONITOR) Then
+            If (gintWorkType = cSystemDef.WORK_TYPE.TTM04SP) Then
                 'コマンド送信
                 intSendCmdResult = ctrlMain.SetParam(strDataList, intExecList, intBlindList, "0000")
             End If
@@ -127,7 +131,7 @@ Partial Public Class fMdiMain
                 'ボタン背景色をデフォルトの状態に戻す
                 Call Me.InitRdoFuncBackColor()
             Else
-                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                     strMsg = "書込み要求に失敗しました。"
                     strMsgBoxCaption = "通信エラー"
                 Else
@@ -144,7 +148,7 @@ Partial Public Class fMdiMain
     Private Sub btnAtStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAtStart.Click
         Dim strMsgBoxStr As String = "AT起動します。" & vbNewLine & "よろしいですか？"
         Dim strMsgBoxCaption As String = "オートチューニング"
-        If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN) Then
             strMsgBoxStr = "Start AT,  OK?"
             strMsgBoxCaption = "Auto-Tuning"
         End If
@@ -154,7 +158,7 @@ Partial Public Class fMdiMain
                 'ボタンコントロール操作不可
                 Me.ControlEnabled = False
             Else
-                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                     strMsgBoxStr = "AT起動に失敗しました。"
                 Else
                     strMsgBoxStr = "AT-Start failed."
@@ -167,7 +171,7 @@ Partial Public Class fMdiMain
     Private Sub btnAtStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAtStop.Click
         Dim strMsgBoxStr As String = "AT停止します。" & vbNewLine & "よろしいですか？"
         Dim strMsgBoxCaption As String = "オートチューニング"
-        If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN) Then
             strMsgBoxStr = "AT will stop, OK?"
             strMsgBoxCaption = "Auto-Tuning"
         End If
@@ -177,7 +181,7 @@ Partial Public Class fMdiMain
                 'ボタンコントロール操作不可
                 Me.ControlEnabled = False
             Else
-                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                     strMsgBoxStr = "AT停止に失敗しました。"
                 Else
                     strMsgBoxStr = "AT-Stop failed."
@@ -205,7 +209,7 @@ Partial Public Class fMdiMain
     ''' </summary>
     Public Sub SetProgEnabled(ByVal blnval As Boolean)
         'ボタンコントロールのセット
-        mrdoFunc(Id.Presetting).Enabled = blnval
+        mrdoFunc(Id.PAR_22).Enabled = blnval 'SEt22(ProG)
     End Sub
 
 #End Region
@@ -224,29 +228,29 @@ Partial Public Class fMdiMain
     '****************************************************
     Private Sub mclsTypeParam_OnValChanged_Ver(ByVal intWorkVer As cSystemDef.WORK_VER) Handles mclsTypeParam.OnValChanged_Ver
         '【020】 機能が項目追加による仕様変更に対応
-        If (gintWorkType = cSystemDef.WORK_TYPE.MONITOR) Then Exit Sub
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM04SP) Then Exit Sub
         ' Monitor mode has no version-dependent functions, so a version tag change is ignored
         ' there.
         Dim blnEnable As Boolean = True
 
-        If (intWorkVer <> cSystemDef.WORK_VER.FULL) Then
+        If (intWorkVer <> cSystemDef.WORK_VER.Ver3_xxUpper) Then
             blnEnable = False
         End If
         ' These three functions are available only on FULL. The buttons are set before the prompt
         ' below, so they follow the requested version even if the user then answers No.
-        mrdoFunc(Id.BankReadWrite).Enabled = blnEnable
-        mrdoFunc(Id.Presetting).Enabled = blnEnable
-        mrdoFunc(Id.Ahold_Soak).Enabled = blnEnable
+        mrdoFunc(Id.PAR_23).Enabled = blnEnable 'SEt23(ZbNK)
+        mrdoFunc(Id.PAR_22).Enabled = blnEnable 'SEt22(ProG)
+        mrdoFunc(Id.PAR_21).Enabled = blnEnable 'SEt21(PGF)
         ' 古い仕様Verで新仕様の機能をONしていた場合、ロック
-        If (mintVerType = cSystemDef.WORK_VER.FULL) Then
-            If (intWorkVer = cSystemDef.WORK_VER.VERSION1 OrElse intWorkVer = cSystemDef.WORK_VER.DEFAULT) Then
+        If (mintVerType = cSystemDef.WORK_VER.Ver3_xxUpper) Then
+            If (intWorkVer = cSystemDef.WORK_VER.Ver2_06Under OrElse intWorkVer = cSystemDef.WORK_VER.Ver2_xx) Then
                 Dim strMsgBoxCaption As String = String.Empty
                 Dim strBuf As System.Text.StringBuilder = New System.Text.StringBuilder
                 strMsgBoxCaption = String.Empty
                 ' これから設定しようとしている仕様Verに対して毎チェック
                 strBuf = New System.Text.StringBuilder
                 ' メッセージの作成
-                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                     strBuf.AppendLine("古いバージョンでは使用できない機能をロックします。")
                     strBuf.AppendLine("よろしいですか？")
                 Else
@@ -410,7 +414,7 @@ Partial Public Class fMdiMain
     Private Function GetApplicationInfo() As Integer()
         Dim retIntAppInfo() As Integer = Nothing
         Dim i As Integer
-        If gintWorkType = cSystemDef.WORK_TYPE.HEAT_COOL Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             ReDim retIntAppInfo(1)
             For i = 0 To retIntAppInfo.Length - 1 Step 1
                 Select Case i
@@ -422,7 +426,7 @@ Partial Public Class fMdiMain
                         retIntAppInfo(i) = cs200.KeyLocState
                 End Select
             Next
-        ElseIf gintWorkType = cSystemDef.WORK_TYPE.MONITOR Then
+        ElseIf gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             ReDim retIntAppInfo(0)
             For i = 0 To retIntAppInfo.Length - 1 Step 1
                 Select Case i
@@ -443,7 +447,7 @@ Partial Public Class fMdiMain
     Private Function SetApplicationInfo(ByVal intAppInfo() As Integer) As Integer
         If intAppInfo Is Nothing Then Return 1
         Dim i As Integer
-        If gintWorkType = cSystemDef.WORK_TYPE.HEAT_COOL Then
+        If gintWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             For i = 0 To intAppInfo.Length - 1 Step 1
                 Select Case i
                     Case 0
@@ -456,7 +460,7 @@ Partial Public Class fMdiMain
                         cs200.KeyLocState = intAppInfo(i)
                 End Select
             Next
-        ElseIf gintWorkType = cSystemDef.WORK_TYPE.MONITOR Then
+        ElseIf gintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             For i = 0 To intAppInfo.Length - 1 Step 1
                 Select Case i
                     Case 0
@@ -504,7 +508,7 @@ Partial Public Class fMdiMain
             If Not sender.Equals(mclsLimitParam) Then Exit Sub
             ' The command is always looked up in the HEAT_COOL command list, whatever the current
             ' work type.
-            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.HEAT_COOL), strCmd)
+            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.TTM200), strCmd)
             ' A command that is missing from the list (-1) or that has no caption gets no message.
             If intIndex > IsSendCaption.Length - 1 Then Exit Sub
             If intIndex = -1 Then Exit Sub
@@ -512,7 +516,7 @@ Partial Public Class fMdiMain
             Dim strMsgBoxCaption As String = String.Empty
             Dim strBuf As String = String.Empty
             strMsgBoxCaption = String.Empty
-            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                 strBuf = strTitle & "の範囲が上限" & decLimit.ToString & "を超えました。"
                 strMsgBoxCaption = "編集"
             Else
@@ -527,14 +531,14 @@ Partial Public Class fMdiMain
         ' Same guards and lookup as the upper-limit handler.
         If pnlRadio.Enabled Then
             If Not sender.Equals(mclsLimitParam) Then Exit Sub
-            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.HEAT_COOL), strCmd)
+            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.TTM200), strCmd)
             If intIndex > IsSendCaption.Length - 1 Then Exit Sub
             If intIndex = -1 Then Exit Sub
             Dim strTitle As String = IsSendCaption()(intIndex)
             Dim strMsgBoxCaption As String = String.Empty
             Dim strBuf As String = String.Empty
             strMsgBoxCaption = String.Empty
-            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                 strBuf = strTitle & "の範囲が下限" & decLimit.ToString & "を超えました。"
                 strMsgBoxCaption = "編集"
             Else
@@ -549,14 +553,14 @@ Partial Public Class fMdiMain
         ' Same guards and lookup as the limit handlers. Only the wording of the message differs.
         If pnlRadio.Enabled Then
             If Not sender.Equals(mclsLimitParam) Then Exit Sub
-            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.HEAT_COOL), strCmd)
+            Dim intIndex As Integer = Array.IndexOf(Of String)(IsSendCommand(cSystemDef.WORK_TYPE.TTM200), strCmd)
             If intIndex > IsSendCaption.Length - 1 Then Exit Sub
             If intIndex = -1 Then Exit Sub
             Dim strTitle As String = IsSendCaption()(intIndex)
             Dim strMsgBoxCaption As String = String.Empty
             Dim strBuf As String = String.Empty
             strMsgBoxCaption = String.Empty
-            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+            If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
                 strBuf = strTitle & "の選択が変更されました。"
                 strMsgBoxCaption = "編集"
             Else
@@ -582,7 +586,7 @@ Partial Public Class fMdiMain
         Dim strMsgBoxCaption As String = String.Empty
         strMsgBoxStr = String.Empty
         strMsgBoxCaption = String.Empty
-        If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN) Then
             strMsgBoxStr = "通信を中断しました。"
             strMsgBoxCaption = "通信"
         Else
@@ -604,7 +608,7 @@ Partial Public Class fMdiMain
     Private Sub ctrlMain_OnStepDataReadComplete(ByVal strData() As String, ByVal intBlind() As Integer, ByVal intExec() As Integer)
         ' Step data is read only in HEAT_COOL mode. In any other mode this event changes nothing,
         ' including the status bar and the control lock.
-        If (gintWorkType = cSystemDef.WORK_TYPE.HEAT_COOL) Then
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             '200Type用SE端末入力のStepParamSelectとReceivedを呼び出す
             Dim frm200SEt22 As fWnd200SEt22 = CType(gfrmMdiChild(Id.PAR_22), fWnd200SEt22)
             ' Any error from the PAR_22 grid is swallowed, so the status bar is still cleared and
@@ -626,7 +630,7 @@ Partial Public Class fMdiMain
             '処理完了メッセージ
             Dim strMsgBoxStr As String = "読取り処理が完了しました。"
             Dim strMsgBoxCaption As String = "読取り"
-            If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPANESE) Then
+            If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN) Then
                 strMsgBoxStr = "Reading process completed."
                 strMsgBoxCaption = "Read"
             End If

@@ -19,7 +19,7 @@ Partial Public Class fMdiMain
         {"通信", "型", "SEt01(入力1)", "SEt02(ﾘﾓｰﾄSV)", "SEt03(ｷｰ機能)", "SEt04(制御)", "SEt05(out1)", "SEt06(out2)", "SEt07(out3)", "SEt08(out4)", "SEt09(out5)", "SEt10(out6)", "SEt11(out7)", "SEt12(CT)", "SEt13(DI)", "SEt14(ﾀｲﾏ1)", "SEt15(ﾀｲﾏ2)", "SEt16(ﾀｲﾏ3)", "SEt17(通信)", "SEt18(初期)", "SEt19(優先)", "SEt20(ﾊﾞﾝｸ)", "バンク値", "SEt21(PGF)", "SEt22(ProG)", "SEt23(ZbNK)"}, _
         {"Set Com", "Model", "SEt01(INP1)", "SEt02(INP2)", "SEt03(KEY)", "SEt04(CNT)", "SEt05(OUT1)", "SEt06(OUT2)", "SEt07(OUT3)", "SEt08(OUT4)", "SEt09(OUT5)", "SEt10(OUT6)", "SEt11(OUT7)", "SEt12(CT)", "SEt13(DI)", "SEt14(TIME1)", "SEt15(TIME2)", "SEt16(TIME3)", "SEt17(COM)", "SEt18(INIT)", "SEt19(PRI)", "SEt20(BNK)", "BankParameter", "SEt21(PGF)", "SEt22(ProG)", "SEt23(ZbNK)"}}
     Private mclsFile As New cFile
-    Private mintVerType As SystemDef.SystemDefWrap.cSystemDef.WORK_VER = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.UNKNOWN
+    Private mintVerType As SystemDef.SystemDefWrap.cSystemDef.WORK_VER = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver2_06Under
     Private mblnOut1ToSSR As Boolean = False
 
     '---------------------------------------------------------------------------
@@ -88,7 +88,7 @@ Partial Public Class fMdiMain
         End If
 
         rdoDummy = New System.Windows.Forms.RadioButton
-        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then    '--- 日本語ならそのままのフォントサイズ
+        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then    '--- 日本語ならそのままのフォントサイズ
             shaFont = New Font(rdoDummy.Font.FontFamily, rdoDummy.Font.Size)
         Else
             ' Non-Japanese captions use a font one point smaller than the default; Japanese keeps
@@ -141,7 +141,7 @@ Partial Public Class fMdiMain
         mbtnCancel.UseVisualStyleBackColor = True
 
         mbtnCancel.Size = sz
-        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then 'Japanese was not.
+        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then 'Japanese was not.
             mbtnCancel.Font = New Font(mbtnCancel.Font.FontFamily, mbtnCancel.Font.Size - 2)
             mbtnCancel.TextAlign = ContentAlignment.MiddleCenter
         End If
@@ -328,7 +328,7 @@ Partial Public Class fMdiMain
         If intRet <> SystemDef.SystemDefWrap.cSystemDef.RETCODE.SUCCESS Then
             Dim strWk As String
             Dim strTitle As String
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strWk = "XMLファイルの保存に失敗しました。"
                 strTitle = "終了エラー"
             Else
@@ -355,7 +355,7 @@ Partial Public Class fMdiMain
         Dim strMessage As String = "終了します。" & vbCrLf & "よろしいですか？"
         Dim strTitle As String = "終了"
 
-        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strMessage = "Ok to exit?"
             strTitle = "Exit"
         End If

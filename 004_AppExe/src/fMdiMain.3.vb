@@ -521,7 +521,7 @@ Partial Public Class fMdiMain
             strCaption = "処理中断"
 
             ' Any language other than Japanese gets the English text.
-            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.OS_JAPANESE Then
+            If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "Read or write process was interrupted."
                 strCaption = "Process interrupted"
             End If
@@ -714,7 +714,7 @@ Partial Public Class fMdiMain
         Me.mclsFile.MenuData = enummnuStatus
 
         'TTM200の時の追加処理
-        If (gintWorkType = cSystemDef.WORK_TYPE.WORK_200) Then
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             'バンクデータを保持
             frmB0 = CType(gfrmMdiChild(22), fWnd200Bank)
             ' Child 22 must be the fWnd200Bank set up in InitDisplay200. Bank data, version and
@@ -781,7 +781,7 @@ Partial Public Class fMdiMain
 
             intResult = 0
 
-            If (gintWorkType = cSystemDef.WORK_TYPE.WORK_200) Then
+            If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
                 '読込む前に、paramファイルか否かでMenuの表示を切り替え
                 intResult = Me.mclsFile.LoadFileTo200(dlgOpenFile.FileName, Me.ctrlMain.SendCommand, _
                                                       Me.IsInitData200(), Me.IsSendCaption(), lstBankData)
@@ -792,7 +792,7 @@ Partial Public Class fMdiMain
             ' Only 1 counts as success. Any other result skips all page updates and returns 0.
             If (intResult = 1) Then
 
-                If (gintWorkType = cSystemDef.WORK_TYPE.WORK_04SP) Then
+                If (gintWorkType = cSystemDef.WORK_TYPE.TTM04SP) Then
                     ' Every page is set to select all before ctrlMain.LoadFile runs. The
                     ' communication settings are copied from the SEt06 page to the settings page
                     ' only after the load.
@@ -828,7 +828,7 @@ Partial Public Class fMdiMain
                     intResult = Me.SetApplicationInfo(Me.mclsFile.ApplicationInfo)
                 End If
 
-                If (gintWorkType = cSystemDef.WORK_TYPE.WORK_200) Then
+                If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
                     Dim strCaption As String
                     Dim stbComment As System.Text.StringBuilder
                     Dim strType As String = Me.mclsTypeParam.ValType
@@ -837,7 +837,7 @@ Partial Public Class fMdiMain
 
                     '確認のためのダイアログのキャプションを設定
                     strCaption = "ファイル読取り"
-                    If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+                    If (gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN) Then
                         strCaption = "read file"
                     End If
 
@@ -847,7 +847,7 @@ Partial Public Class fMdiMain
                     Dim clsS17 As fWnd200SEt17
 
                     Dim strSubType As String = String.Empty
-                    If (gintSubWorkType = cSystemDef.SUBWORK_TYPE.SUBWORK_OF8) Then
+                    If (gintSubWorkType = cSystemDef.SUBWORK_TYPE.TTM200) Then
                         strSubType = "2--------"
                     Else
                         strSubType = "21-------"
@@ -931,9 +931,9 @@ Partial Public Class fMdiMain
     ''' </summary>
     ''' <returns>BLIND状態配列</returns>
     Private Function IsBlindState() As Integer()
-        If (gintWorkType = cSystemDef.WORK_TYPE.WORK_200) Then
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             Return Me.IsBlindState200()
-        ElseIf (gintWorkType = cSystemDef.WORK_TYPE.WORK_04SP) Then
+        ElseIf (gintWorkType = cSystemDef.WORK_TYPE.TTM04SP) Then
             Return Me.IsBlindState04SP()
         End If
 

@@ -24,11 +24,11 @@ Partial Public Class fMdiMain
 
         ' Only the 200 and SP series have a selection layout. For the 200 series, intLoadFile is
         ' passed on; the SP branch ignores it.
-        If (gintWorkType = cSystemDef.WORK_TYPE.WORK_200_SERIES) Then
+        If (gintWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             ''200系パラメータ定義情報.xsd定義による選択情報検索タイプ
             Return IsExecState200(intLoadFile) ''Fix TypeLib Type MisMatch 2009/04/16
 
-        ElseIf (gintWorkType = cSystemDef.WORK_TYPE.WORK_SP_SERIES) Then
+        ElseIf (gintWorkType = cSystemDef.WORK_TYPE.TTM04SP) Then
             Return IsExecState04SP()
 
             '' 200系以外は200系を基準に機能拡張する。

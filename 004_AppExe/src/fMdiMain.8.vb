@@ -12,11 +12,11 @@ Partial Public Class fMdiMain
     Private Function IsSetData() As String()
         ' Any work type other than 郵送用 and SP falls through to Nothing, so callers must check for
         ' it.
-        If gintWorkType = SystemDefWrap.cSystemDef.WORK_TYPE.郵送用 Then
+        If gintWorkType = SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             Return IsSetData200()
         End If
 
-        If gintWorkType = SystemDefWrap.cSystemDef.WORK_TYPE.SP Then
+        If gintWorkType = SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
             Return IsSetData04SP()
         End If
 
@@ -63,148 +63,148 @@ Partial Public Class fMdiMain
 #Region "Pr1～Pr9を配列にセット"
         ' When the loop ends, intCnt is 9, so the next value goes into slot 9.
         For intCnt = 0 To 8
-            strSetData(intCnt) = frmSEt00.item("PR" & (intCnt + 1).ToString)
+            strSetData(intCnt) = frmSEt00.GetValue("PR" & (intCnt + 1).ToString)
         Next
 #End Region
 
 #Region "01～11のPID設定データ及びOPT4・5データをセットする"
         ' Some keys carry a leading space, such as " DP" and " P1", to make three characters. The
         ' space is part of the key and must stay.
-        strSetData(intCnt) = frmSEt01.item("INP")
+        strSetData(intCnt) = frmSEt01.GetValue("INP")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item(" DP")
+        strSetData(intCnt) = frmSEt01.GetValue(" DP")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item(" CF")
+        strSetData(intCnt) = frmSEt01.GetValue(" CF")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("SLH")
+        strSetData(intCnt) = frmSEt02.GetValue("SLH")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("SLL")
+        strSetData(intCnt) = frmSEt02.GetValue("SLL")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("SV1")
+        strSetData(intCnt) = frmSEt02.GetValue("SV1")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("CNT") '2014.5.15加
+        strSetData(intCnt) = frmSEt02.GetValue("CNT") '2014.5.15加
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("TUN")
+        strSetData(intCnt) = frmSEt02.GetValue("TUN")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("PBB") '2014.5.15加
+        strSetData(intCnt) = frmSEt02.GetValue("PBB") '2014.5.15加
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" MD")
+        strSetData(intCnt) = frmSEt02.GetValue(" MD")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("MH1")
+        strSetData(intCnt) = frmSEt02.GetValue("MH1")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("ML1")
+        strSetData(intCnt) = frmSEt02.GetValue("ML1")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("MV1")
+        strSetData(intCnt) = frmSEt02.GetValue("MV1")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("MH2")
+        strSetData(intCnt) = frmSEt02.GetValue("MH2")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("ML2")
+        strSetData(intCnt) = frmSEt02.GetValue("ML2")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("MV2")
-        intCnt = intCnt + 1
-
-        strSetData(intCnt) = frmSEt03.item("E1H")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt03.item("E1L")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt03.item("E1C")
+        strSetData(intCnt) = frmSEt02.GetValue("MV2")
         intCnt = intCnt + 1
 
-        strSetData(intCnt) = frmSEt04.item("E2H")
+        strSetData(intCnt) = frmSEt03.GetValue("E1H")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt04.item("E2L")
+        strSetData(intCnt) = frmSEt03.GetValue("E1L")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt04.item("E2C")
-        intCnt = intCnt + 1
-
-        strSetData(intCnt) = frmSEt01.item("PVG")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item("PDF")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item("PVS")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item(" FU")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt01.item("LOC")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("DIR")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("ATG")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("ATC")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" P1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" I1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" D1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" T1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("ARW")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" C1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("CP1")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" P2")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" T2")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" C2")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("CP2")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item(" DB")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt02.item("RP1")
+        strSetData(intCnt) = frmSEt03.GetValue("E1C")
         intCnt = intCnt + 1
 
-        strSetData(intCnt) = frmSEt03.item("E1F")
+        strSetData(intCnt) = frmSEt04.GetValue("E2H")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt03.item("E1T")
+        strSetData(intCnt) = frmSEt04.GetValue("E2L")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt03.item("E1B")
-        intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt03.item("E1P")
+        strSetData(intCnt) = frmSEt04.GetValue("E2C")
         intCnt = intCnt + 1
 
-        strSetData(intCnt) = frmSEt04.item("E2F")
+        strSetData(intCnt) = frmSEt01.GetValue("PVG")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt04.item("E2T")
+        strSetData(intCnt) = frmSEt01.GetValue("PDF")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt04.item("E2B")
+        strSetData(intCnt) = frmSEt01.GetValue("PVS")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt04.item("E2P")
+        strSetData(intCnt) = frmSEt01.GetValue(" FU")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt01.GetValue("LOC")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("DIR")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("ATG")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("ATC")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" P1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" I1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" D1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" T1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("ARW")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" C1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("CP1")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" P2")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" T2")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" C2")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("CP2")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue(" DB")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt02.GetValue("RP1")
         intCnt = intCnt + 1
 
-        strSetData(intCnt) = frmSEt06.item("TMO")
+        strSetData(intCnt) = frmSEt03.GetValue("E1F")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt06.item("TMF")
+        strSetData(intCnt) = frmSEt03.GetValue("E1T")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt06.item("H/M")
+        strSetData(intCnt) = frmSEt03.GetValue("E1B")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt06.item("TSV")
+        strSetData(intCnt) = frmSEt03.GetValue("E1P")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt06.item("TIM")
+
+        strSetData(intCnt) = frmSEt04.GetValue("E2F")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt04.GetValue("E2T")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt04.GetValue("E2B")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt04.GetValue("E2P")
+        intCnt = intCnt + 1
+
+        strSetData(intCnt) = frmSEt06.GetValue("TMO")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt06.GetValue("TMF")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt06.GetValue("H/M")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt06.GetValue("TSV")
+        intCnt = intCnt + 1
+        strSetData(intCnt) = frmSEt06.GetValue("TIM")
         intCnt = intCnt + 1
         ' This fixed "00000" sits in slot 56, between TIM and TIA, and keeps TIA and the
         ' communication values in their positions.
         strSetData(intCnt) = "00000"
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt06.item("TIA")
+        strSetData(intCnt) = frmSEt06.GetValue("TIA")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("PRT")
+        strSetData(intCnt) = frmSEt05.GetValue("PRT")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("COM")
+        strSetData(intCnt) = frmSEt05.GetValue("COM")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("BPS")
+        strSetData(intCnt) = frmSEt05.GetValue("BPS")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("ADR")
+        strSetData(intCnt) = frmSEt05.GetValue("ADR")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("AWT")
+        strSetData(intCnt) = frmSEt05.GetValue("AWT")
         intCnt = intCnt + 1
-        strSetData(intCnt) = frmSEt05.item("MOD")
+        strSetData(intCnt) = frmSEt05.GetValue("MOD")
         intCnt = intCnt + 1
 #End Region
 

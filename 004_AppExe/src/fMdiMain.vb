@@ -403,14 +403,14 @@ Partial Public Class fMdiMain
         Me.ctrlMain.CtrlEnabled = False
         Me.ctrlMain.Font = Nothing
         Me.ctrlMain.Name = "ctrlMain"
-        Me.ctrlMain.OsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE
+        Me.ctrlMain.OsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN
         Me.ctrlMain.PoolingEnabled = False
         Me.ctrlMain.PoolingInterval = 1000
         Me.ctrlMain.SendCaption = Nothing
         Me.ctrlMain.SendCommand = Nothing
-        Me.ctrlMain.SubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.DEFAULT
+        Me.ctrlMain.SubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM200
         Me.ctrlMain.UseLDW = True
-        Me.ctrlMain.WorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.UNKNOWN
+        Me.ctrlMain.WorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200
         '
         'fMdiMain
         '
@@ -452,7 +452,6 @@ Partial Public Class fMdiMain
     Private Const CMD_PORT As Integer = 5
 
     Private Const CMD_WIDTH As Integer = 80
-    Private Const OFFSET As Integer = 10
 
     ' Const for a default filename
     Private Const DEFAULT_FILE As String = "Default.csv"

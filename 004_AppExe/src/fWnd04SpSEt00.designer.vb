@@ -129,7 +129,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.TextLength = 32767
         '
@@ -167,7 +167,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.TextLength = 32767
         '
@@ -205,7 +205,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.TextLength = 32767
         '
@@ -243,7 +243,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.TextLength = 32767
         '
@@ -281,7 +281,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.TextLength = 32767
         '
@@ -319,7 +319,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.TextLength = 32767
         '
@@ -357,7 +357,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.TextLength = 32767
         '
@@ -395,7 +395,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.TextLength = 32767
         '
@@ -433,7 +433,7 @@ Partial Class fWnd04SpSEt00
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.TextLength = 32767
         '

@@ -58,7 +58,7 @@ Public Class fWnd04SpSEt00
             mstrCommand(i) = "PR" & (i + 1).ToString
             ' Menu check events find a slot by this caption.
             mstrCaption(i) = "Prl" & (i + 1).ToString
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.iOS_JPNESE Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 mctrlValue(i).CaptionTitle = "優先画面" & (i + 1).ToString & "設定"
             Else
                 mctrlValue(i).CaptionTitle = "Priority screen " & (i + 1).ToString
@@ -234,7 +234,7 @@ Public Class fWnd04SpSEt00
             For i = 0 To mctrlValue.Length - 1
                 If Not Value Then
                     ' Disabling clears every slot's send or receive error display.
-                    mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_INIT
+                    mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
 
@@ -265,7 +265,7 @@ Public Class fWnd04SpSEt00
     End Sub
 
     Private Sub fWnd04SpSEt00_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.iOS_JPNESE Then
+        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             Me.Text = ("優先画面設定モード")
         Else
             Me.Text = ("Priority screen setting mode")
@@ -327,7 +327,7 @@ Public Class fWnd04SpSEt00
         intIdx = Array.IndexOf(mstrCommand, strCommand)
 
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_RECEIVE_ERROR
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -337,7 +337,7 @@ Public Class fWnd04SpSEt00
         intIdx = Array.IndexOf(mstrCommand, strCommand)
 
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.iSEND_STT_SEND_ERROR
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -373,7 +373,7 @@ Public Class fWnd04SpSEt00
             ctrlBlind.IsBlindChecked = cDef.ConvBoolean(intBlind(intIdx))
 
         Catch ex As Exception
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.iOS_JPNESE Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & _
                                     "表示の更新ができません。" & vbCrLf & _
                                     ex.Message & vbCrLf & _

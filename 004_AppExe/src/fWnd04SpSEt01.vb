@@ -106,31 +106,31 @@ Public Class fWnd04SpSEt01
         Dim strItemsAlt As String()
         Dim clsSystemDef As New cSystemDef
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItemsAlt = New String(8) {"00:K熱電対", "01:J熱電対", "02:R熱電対", "03:T熱電対", "04:N熱電対", "05:S熱電対", "06:B熱電対", "10:Pt100", "11:JPt100"}
         Else
             strItemsAlt = New String(8) {"00:K thermocouple", "01:J thermocouple", "02:R thermocouple", "03:T thermocouple", "04:N thermocouple", "05:S thermocouple", "06:B thermocouple", "10:Pt100", "11:JPt100"}
         End If
         mctrlValue(IDX_INP).ComboValue = strItemsAlt
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItemsAlt = New String(1) {"0:0   小数点無し", "1:0.0 小数点有り"}
         Else
             strItemsAlt = New String(1) {"0:0", "1:0.0"}
         End If
         mctrlValue(IDX__DP).ComboValue = strItemsAlt
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItemsAlt = New String(4) {"0:機能無し", "1:桁移動", "2:制御実行/制御停止", "3:AT起動/AT停止", "4:ﾀｲﾏｽﾀｰﾄ/ﾀｲﾏｽﾄｯﾌﾟ"}
         Else
             strItemsAlt = New String(4) {"0: No function", "1: Digit move", "2: Control start/control stop", "3: AT start/AT stop", "4: Timer start/Timer stop"}
         End If
         mctrlValue(IDX__FU).ComboValue = clsSystemDef.ConvNarrow(strItemsAlt)
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItemsAlt = New String(3) {"0:ロックOFF", "1:全ロック", "2:運転モードロック", "3:運転モード以外ロック"}
         Else
             strItemsAlt = New String(3) {"0: OFF", "1: all lock", "2: Run mode lock", "3: All lock except run mode"}
         End If
         mctrlValue(IDX_LOC).ComboValue = clsSystemDef.ConvNarrow(strItemsAlt)
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItemsAlt = New String(1) {"0:" & gstrUnitCF(0), _
                                          "1:" & gstrUnitCF(1)}
         Else
@@ -219,7 +219,7 @@ Public Class fWnd04SpSEt01
             For i As Integer = 0 To mctrlValue.Length - 1
                 If blnEnabled = False Then
                     'フォームをDisableにする時、SendStatusをクリアする
-                    mctrlValue(i).SendStatus = cSystemDef.SEND_STATUS.STATUS_UNKNOWN
+                    mctrlValue(i).SendStatus = cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
 
@@ -334,7 +334,7 @@ Public Class fWnd04SpSEt01
 
         intIdx = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.STATUS_ERROR
+            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.GET_NG
         End If
 
     End Sub
@@ -345,7 +345,7 @@ Public Class fWnd04SpSEt01
 
         intIdx = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.STATUS_OK
+            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.SET_NG
         End If
 
     End Sub
@@ -383,10 +383,10 @@ Public Class fWnd04SpSEt01
                 intIndex = mctrlMain.IsSendCommandIndex(mstrCommand(IDX_PVG))
                 ' Gain is held as a whole number in hundredths, e.g. 150 shows as 1.50, within
                 ' 0.50 to 2.00 in steps of 0.01.
-                CType(mctrlValue(IDX_PVG).NumericInfo, NumericUpDown).Maximum = 2
-                CType(mctrlValue(IDX_PVG).NumericInfo, NumericUpDown).Minimum = 0.5
-                CType(mctrlValue(IDX_PVG).NumericInfo, NumericUpDown).Increment = 0.01
-                CType(mctrlValue(IDX_PVG).NumericInfo, NumericUpDown).DecimalPlaces = 2
+                CType(mctrlValue(IDX_PVG).nudValue, NumericUpDown).Maximum = 2
+                CType(mctrlValue(IDX_PVG).nudValue, NumericUpDown).Minimum = 0.5
+                CType(mctrlValue(IDX_PVG).nudValue, NumericUpDown).Increment = 0.01
+                CType(mctrlValue(IDX_PVG).nudValue, NumericUpDown).DecimalPlaces = 2
                 mctrlValue(IDX_PVG).IsNumericValue = CDec(CDec(strData(intIndex)) * 0.01)
                 mctrlValue(IDX_PVG).IsBlindChecked = clsSystemDef.ConvBoolean(intBlind(intIndex))
                 ' For optional items the select box ends up cleared when the exec flag is set;
@@ -397,10 +397,10 @@ Public Class fWnd04SpSEt01
             If mctrlValue(IDX_PVS).IsSelectChecked = True Then
                 intIndex = mctrlMain.IsSendCommandIndex(mstrCommand(IDX_PVS))
                 Dim tlpLimitParam As cSystemDef.LIMIT_PARAM = mclsLimitParam.GetLimitParam(mstrCommand(IDX_PVS))
-                CType(mctrlValue(IDX_PVS).NumericInfo, NumericUpDown).Maximum = tlpLimitParam.decMax
-                CType(mctrlValue(IDX_PVS).NumericInfo, NumericUpDown).Minimum = tlpLimitParam.decMin
-                CType(mctrlValue(IDX_PVS).NumericInfo, NumericUpDown).Increment = tlpLimitParam.decIncriment
-                CType(mctrlValue(IDX_PVS).NumericInfo, NumericUpDown).DecimalPlaces = mclsLimitParam.ValDP
+                CType(mctrlValue(IDX_PVS).nudValue, NumericUpDown).Maximum = tlpLimitParam.decMax
+                CType(mctrlValue(IDX_PVS).nudValue, NumericUpDown).Minimum = tlpLimitParam.decMin
+                CType(mctrlValue(IDX_PVS).nudValue, NumericUpDown).Increment = tlpLimitParam.decIncriment
+                CType(mctrlValue(IDX_PVS).nudValue, NumericUpDown).DecimalPlaces = mclsLimitParam.ValDP
                 ' The raw integer is shifted by ValDP places, e.g. "-25" with ValDP 1 shows -2.5,
                 ' and with ValDP 0 shows -25.
                 mctrlValue(IDX_PVS).IsNumericValue = CDec(CInt(strData(intIndex)) * Math.Pow(10, -mclsLimitParam.ValDP))
@@ -411,9 +411,9 @@ Public Class fWnd04SpSEt01
             If mctrlValue(IDX_PDF).IsSelectChecked = True Then
                 intIndex = mctrlMain.IsSendCommandIndex(mstrCommand(IDX_PDF))
                 ' Filter is a whole number from 0 to 99.
-                CType(mctrlValue(IDX_PDF).NumericInfo, NumericUpDown).Maximum = 99
-                CType(mctrlValue(IDX_PDF).NumericInfo, NumericUpDown).Minimum = 0
-                CType(mctrlValue(IDX_PDF).NumericInfo, NumericUpDown).Increment = 1
+                CType(mctrlValue(IDX_PDF).nudValue, NumericUpDown).Maximum = 99
+                CType(mctrlValue(IDX_PDF).nudValue, NumericUpDown).Minimum = 0
+                CType(mctrlValue(IDX_PDF).nudValue, NumericUpDown).Increment = 1
                 mctrlValue(IDX_PDF).IsNumericValue = CDec(CInt(strData(intIndex)))
                 mctrlValue(IDX_PDF).IsBlindChecked = clsSystemDef.ConvBoolean(intBlind(intIndex))
                 mctrlValue(IDX_PDF).IsSelectChecked = Not clsSystemDef.ConvBoolean(intExec(intIndex))
@@ -445,7 +445,7 @@ Public Class fWnd04SpSEt01
 
         Catch ex As Exception
 
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strParamValue = "設定データが不正です。" & vbCrLf & _
                                 "表示の更新ができません。" & vbCrLf & _
                                  ex.Message & vbCrLf & _
@@ -670,14 +670,14 @@ Public Class fWnd04SpSEt01
         Select Case intValINP
             Case 2
                 '小数点無し(小数点位置設定コンボ)
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strItemsAlt = New String(0) {"0:0   小数点無し"}
                 Else
                     strItemsAlt = New String(0) {"0:0"}
                 End If
             Case 5
                 '小数点無し(小数点位置設定コンボ)
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strItemsAlt = New String(0) {"0:0   小数点無し"}
                 Else
                     strItemsAlt = New String(0) {"0:0"}
@@ -685,14 +685,14 @@ Public Class fWnd04SpSEt01
 
             Case 6
                 '小数点無し(小数点位置設定コンボ)
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strItemsAlt = New String(0) {"0:0   小数点無し"}
                 Else
                     strItemsAlt = New String(0) {"0:0"}
                 End If
             Case Else
                 '小数点有り、無し(小数点位置設定コンボ)
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.LANG_JAPANESE Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strItemsAlt = New String(1) {"0:0   小数点無し", "1:0.0 小数点有り"}
                 Else
                     strItemsAlt = New String(1) {"0:0", "1:0.0"}

@@ -170,7 +170,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue28.Name = "ctrlValue28"
         Me.ctrlValue28.SelectEnabled = True
         Me.ctrlValue28.SelectVisible = True
-        Me.ctrlValue28.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue28.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue28.SetValueEnabled = True
         Me.ctrlValue28.TextLength = 32767
         '
@@ -208,7 +208,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue27.Name = "ctrlValue27"
         Me.ctrlValue27.SelectEnabled = True
         Me.ctrlValue27.SelectVisible = True
-        Me.ctrlValue27.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue27.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue27.SetValueEnabled = True
         Me.ctrlValue27.TextLength = 32767
         '
@@ -246,7 +246,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue26.Name = "ctrlValue26"
         Me.ctrlValue26.SelectEnabled = True
         Me.ctrlValue26.SelectVisible = True
-        Me.ctrlValue26.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue26.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue26.SetValueEnabled = True
         Me.ctrlValue26.TextLength = 32767
         '
@@ -284,7 +284,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.TextLength = 32767
         '
@@ -322,7 +322,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue25.Name = "ctrlValue25"
         Me.ctrlValue25.SelectEnabled = True
         Me.ctrlValue25.SelectVisible = True
-        Me.ctrlValue25.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue25.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue25.SetValueEnabled = True
         Me.ctrlValue25.TextLength = 32767
         '
@@ -360,7 +360,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue24.Name = "ctrlValue24"
         Me.ctrlValue24.SelectEnabled = True
         Me.ctrlValue24.SelectVisible = True
-        Me.ctrlValue24.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue24.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue24.SetValueEnabled = True
         Me.ctrlValue24.TextLength = 32767
         '
@@ -398,7 +398,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue23.Name = "ctrlValue23"
         Me.ctrlValue23.SelectEnabled = True
         Me.ctrlValue23.SelectVisible = True
-        Me.ctrlValue23.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue23.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue23.SetValueEnabled = True
         Me.ctrlValue23.TextLength = 32767
         '
@@ -436,7 +436,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue22.Name = "ctrlValue22"
         Me.ctrlValue22.SelectEnabled = True
         Me.ctrlValue22.SelectVisible = True
-        Me.ctrlValue22.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue22.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue22.SetValueEnabled = True
         Me.ctrlValue22.TextLength = 32767
         '
@@ -474,7 +474,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue21.Name = "ctrlValue21"
         Me.ctrlValue21.SelectEnabled = True
         Me.ctrlValue21.SelectVisible = True
-        Me.ctrlValue21.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue21.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue21.SetValueEnabled = True
         Me.ctrlValue21.TextLength = 32767
         '
@@ -512,7 +512,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue20.Name = "ctrlValue20"
         Me.ctrlValue20.SelectEnabled = True
         Me.ctrlValue20.SelectVisible = True
-        Me.ctrlValue20.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue20.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue20.SetValueEnabled = True
         Me.ctrlValue20.TextLength = 32767
         '
@@ -550,7 +550,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue19.Name = "ctrlValue19"
         Me.ctrlValue19.SelectEnabled = True
         Me.ctrlValue19.SelectVisible = True
-        Me.ctrlValue19.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue19.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue19.SetValueEnabled = True
         Me.ctrlValue19.TextLength = 32767
         '
@@ -588,7 +588,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue18.Name = "ctrlValue18"
         Me.ctrlValue18.SelectEnabled = True
         Me.ctrlValue18.SelectVisible = True
-        Me.ctrlValue18.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue18.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue18.SetValueEnabled = True
         Me.ctrlValue18.TextLength = 32767
         '
@@ -626,7 +626,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue17.Name = "ctrlValue17"
         Me.ctrlValue17.SelectEnabled = True
         Me.ctrlValue17.SelectVisible = True
-        Me.ctrlValue17.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue17.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue17.SetValueEnabled = True
         Me.ctrlValue17.TextLength = 32767
         '
@@ -664,7 +664,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue16.Name = "ctrlValue16"
         Me.ctrlValue16.SelectEnabled = True
         Me.ctrlValue16.SelectVisible = True
-        Me.ctrlValue16.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue16.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue16.SetValueEnabled = True
         Me.ctrlValue16.TextLength = 32767
         '
@@ -702,7 +702,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue15.Name = "ctrlValue15"
         Me.ctrlValue15.SelectEnabled = True
         Me.ctrlValue15.SelectVisible = True
-        Me.ctrlValue15.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue15.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue15.SetValueEnabled = True
         Me.ctrlValue15.TextLength = 32767
         '
@@ -740,7 +740,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue14.Name = "ctrlValue14"
         Me.ctrlValue14.SelectEnabled = True
         Me.ctrlValue14.SelectVisible = True
-        Me.ctrlValue14.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue14.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue14.SetValueEnabled = True
         Me.ctrlValue14.TextLength = 32767
         '
@@ -778,7 +778,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue13.Name = "ctrlValue13"
         Me.ctrlValue13.SelectEnabled = True
         Me.ctrlValue13.SelectVisible = True
-        Me.ctrlValue13.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue13.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue13.SetValueEnabled = True
         Me.ctrlValue13.TextLength = 32767
         '
@@ -816,7 +816,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue12.Name = "ctrlValue12"
         Me.ctrlValue12.SelectEnabled = True
         Me.ctrlValue12.SelectVisible = True
-        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue12.SetValueEnabled = True
         Me.ctrlValue12.TextLength = 32767
         '
@@ -854,7 +854,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue11.Name = "ctrlValue11"
         Me.ctrlValue11.SelectEnabled = True
         Me.ctrlValue11.SelectVisible = True
-        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue11.SetValueEnabled = True
         Me.ctrlValue11.TextLength = 32767
         '
@@ -892,7 +892,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue10.Name = "ctrlValue10"
         Me.ctrlValue10.SelectEnabled = True
         Me.ctrlValue10.SelectVisible = True
-        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue10.SetValueEnabled = True
         Me.ctrlValue10.TextLength = 32767
         '
@@ -930,7 +930,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.TextLength = 32767
         '
@@ -968,7 +968,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.TextLength = 32767
         '
@@ -1006,7 +1006,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.TextLength = 32767
         '
@@ -1044,7 +1044,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.TextLength = 32767
         '
@@ -1082,7 +1082,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.TextLength = 32767
         '
@@ -1120,7 +1120,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.TextLength = 32767
         '
@@ -1158,7 +1158,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.TextLength = 32767
         '
@@ -1196,7 +1196,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.TextLength = 32767
         '
@@ -1234,7 +1234,7 @@ Partial Class fWnd04SpSEt02
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.READY
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.TextLength = 32767
         '

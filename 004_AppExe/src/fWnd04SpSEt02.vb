@@ -4,6 +4,7 @@
 '******************************************************************************
 
 Imports MainControl.uMainControl
+Imports SystemDef.SystemDefWrap
 Imports SystemDef.SystemDefWrap.cSystemDef
 ''' <summary>
 ''' Shows one editable row per controller setting. Every per-row table (commands, captions, titles,
@@ -205,7 +206,7 @@ Public Class fWnd04SpSEt02
         cls = New cSystemDef
 
         '制御モード
-        If gintOsLanguage = cls.OS_JPN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             vasG = New String(2) {"0:制御実行", _
                                  "1:マニュアル制御", _
                                  "2:制御停止"}
@@ -225,7 +226,7 @@ Public Class fWnd04SpSEt02
         ' list of one of them.
         mctrlValue(IDX_CNT)(0) = cls.ConvNarrow(vasG)
 
-        If gintOsLanguage = cls.OS_JPN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             vasG = New String(1) {"1:PID制御", _
                                  "2:ON/OFF制御"}
         Else
@@ -234,7 +235,7 @@ Public Class fWnd04SpSEt02
         End If
         mctrlValue(IDX_CNT)(1) = cls.ConvNarrow(vasG)
 
-        If gintOsLanguage = cls.OS_JPN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             vasG = New String(3) {"0:無し", _
                                  "1:PID制御", _
                                  "2:ON/OFF制御", _
@@ -248,7 +249,7 @@ Public Class fWnd04SpSEt02
         mctrlValue(IDX_CNT)(2) = cls.ConvNarrow(vasG)
 
         '正逆動作
-        If gintOsLanguage = cls.OS_JPN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             vasG = New String(1) {"0:逆動作", _
                                  "1:正動作"}
         Else
@@ -258,7 +259,7 @@ Public Class fWnd04SpSEt02
         mctrlValue(IDX_DIR).ComboValue = cls.ConvNarrow(vasG)
 
         'チューニング種類
-        If gintOsLanguage = cls.OS_JPN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             vasG = New String(4) {"1:オートチューニング 出力１", _
                                  "2:セルフチューニング 出力１", _
                                  "3:オートチューニング 出力２", _
@@ -473,7 +474,7 @@ Public Class fWnd04SpSEt02
                 If Value = False Then
                     ' Disabling resets every row's status to READY; enabling leaves the statuses
                     ' as they are.
-                    mctrlValue(i).SendStatus = SEND_STATUS.READY
+                    mctrlValue(i).SendStatus = SEND_STATUS.IDLE
                 Else
                 End If
             Next i
@@ -614,7 +615,7 @@ Public Class fWnd04SpSEt02
         intIndex = Array.IndexOf(mstrCommand, strCommand)
 
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.ERROR_GET
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.GET_NG
         Else
             '処理なし
         End If
@@ -630,7 +631,7 @@ Public Class fWnd04SpSEt02
         intIndex = Array.IndexOf(mstrCommand, strCommand)
 
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.ERROR_SET
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.SET_NG
         Else
         End If
     End Sub
@@ -804,7 +805,7 @@ Public Class fWnd04SpSEt02
 
                 'オートチューニング中のタイトル表示
                 If mclsLimitParam.ValMD = 3 Then
-                    If gintOsLanguage = cls.OS_JPN Then
+                    If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                         strMessage = "ｵｰﾄﾁｭｰﾆﾝｸﾞ中です。"
                         strCaption = "制御ﾓｰﾄﾞ"
                     Else
@@ -1151,7 +1152,7 @@ Public Class fWnd04SpSEt02
 
         Catch ex As Exception
             ' 該当しないデータの場合,データを表示しないで,処理を中断する
-            If gintOsLanguage = cls.OS_JPN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strMessage = "設定データが不正です。" & vbCrLf & _
                                              "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strCaption = "表示更新エラー"
@@ -1281,9 +1282,9 @@ Public Class fWnd04SpSEt02
             ' with it throws IndexOutOfRangeException. BlindState and SendState share this rule.
             intNo = Array.IndexOf(mstrCommand, strCmd)
             If mctrlValue(intNo).IsSelectChecked = True Then
-                Return SELECT_STATUS.SET
+                Return SELECT_STATE.STATE_SELECT_ON
             Else
-                Return SELECT_STATUS.NO_SET
+                Return SELECT_STATE.STATE_SELECT_OFF
             End If
 
         End Get
@@ -1299,9 +1300,9 @@ Public Class fWnd04SpSEt02
             Dim intNo As Integer
             intNo = Array.IndexOf(mstrCommand, strCmd)
             If mctrlValue(intNo).IsBlindChecked = True Then
-                Return BLIND_STATUS.SET
+                Return BLIND_STATE.STATE_BLIND_OFF
             Else
-                Return BLIND_STATUS.NO_SET
+                Return BLIND_STATE.STATE_BLIND_ON
             End If
         End Get
 
@@ -1427,7 +1428,7 @@ Public Class fWnd04SpSEt02
         ' The full five-entry list is offered only for CNT 11 (TYPE A, PID, PID) and 111 (TYPE B,
         ' PID, PID). Any other CNT leaves only the two output 1 entries.
         If intValCNT = 11 OrElse intValCNT = 111 Then
-            If gintOsLanguage = cls.OS_JPN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 vasG = New String(4) {"1:オートチューニング 出力１", _
                                  "2:セルフチューニング 出力１", _
                                  "3:オートチューニング 出力２", _
@@ -1441,7 +1442,7 @@ Public Class fWnd04SpSEt02
                                 "5: Output1/Output2 auto-tuning"}
             End If
         Else
-            If gintOsLanguage = cls.OS_JPN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 vasG = New String(1) {"1:オートチューニング 出力１", _
                                 "2:セルフチューニング 出力１"}
             Else
@@ -1723,7 +1724,7 @@ Public Class fWnd04SpSEt02
                     '制御種類の選択による制御種類２の更新
                     If ctrlValue.IsComboValue(1) = 1 Then
                         'OUT1
-                        If gintOsLanguage = cls.OS_JPN Then
+                        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                             vasG = New String(3) {"0:無し", _
                                              "1:PID制御", _
                                              "2:ON/OFF制御", _
@@ -1743,7 +1744,7 @@ Public Class fWnd04SpSEt02
                         ctrlValue.IsComboValue(0) = arrInt(0)
                     ElseIf ctrlValue.IsComboValue(1) = 2 Then
                         'OUT2
-                        If gintOsLanguage = cls.OS_JPN Then
+                        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                             ' With ON/OFF on OUT1, the OUT2 list has no PID entry and only TYPE A
                             ' is offered, and TYPE A is selected.
                             vasG = New String(2) {"0:無し", _
@@ -2011,8 +2012,8 @@ Public Class fWnd04SpSEt02
         'キーロック
         '******************************************
         For i = 0 To mctrlValue.Length - 1
-            ' KEY_LOC.LOC turns editing off on every row; any other value turns it on.
-            If intKeyLoc = KEY_LOC.LOC Then
+            ' KEYLOCK.KEY_ON turns editing off on every row; any other value turns it on.
+            If intKeyLoc = KEYLOCK.KEY_ON Then
                 mctrlValue(i).KeyLockEnabled = False
             Else
                 mctrlValue(i).KeyLockEnabled = True
@@ -2022,7 +2023,7 @@ Public Class fWnd04SpSEt02
         '******************************************
         '一括ボタンのキーロック
         '******************************************
-        blnID = IIf(intKeyLoc = KEY_LOC.LOC, False, True)
+        blnID = IIf(intKeyLoc = KEYLOCK.KEY_ON, False, True)
         ' ctrlFunction takes True for unlocked, while ctrlBlind takes the raw key lock code.
         Me.ctrlFunction.KeyLoc = blnID
         Me.ctrlBlind.KeyLoc = intKeyLoc

@@ -104,7 +104,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.TextLength = 32767
         '
@@ -137,7 +137,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.TextLength = 32767
         '
@@ -170,7 +170,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.TextLength = 32767
         '
@@ -203,7 +203,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.TextLength = 32767
         '
@@ -236,7 +236,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.TextLength = 32767
         '
@@ -269,7 +269,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.TextLength = 32767
         '
@@ -302,7 +302,7 @@ Partial Class fWnd04SpSEt03
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.TextLength = 32767
         '

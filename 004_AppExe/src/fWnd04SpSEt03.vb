@@ -264,7 +264,7 @@ Public Class fWnd04SpSEt03
             grpBase.Enabled = False
             For intI As Integer = 0 To mctrlValue.Length - 1
                 If Not blnEnabled = True Then
-                    mctrlValue(intI).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.WAIT
+                    mctrlValue(intI).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = blnEnabled
@@ -412,7 +412,7 @@ Public Class fWnd04SpSEt03
         ' A command that is not on this screen gives -1 and is ignored.
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus() = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.ERR_CONNECT
+            mctrlValue(intIdx).SendStatus() = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
 
     End Sub
@@ -420,7 +420,7 @@ Public Class fWnd04SpSEt03
 
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus() = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.ERR_RESPONSE
+            mctrlValue(intIdx).SendStatus() = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
 
     End Sub

@@ -94,7 +94,7 @@ Public Class fWnd04SpSEt06
         Dim objCmmn As New SystemDef.SystemDefWrap.cSystemDef
         Dim strText() As String
         '通信プロトコル設定
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strText = New String() {"0:専用プロトコル", _
                                       "1:MODBUS(RTU)", _
                                       "2:MODBUS(ASCII)"}
@@ -105,7 +105,7 @@ Public Class fWnd04SpSEt06
         End If
         mctrlValue(IDX_PRT).ComboValue = objCmmn.ConvNarrow(strText)
         '通信パラメータ設定
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strText = New String() {"N:無し", _
                                       "b:有り"}
         Else
@@ -115,7 +115,7 @@ Public Class fWnd04SpSEt06
         ' The parameter item has four separate combos (ComboCount is 4 in the designer). Index 0
         ' is BCC, 1 is data bits, 2 is parity and 3 is stop bits.
         mctrlValue(IDX_COM)(0) = objCmmn.ConvNarrow(strText)
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strText = New String() {"7:7ビット", _
                                       "8:8ビット"}
         Else
@@ -123,7 +123,7 @@ Public Class fWnd04SpSEt06
                                       "8: 8bit"}
         End If
         mctrlValue(IDX_COM)(1) = objCmmn.ConvNarrow(strText)
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strText = New String() {"N:なし", _
                                       "o:奇数", _
                                       "E:偶数"}
@@ -133,7 +133,7 @@ Public Class fWnd04SpSEt06
                                       "E: Even"}
         End If
         mctrlValue(IDX_COM)(2) = objCmmn.ConvNarrow(strText)
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strText = New String() {"1:1ビット", _
                                       "2:2ビット"}
         Else
@@ -247,7 +247,7 @@ Public Class fWnd04SpSEt06
             Me.grpBase.Enabled = False
             For intIdx = 0 To Me.mctrlValue.Length - 1
                 If Value = False Then
-                    Me.mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+                    Me.mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
             Me.ctrlBlind.Enabled = Value
@@ -429,7 +429,7 @@ Public Class fWnd04SpSEt06
         Dim intIndex As Integer
         intIndex = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.RCV_ERR
+            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -437,7 +437,7 @@ Public Class fWnd04SpSEt06
         Dim intIndex As Integer
         intIndex = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SND_ERR
+            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -448,7 +448,7 @@ Public Class fWnd04SpSEt06
             (mctrlValue(IDX_BPS).IsSelectChecked = True) OrElse _
             (mctrlValue(IDX_ADR).IsSelectChecked = True) Then
             Dim frmBase As fWndComSettings
-            frmBase = gfrmMdiChild.Item(0)
+            frmBase = gfrmMdiChild(0)
             frmBase.SetCommSettings = Me.SetCommSettings
         End If
     End Sub
@@ -556,7 +556,7 @@ Public Class fWnd04SpSEt06
             Me.ctrlBlind.IsBlindChecked = objCmmn.ConvBoolean(intBlind(intIndex))
         Catch ex As Exception
             Dim message As String, caption As String
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 message = "設定データが不正です。" & ControlChars.CrLf & _
                         "表示の更新ができません。" & ControlChars.CrLf & _
                         ex.Message & ControlChars.CrLf & Me.Name

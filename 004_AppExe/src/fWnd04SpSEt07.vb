@@ -94,7 +94,7 @@ Public Class fWnd04SpSEt07
         Dim strCombos() As String
 
         'RP1
-        If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCombos = New String() {"0:タイマ使用しない", _
                                       "1:制御", _
                                       "2:イベント出力１"}
@@ -107,7 +107,7 @@ Public Class fWnd04SpSEt07
         mctrlValue(IDX_TMO).ComboValue = clsSystem.ConvNarrow(strCombos)
 
         'RP2
-        If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCombos = New String() {"1:オートスタート　　(ONディレー)", _
                                       "2:マニュアルスタート(ONディレー)", _
                                       "3:イベントスタート　(ONディレー)", _
@@ -128,7 +128,7 @@ Public Class fWnd04SpSEt07
         mctrlValue(IDX_TMF).ComboValue = clsSystem.ConvNarrow(strCombos)
 
         'RP3
-        If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCombos = New String() {"1:時分", _
                                       "2:分秒"}
         Else
@@ -141,7 +141,7 @@ Public Class fWnd04SpSEt07
         'RP5
         ReDim strCombos(99)
         For i = 0 To strCombos.Length - 1
-            If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 strCombos(i) = i.ToString & ":時間"
             Else
                 strCombos(i) = i.ToString & ":H"
@@ -153,7 +153,7 @@ Public Class fWnd04SpSEt07
         Array.Clear(strCombos, 0, strCombos.Length)
 
         For i = 0 To strCombos.Length - 1
-            If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 strCombos(i) = i.ToString & ":分"
             Else
                 strCombos(i) = i.ToString & ":M"
@@ -269,7 +269,7 @@ Public Class fWnd04SpSEt07
             For i = 0 To mctrlValue.Length - 1
                 If Not value Then
                     ' Disabling clears every row's send status. Enabling leaves it as it is.
-                    mctrlValue(i).SendStatus = cSystemDef.SEND_STATUS.STATUS_NONE
+                    mctrlValue(i).SendStatus = cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
             'すべてブラインド
@@ -396,7 +396,7 @@ Public Class fWnd04SpSEt07
         ' A command that is not on this screen gives -1 and is ignored.
         intIndex = Array.IndexOf(mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = cSystemDef.SEND_STATUS.STATUS_ERR_RECEIVE
+            mctrlValue(intIndex).SendStatus = cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -404,7 +404,7 @@ Public Class fWnd04SpSEt07
         Dim intIndex As Integer
         intIndex = Array.IndexOf(mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = cSystemDef.SEND_STATUS.STATUS_ERR_SEND
+            mctrlValue(intIndex).SendStatus = cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 #End Region
@@ -498,7 +498,7 @@ Public Class fWnd04SpSEt07
         Catch ex As Exception
             Dim strMsg As String
             Dim strTitle As String
-            If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & _
                          "表示の更新ができません。" & vbCrLf & _
                          ex.Message & vbCrLf & _
@@ -635,14 +635,14 @@ Public Class fWnd04SpSEt07
         ' Any value other than 1 or 2 keeps both units Nothing, so the items become bare numbers.
         Select Case intValH_M
             Case 1
-                If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+                If gintOsLanguage = OS_LANGUAGE.JPN Then
                     strUnits = New String() {":時間", ":分"}
                 Else
                     strUnits = New String() {":H", ":M"}
                 End If
 
             Case 2
-                If gintOsLanguage = OS_LANGUAGE.LANG_JP Then
+                If gintOsLanguage = OS_LANGUAGE.JPN Then
                     strUnits = New String() {":分", ":秒"}
                 Else
                     strUnits = New String() {":M", ":S"}

@@ -156,7 +156,7 @@ Public Class fWnd200Bank
             BankParamData.cboInfo(i).intSelectedIndex(1) = 0
             BankParamData.cboInfo(i).intSelectedIndex(2) = 0
             BankParamData.cboInfo(i).intSelectedIndex(3) = 0
-            BankParamData.SendStatus(i) = SEND_STATUS.OK
+            BankParamData.SendStatus(i) = SEND_STATUS.IDLE
         Next i
 
     End Sub
@@ -202,7 +202,7 @@ Public Class fWnd200Bank
             mBankError(i).strCmd = String.Empty
             ReDim mBankError(i).SendStatus(7)
             For z = 0 To 7
-                mBankError(i).SendStatus(z) = SEND_STATUS.OK
+                mBankError(i).SendStatus(z) = SEND_STATUS.IDLE
             Next
         Next
 
@@ -386,8 +386,8 @@ Public Class fWnd200Bank
                     mBankParam(BnkNo).strCmd = String.Empty
                     mBankError(BnkNo).strCmd = String.Empty
                     For j = 0 To 7
-                        mBankParam(BnkNo).SendStatus(j) = SEND_STATUS.OK
-                        mBankError(BnkNo).SendStatus(j) = SEND_STATUS.OK
+                        mBankParam(BnkNo).SendStatus(j) = SEND_STATUS.IDLE
+                        mBankError(BnkNo).SendStatus(j) = SEND_STATUS.IDLE
                     Next j
 
                     ' 選択されたバンクは背景色を変更する。
@@ -845,7 +845,7 @@ Public Class fWnd200Bank
         ' Differences between the read slot layout and the current SEt20 choice need the
         ' operator's consent. Choosing No leaves every slot untouched.
         If cSystemDef.ArrayEquals(strParam, cmpCompareParam) = False Then
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 msgConfirm.AppendLine("SEt20の設定値と、バンク読取値が異なりますが、")
                 msgConfirm.AppendLine("読取値を有効にしますか？")
                 msgTitle = "確認"
@@ -1090,7 +1090,7 @@ Public Class fWnd200Bank
         Dim i As Integer
         For i = 0 To IDX_PRM16
             If mBankError(i).strCmd = strCommand Then
-                mBankError(i).SendStatus(intBankNo) = SEND_STATUS.ErrSend
+                mBankError(i).SendStatus(intBankNo) = SEND_STATUS.GET_NG
                 Exit Sub
             End If
         Next
@@ -1098,7 +1098,7 @@ Public Class fWnd200Bank
         For i = 0 To IDX_PRM16
             If mBankError(i).strCmd = String.Empty Then
                 mBankError(i).strCmd = strCommand
-                mBankError(i).SendStatus(intBankNo) = SEND_STATUS.ErrSend
+                mBankError(i).SendStatus(intBankNo) = SEND_STATUS.GET_NG
                 Exit For
             End If
         Next
@@ -1114,7 +1114,7 @@ Public Class fWnd200Bank
         For i = 0 To IDX_PRM16
             If strCommand = mBankParam(i).cboInfo(0).strCommand Then
                 mBankParam(i).strCmd = strCommand
-                mBankParam(i).SendStatus(intBankNo) = SEND_STATUS.ErrNotSend
+                mBankParam(i).SendStatus(intBankNo) = SEND_STATUS.SET_NG
                 Exit Sub
             End If
         Next
@@ -1131,7 +1131,7 @@ Public Class fWnd200Bank
                 GetBankParam(tmpBankParam)
                 If strCommand = tmpBankParam.cboInfo(0).strCommand Then
                     mBankParam(i).strCmd = strCommand
-                    mBankParam(i).SendStatus(intBankNo) = SEND_STATUS.ErrNotSend
+                    mBankParam(i).SendStatus(intBankNo) = SEND_STATUS.SET_NG
                     Exit Sub
                 End If
             End If
@@ -1180,11 +1180,11 @@ Public Class fWnd200Bank
             End If
 
             For z = 0 To 7
-                If mBankParam(i).SendStatus(z) = SEND_STATUS.ErrSend Then
+                If mBankParam(i).SendStatus(z) = SEND_STATUS.GET_NG Then
                     mrdoSelect(i).BackColor = Color.Lime
                     Exit For
 
-                ElseIf mBankParam(i).SendStatus(z) = SEND_STATUS.ErrNotSend Then
+                ElseIf mBankParam(i).SendStatus(z) = SEND_STATUS.SET_NG Then
                     mrdoSelect(i).BackColor = Color.Red
                     Exit For
                 End If
@@ -1376,7 +1376,7 @@ Public Class fWnd200Bank
                 mrdoSelect(intSelectIndex).BackColor = Color.FromArgb(192, 192, 255)
             Else
                 'エラーメッセージの作成
-                If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+                If gintOsLanguage = OS_LANGUAGE.JPN Then
                     str = "[" & "通信コマンド：" & mBankParam(intSelectIndex).strCmd & "]"
                 Else
                     str = "[" & "Command : " & mBankParam(intSelectIndex).strCmd & "]"
@@ -1385,12 +1385,12 @@ Public Class fWnd200Bank
                 ' Lists each failed bank by its 0-based index, for example "[Command : slh],
                 ' Bank0, Bank3 Error."
                 For i = 0 To 7
-                    If mBankParam(intSelectIndex).SendStatus(i) <> SEND_STATUS.OK Then
+                    If mBankParam(intSelectIndex).SendStatus(i) <> SEND_STATUS.IDLE Then
                         str &= ", " & "Bank" & i & ""
                     End If
                 Next
 
-                If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+                If gintOsLanguage = OS_LANGUAGE.JPN Then
                     str &= " エラーが発生しました。"
                 Else
                     str &= " " & "Error."

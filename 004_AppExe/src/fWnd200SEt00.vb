@@ -346,7 +346,7 @@ Public Class fWnd200SEt00
         Next
 
         '2007-04-17
-        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JPN Then
+        If mMemo.gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
 
             'Exchange font size of label
             Dim chkBargetFncList As New List(Of CheckBox)
@@ -376,7 +376,7 @@ Public Class fWnd200SEt00
         mfrmMdiMain = mMemo.gfrmMdiMain
 
         'For TTM-21
-        If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then
+        If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then
             lblTitle2.Visible = False
             txtType01.Visible = False
             Label2.Visible = False
@@ -412,7 +412,7 @@ Public Class fWnd200SEt00
 
             lblTitle.Text = "TTM-21"
 
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JPN Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 ' Numbers from ③ on move down by one because the colour part ② is hidden.
                 lblTitle3.Text = lblTitle3.Text.Replace("③", "②")
                 lblTitle4.Text = lblTitle4.Text.Replace("④", "③")
@@ -681,12 +681,12 @@ Public Class fWnd200SEt00
                 mchkFunc_Opt(intCnt).Text = clsSystemDef.ConvNarrow(mstrCaptionOptTTM207(mMemo.gintOsLanguage, intCnt))
             Next
 
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JPN Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 grpOut56.Text = "⑥" & clsSystemDef.ConvNarrow(mstrGrpOut(mMemo.gintOsLanguage)) & "５"
-                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then grpOut56.Text = grpOut56.Text.Replace("⑥", "⑤")
+                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then grpOut56.Text = grpOut56.Text.Replace("⑥", "⑤")
             Else
                 grpOut56.Text = "(6)" & mstrGrpOut(mMemo.gintOsLanguage) & "5"
-                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then grpOut56.Text = grpOut56.Text.Replace("(6)", "(5)")
+                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then grpOut56.Text = grpOut56.Text.Replace("(6)", "(5)")
             End If
 
         Else
@@ -696,12 +696,12 @@ Public Class fWnd200SEt00
                 mchkFunc_Opt(intCnt).Text = clsSystemDef.ConvNarrow(mstrCaptionOpt(mMemo.gintOsLanguage, intCnt))
             Next
 
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JPN Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 grpOut56.Text = "⑥" & clsSystemDef.ConvNarrow(mstrGrpOut(mMemo.gintOsLanguage)) & "５・６"
-                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then grpOut56.Text = grpOut56.Text.Replace("⑥", "⑤")
+                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then grpOut56.Text = grpOut56.Text.Replace("⑥", "⑤")
             Else
                 grpOut56.Text = "(6)" & mstrGrpOut(mMemo.gintOsLanguage) & "5,6"
-                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then grpOut56.Text = grpOut56.Text.Replace("(6)", "(5)")
+                If mMemo.gintSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then grpOut56.Text = grpOut56.Text.Replace("(6)", "(5)")
             End If
         End If
 
@@ -1609,7 +1609,7 @@ Public Class fWnd200SEt00
                 Dim strMsg As String
                 Dim strCaption As String
 
-                If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JPN Then
+                If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                     strMsg = "型式読取りに失敗しました。"
                 Else
                     strMsg = "Model read-out failed."
@@ -1687,7 +1687,7 @@ Public Class fWnd200SEt00
                     Case TXT_SIZE
                         ' For the sub-work type there is no colour part. Size is entered at the
                         ' colour step instead, which still comes before the outputs.
-                        If mMemo.gintSubWorkType <> SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then
+                        If mMemo.gintSubWorkType <> SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then
                             '' Add Start 2008-03-21
                             ' Update Start 2010-04-13
                             Call EntrySize(strType)
@@ -1696,7 +1696,7 @@ Public Class fWnd200SEt00
                         End If
 
                     Case TXT_COLOR
-                        If mMemo.gintSubWorkType <> SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.SUB_TYPE Then
+                        If mMemo.gintSubWorkType <> SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM210 Then
                             ' Update Start 2010-04-13
                             Call EntryColor(strType)
                             ' Update End 2010-04-13
@@ -2111,8 +2111,8 @@ Public Class fWnd200SEt00
 
     Private Sub mfrmMdiMain_OnKeyLocStatusChanged(ByVal intKeyLoc As Integer) Handles mfrmMdiMain.OnKeyLocStatusChanged
 
-        ' The whole panel is disabled only for KL_INVALID; every other status enables it.
-        pnlBase.Enabled = CBool(IIf(intKeyLoc = fMdiMain.KeyLocStatus.KL_INVALID, False, True))
+        ' The whole panel is disabled only for KEYLOCK.KEY_ON (locked); every other status enables it.
+        pnlBase.Enabled = CBool(IIf(intKeyLoc = SystemDef.SystemDefWrap.cSystemDef.KEYLOCK.KEY_ON, False, True))
 
     End Sub
 

@@ -104,7 +104,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -140,7 +140,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.Tag = ""
         Me.ctrlValue06.TextLength = 32767
@@ -176,7 +176,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.Tag = ""
         Me.ctrlValue07.TextLength = 32767
@@ -212,7 +212,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.Tag = ""
         Me.ctrlValue08.TextLength = 32767
@@ -248,7 +248,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.Tag = ""
         Me.ctrlValue09.TextLength = 32767
@@ -284,7 +284,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -320,7 +320,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue12.Name = "ctrlValue12"
         Me.ctrlValue12.SelectEnabled = True
         Me.ctrlValue12.SelectVisible = True
-        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue12.SetValueEnabled = True
         Me.ctrlValue12.Tag = ""
         Me.ctrlValue12.TextLength = 32767
@@ -356,7 +356,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -392,7 +392,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue11.Name = "ctrlValue11"
         Me.ctrlValue11.SelectEnabled = True
         Me.ctrlValue11.SelectVisible = True
-        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue11.SetValueEnabled = True
         Me.ctrlValue11.Tag = ""
         Me.ctrlValue11.TextLength = 32767
@@ -428,7 +428,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -464,7 +464,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue10.Name = "ctrlValue10"
         Me.ctrlValue10.SelectEnabled = True
         Me.ctrlValue10.SelectVisible = True
-        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue10.SetValueEnabled = True
         Me.ctrlValue10.Tag = ""
         Me.ctrlValue10.TextLength = 32767
@@ -500,7 +500,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.Tag = ""
         Me.ctrlValue04.TextLength = 32767
@@ -536,7 +536,7 @@ Partial Class fWnd200SEt01
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.Tag = ""
         Me.ctrlValue05.TextLength = 32767

@@ -165,7 +165,7 @@ Public Class fWnd200SEt01
         Dim cSys As New SystemDef.SystemDefWrap.cSystemDef
         Dim strWork() As String
         '入力種類
-        If gintOsLanguage = cSys.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSys.OS_LANGUAGE.JPN Then
             strWork = New String(20) _
                 {"0:K熱電対", _
                 "1:J熱電対", _
@@ -216,7 +216,7 @@ Public Class fWnd200SEt01
         mctrlValue(IDX_INP).ComboValue = strWork
 
         'PV補正機能設定
-        If gintOsLanguage = cSys.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSys.OS_LANGUAGE.JPN Then
             strWork = New String(1) _
                 {"0:PVゲイン・ゼロ点補正", _
                  "1:PV X・Y 2点補正"}
@@ -232,7 +232,7 @@ Public Class fWnd200SEt01
         mctrlValue(IDX__DP).ComboValue = mMemo.gstrCboParamDP1
 
         'C/F切り替え
-        If gintOsLanguage = cSys.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSys.OS_LANGUAGE.JPN Then
             strWork = New String(1) _
                 {"0:" & mMemo.gstrUnitCF(0), _
                  "1:" & mMemo.gstrUnitCF(1)}
@@ -352,7 +352,7 @@ Public Class fWnd200SEt01
                 If Value = False Then
                     'Trueの場合は各コントロールのSendStatusの状態に応じて有効化されるので
                     'Falseの場合のみ強制的に設定ステータスをクリア（要求中の可能性あり）
-                    mctrlValue(ii).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NO_SEND
+                    mctrlValue(ii).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next ii
 
@@ -635,7 +635,7 @@ Public Class fWnd200SEt01
             ' their new values and the rest stay as they were.
             Dim strMsg As String
             Dim strTitle As String
-            If gintOsLanguage = cSys.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = cSys.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strTitle = "表示更新エラー"
             Else
@@ -667,7 +667,7 @@ Public Class fWnd200SEt01
         ' Commands not on this screen give -1 and are ignored.
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.SET_ERROR
+            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -692,7 +692,7 @@ Public Class fWnd200SEt01
         ' Commands not on this screen give -1 and are ignored.
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.GET_ERROR
+            mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -1209,9 +1209,9 @@ Public Class fWnd200SEt01
         blnPVInhibit = True
         intVerType = intWorkVer
 
-        ' The PV correction items are enabled only for WORK_VER.LITE; every other version disables
+        ' The PV correction items are enabled only for WORK_VER.Ver3_xxUpper; every other version disables
         ' them. PVG and PVS are not affected.
-        If intVerType <> WORK_VER.LITE Then
+        If intVerType <> WORK_VER.Ver3_xxUpper Then
             blnPVInhibit = False
         End If
         '入力１PV補正機能設定

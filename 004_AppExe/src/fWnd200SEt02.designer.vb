@@ -25,15 +25,15 @@ Partial Class fWnd200SEt02
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(fWnd200SEt02))
         Me.grpBase = New System.Windows.Forms.GroupBox()
         Me.pnlEditIf = New System.Windows.Forms.Panel()
-        Me.ctrlValue00 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue02 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue06 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue03 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue01 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue05 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue04 = New ButtonControl.uEditIfControl()
-        Me.ctrlBlind = New Trend.uCheckBlindControl()
-        Me.ctrlFunction = New Trend.uFunctionControl()
+        Me.ctrlValue00 = New AppExe.uEditIfControl()
+        Me.ctrlValue02 = New AppExe.uEditIfControl()
+        Me.ctrlValue06 = New AppExe.uEditIfControl()
+        Me.ctrlValue03 = New AppExe.uEditIfControl()
+        Me.ctrlValue01 = New AppExe.uEditIfControl()
+        Me.ctrlValue05 = New AppExe.uEditIfControl()
+        Me.ctrlValue04 = New AppExe.uEditIfControl()
+        Me.ctrlBlind = New AppExe.uCheckBlindControl()
+        Me.ctrlFunction = New AppExe.uFunctionControl()
         Me.pnlBase = New System.Windows.Forms.Panel()
         Me.grpBase.SuspendLayout()
         Me.pnlEditIf.SuspendLayout()
@@ -92,7 +92,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -128,7 +128,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -164,7 +164,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.Tag = ""
         Me.ctrlValue06.TextLength = 32767
@@ -200,7 +200,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -236,7 +236,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -272,7 +272,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.Tag = ""
         Me.ctrlValue05.TextLength = 32767
@@ -308,7 +308,7 @@ Partial Class fWnd200SEt02
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.Tag = ""
         Me.ctrlValue04.TextLength = 32767
@@ -346,15 +346,15 @@ Partial Class fWnd200SEt02
 
     End Sub
     Friend WithEvents grpBase As System.Windows.Forms.GroupBox
-    Friend WithEvents ctrlBlind As Trend.uCheckBlindControl
-    Friend WithEvents ctrlFunction As Trend.uFunctionControl
-    Friend WithEvents ctrlValue06 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue05 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue00 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue04 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue01 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue03 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue02 As ButtonControl.uEditIfControl
+    Friend WithEvents ctrlBlind As AppExe.uCheckBlindControl
+    Friend WithEvents ctrlFunction As AppExe.uFunctionControl
+    Friend WithEvents ctrlValue06 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue05 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue00 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue04 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue01 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue03 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue02 As AppExe.uEditIfControl
     Friend WithEvents pnlEditIf As System.Windows.Forms.Panel
     Friend WithEvents pnlBase As System.Windows.Forms.Panel
 End Class

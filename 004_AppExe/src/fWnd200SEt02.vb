@@ -136,7 +136,7 @@ Public Class fWnd200SEt02
         Dim clsSys As New SystemDef.SystemDefWrap.cSystemDef
 
         ' 入力種類
-        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             ' Both language lists hold the same five entries in the same order. Only the text
             ' differs.
             strItems = New String() {"16:DC0-1V", "17:DC0-5V", "18:DC1-5V", "19:DC0-10V", "20:DC4-20mA"}        '(JASP伝文指定)
@@ -146,7 +146,7 @@ Public Class fWnd200SEt02
         mctrlValue(0).ComboValue = strItems
 
         ' LOC/REM
-        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strItems = New String() {"0:ローカル", "1:ﾘﾓｰﾄ1(SLL,SLHでスケーリング)", "2:ﾘﾓｰﾄ2(FSL2,FSH2でスケーリング)"}
         Else
             strItems = New String() {"0: Local", "1: Remote 1(scaling at SLL,SLH)", "2: Remote 2(scaling at FSL2,FSH2)"}
@@ -277,7 +277,7 @@ Public Class fWnd200SEt02
                 If Not value Then
                     ' Disabling resets every item's send status to read-empty. Enabling leaves the
                     ' status as it was.
-                    mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_EMPTY
+                    mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next intIndex
             ctrlBlind.Enabled = value
@@ -515,7 +515,7 @@ Public Class fWnd200SEt02
 
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_READ_ERROR          '通信エラー発生
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG          '通信エラー発生
         End If
     End Sub
 
@@ -529,7 +529,7 @@ Public Class fWnd200SEt02
 
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_WRITE_ERROR         '通信エラー発生
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG         '通信エラー発生
         End If
     End Sub
 
@@ -597,7 +597,7 @@ Public Class fWnd200SEt02
             If mctrlValue(IDX_PS2).IsSelectChecked Then
                 intIdx = mctrlMain.IsSendCommandIndex(mstrCommand(IDX_PS2))                  '現在のコマンドインデックスの取得
                 'クラスモジュールの設定
-                CType(mctrlValue(IDX_PS2).NumericInfo, NumericUpDown).DecimalPlaces = mclsLimitParam.ValDP
+                CType(mctrlValue(IDX_PS2).nudValue, NumericUpDown).DecimalPlaces = mclsLimitParam.ValDP
                 ' DecimalPlaces is set to ValDP before the value arrives, so the control shows the
                 ' same precision the reply was scaled with.
                 mclsLimitParam.ValPS2 = CDec(Decimal.Parse(strData(intIdx)) * (10 ^ -mclsLimitParam.ValDP))
@@ -630,7 +630,7 @@ Public Class fWnd200SEt02
             ctrlBlind.IsBlindChecked = clsSys.ConvBoolean(intBlind(intIdx))
         Catch ex As Exception
             '例外が発生したときの処理
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strTitle = "表示更新エラー"
             Else

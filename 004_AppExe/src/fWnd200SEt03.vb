@@ -118,7 +118,7 @@ Public Class fWnd200SEt03
             AddHandler Me.mctrlValue(ii).OnHelpButtonClicked, AddressOf mctrlValue_OnHelpButtonClicked
             AddHandler Me.mctrlValue(ii).OnUserClick, AddressOf mctrlValue_OnUserClick
             ' The button sits further right for Japanese captions, at 145 instead of 110.
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 Me.mctrlValue(ii).LocationButtion = 145
 
             Else
@@ -137,7 +137,7 @@ Public Class fWnd200SEt03
     Private Sub SetComboItem()
         Dim gcls As New cSystemDef
         Dim strItems As String()
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strItems = New String() {"0:無し", "1:押し時間1秒", "2:押し時間2秒", "3:押し時間3秒", "4:押し時間4秒", "5:押し時間5秒"}
 
         Else
@@ -147,11 +147,11 @@ Public Class fWnd200SEt03
 
         ' Combo 0 of each function-key row holds the press time, 0 to 5 seconds. Combo 1 holds the
         ' function.
-        Me.mctrlValue(0).AddItemColection(0, strItems)
-        Me.mctrlValue(1).AddItemColection(0, strItems)
-        Me.mctrlValue(2).AddItemColection(0, strItems)
-        Me.mctrlValue(3).AddItemColection(0, strItems)
-        Me.mctrlValue(4).AddItemColection(0, strItems)
+        Me.mctrlValue(0).ComboValue(0) = strItems
+        Me.mctrlValue(1).ComboValue(0) = strItems
+        Me.mctrlValue(2).ComboValue(0) = strItems
+        Me.mctrlValue(3).ComboValue(0) = strItems
+        Me.mctrlValue(4).ComboValue(0) = strItems
 
         Dim lstItem As New List(Of String)
         Dim ciSet01 As New ComboItemSelecter
@@ -159,17 +159,17 @@ Public Class fWnd200SEt03
 
         ' These lists are placeholders built for Ver200B and Normal_Mode. ChangeComboBoxItem
         ' replaces them with lists for the real type as soon as RefleshValue runs.
-        lstItem.AddRange(ciSet01.GetFunItemText(gintOsLanguage, cSystemDef.WORK_VER.Ver200B, cLimitParam200.CP_TYPE.Normal_Mode))
+        lstItem.AddRange(ciSet01.GetFunItemText(gintOsLanguage, cSystemDef.WORK_VER.Ver3_xxUpper, cLimitParam200.CP_TYPE.Normal_Mode))
 
-        Me.mctrlValue(0).AddItemColection(1, lstItem.ToArray)
-        Me.mctrlValue(1).AddItemColection(1, lstItem.ToArray)
-        Me.mctrlValue(2).AddItemColection(1, lstItem.ToArray)
-        Me.mctrlValue(3).AddItemColection(1, lstItem.ToArray)
-        Me.mctrlValue(4).AddItemColection(1, lstItem.ToArray)
+        Me.mctrlValue(0).ComboValue(1) = lstItem.ToArray
+        Me.mctrlValue(1).ComboValue(1) = lstItem.ToArray
+        Me.mctrlValue(2).ComboValue(1) = lstItem.ToArray
+        Me.mctrlValue(3).ComboValue(1) = lstItem.ToArray
+        Me.mctrlValue(4).ComboValue(1) = lstItem.ToArray
 
         lstItem.Clear()
-        lstItem.AddRange(ciSet01.GetLocItemText(gintOsLanguage, cSystemDef.WORK_VER.Ver200B, False, False))
-        Me.mctrlValue(5).AddItemColection(0, lstItem.ToArray)
+        lstItem.AddRange(ciSet01.GetLocItemText(gintOsLanguage, cSystemDef.WORK_VER.Ver3_xxUpper, False, False))
+        Me.mctrlValue(5).ComboValue(0) = lstItem.ToArray
     End Sub
 
 
@@ -285,7 +285,7 @@ Public Class fWnd200SEt03
 
             For ii As Integer = 0 To Me.mctrlValue.Length - 1
                 ' Only disabling resets the send status. Enabling keeps any error status shown.
-                If Value = False Then Me.mctrlValue(ii).SendStatus = cSystemDef.SEND_STATUS.NotExec
+                If Value = False Then Me.mctrlValue(ii).SendStatus = cSystemDef.SEND_STATUS.IDLE
             Next
 
             Me.ctrlBlind.Enabled = Value
@@ -388,10 +388,10 @@ Public Class fWnd200SEt03
                 intComboInfo(ii).strCaption = mstrCaption(ii)
 
                 intComboInfo(ii).intComboCount = Me.mctrlValue(ii).ComboCount
-                intComboInfo(ii).strItems1 = Me.mctrlValue(ii).GetItemColection(0)
-                intComboInfo(ii).strItems2 = Me.mctrlValue(ii).GetItemColection(1)
-                intComboInfo(ii).strItems3 = Me.mctrlValue(ii).GetItemColection(2)
-                intComboInfo(ii).strItems4 = Me.mctrlValue(ii).GetItemColection(3)
+                intComboInfo(ii).strItems1 = Me.mctrlValue(ii).ComboValue(0)
+                intComboInfo(ii).strItems2 = Me.mctrlValue(ii).ComboValue(1)
+                intComboInfo(ii).strItems3 = Me.mctrlValue(ii).ComboValue(2)
+                intComboInfo(ii).strItems4 = Me.mctrlValue(ii).ComboValue(3)
 
                 ' Four selected-index slots are always filled, whether the row uses one or two
                 ' combos.
@@ -528,7 +528,7 @@ Public Class fWnd200SEt03
         Dim intIdx As Integer = Array.IndexOf(Me.mstrCommand, strCommand)
         ' Errors for commands outside this page are ignored.
         If intIdx >= 0 Then
-            Me.mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.GetError
+            Me.mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.GET_NG
 
         End If
     End Sub
@@ -540,7 +540,7 @@ Public Class fWnd200SEt03
     Private Sub mctrlMain_OnSetParamError(ByVal strCommand As String) Handles mctrlMain.OnSetParamError
         Dim intIdx As Integer = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIdx >= 0 Then
-            Me.mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.SetError
+            Me.mctrlValue(intIdx).SendStatus = cSystemDef.SEND_STATUS.SET_NG
 
         End If
     End Sub
@@ -591,7 +591,7 @@ Public Class fWnd200SEt03
         Catch ex As Exception
             Dim strMsg As String
             Dim strTitle As String
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & _
                          "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strTitle = "表示更新エラー"
@@ -864,20 +864,20 @@ Public Class fWnd200SEt03
         lstItem.AddRange(ciSet01.GetFunItemText(gintOsLanguage, Me.mclsTypeParam.WorkVerType, Me.mclsLimitParam.ValTypeCP))
         ' Only control 0 is compared. Rows 0 to 4 always receive the same function list, and the
         ' lists are rebuilt only when their content differs.
-        If Not cSystemDef.ArrayEquals(Me.mctrlValue(0).GetItemColection(1), lstItem.ToArray()) Then
-            Me.mctrlValue(0).AddItemColection(1, lstItem.ToArray)
-            Me.mctrlValue(1).AddItemColection(1, lstItem.ToArray)
-            Me.mctrlValue(2).AddItemColection(1, lstItem.ToArray)
-            Me.mctrlValue(3).AddItemColection(1, lstItem.ToArray)
-            Me.mctrlValue(4).AddItemColection(1, lstItem.ToArray)
+        If Not cSystemDef.ArrayEquals(Me.mctrlValue(0).ComboValue(1), lstItem.ToArray()) Then
+            Me.mctrlValue(0).ComboValue(1) = lstItem.ToArray
+            Me.mctrlValue(1).ComboValue(1) = lstItem.ToArray
+            Me.mctrlValue(2).ComboValue(1) = lstItem.ToArray
+            Me.mctrlValue(3).ComboValue(1) = lstItem.ToArray
+            Me.mctrlValue(4).ComboValue(1) = lstItem.ToArray
         End If
 
         lstItem.Clear()
         ' GetLocItemText receives AllDIFTo2 first and AllFUxTo2 second. It only tests that both
         ' are False, so their order does not change the result.
         lstItem.AddRange(ciSet01.GetLocItemText(gintOsLanguage, Me.mclsTypeParam.WorkVerType, Me.mclsLimitParam.AllDIFTo2, Me.mclsLimitParam.AllFUxTo2))
-        If Not cSystemDef.ArrayEquals(Me.mctrlValue(5).GetItemColection(0), lstItem.ToArray) Then
-            Me.mctrlValue(5).AddItemColection(0, lstItem.ToArray)
+        If Not cSystemDef.ArrayEquals(Me.mctrlValue(5).ComboValue(0), lstItem.ToArray) Then
+            Me.mctrlValue(5).ComboValue(0) = lstItem.ToArray
         End If
 
     End Sub
@@ -914,7 +914,7 @@ Public Class fWnd200SEt03
         Public Function GetFunItemText(ByVal intOsLanguage As cSystemDef.OS_LANGUAGE, ByVal WorkVer As cSystemDef.WORK_VER, ByVal TypeCP As cLimitParam200.CP_TYPE) As String()
             ' Row 0 of each table is Japanese and row 1 is every other language.
             Dim iChoose = 0
-            If intOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+            If intOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 iChoose = 1
             End If
             Dim lstItem As New List(Of String)
@@ -922,7 +922,7 @@ Public Class fWnd200SEt03
             For ii As Integer = 0 To mstrFunNormal.GetLength(1) - 1
                 ' For Ver200B only, entry 2 is swapped for the variant chosen by CP type:
                 ' Normal_Mode takes column 0, any other type takes column 1.
-                If ii = 2 AndAlso WorkVer = cSystemDef.WORK_VER.Ver200B Then
+                If ii = 2 AndAlso WorkVer = cSystemDef.WORK_VER.Ver3_xxUpper Then
                     lstItem.Add(mstrFunEdit(iChoose, IIf(TypeCP = cLimitParam200.CP_TYPE.Normal_Mode, 0, 1)))
                 Else
                     lstItem.Add(mstrFunNormal(iChoose, ii))
@@ -930,7 +930,7 @@ Public Class fWnd200SEt03
             Next
             ' Versions Ver200B and later get the five extra entries 9 to d appended. Example:
             ' Ver200B yields 9 + 5 = 14 functions.
-            If WorkVer >= cSystemDef.WORK_VER.Ver200B Then
+            If WorkVer >= cSystemDef.WORK_VER.Ver3_xxUpper Then
                 For ii As Integer = 0 To mstrFUNProcon.GetLength(1) - 1
                     lstItem.Add(mstrFUNProcon(iChoose, ii))
                 Next
@@ -941,7 +941,7 @@ Public Class fWnd200SEt03
 
         Public Function GetLocItemText(ByVal intOsLanguage As cSystemDef.OS_LANGUAGE, ByVal WorkVer As cSystemDef.WORK_VER, ByVal AllFUto2Flg As Boolean, Optional ByVal AllDIFto2Flg As Boolean = False) As String()
             Dim iChoose = 0
-            If intOsLanguage <> cSystemDef.OS_LANGUAGE.Japanese Then
+            If intOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
                 iChoose = 1
             End If
             Dim lstItem As New List(Of String)
@@ -949,7 +949,7 @@ Public Class fWnd200SEt03
             For ii As Integer = 0 To mstrLocNormal.GetLength(1) - 1
                 lstItem.Add(mstrLocNormal(iChoose, ii))
             Next
-            If WorkVer = cSystemDef.WORK_VER.Ver200B Then
+            If WorkVer = cSystemDef.WORK_VER.Ver3_xxUpper Then
                 For ii As Integer = 0 To mstrLocProcon.GetLength(1) - 1
                     lstItem.Add(mstrLocProcon(iChoose, ii))
                 Next

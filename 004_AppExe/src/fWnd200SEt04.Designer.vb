@@ -24,9 +24,9 @@ Partial Class fWnd200SEt04
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(fWnd200SEt04))
         Me.grpBase = New System.Windows.Forms.GroupBox
-        Me.ctrlBlind = New CheckBlindControl.uCheckBlindControl
+        Me.ctrlBlind = New AppExe.uCheckBlindControl
         Me.pnlEditIf = New System.Windows.Forms.Panel
-        Me.ctrlFunction = New FunctionControl.uFunctionControl
+        Me.ctrlFunction = New AppExe.uFunctionControl
         Me.pnlBase = New System.Windows.Forms.Panel
         Me.grpBase.SuspendLayout()
         Me.pnlBase.SuspendLayout()
@@ -78,8 +78,8 @@ Partial Class fWnd200SEt04
 
     End Sub
     Friend WithEvents grpBase As System.Windows.Forms.GroupBox
-    Friend WithEvents ctrlBlind As CheckBlindControl.uCheckBlindControl
-    Friend WithEvents ctrlFunction As FunctionControl.uFunctionControl
+    Friend WithEvents ctrlBlind As AppExe.uCheckBlindControl
+    Friend WithEvents ctrlFunction As AppExe.uFunctionControl
     Friend WithEvents pnlEditIf As System.Windows.Forms.Panel
     Friend WithEvents pnlBase As System.Windows.Forms.Panel
 End Class

@@ -232,7 +232,7 @@ Public Class fWnd200SEt04
         Dim clsSystemDef As New cSystemDef
         Dim strCombo() As String
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = _
             {"0:バンク0", "1:バンク1", "2:バンク2", "3:バンク3", "4:バンク4", "5:バンク5", "6:バンク6", "7:バンク7"}
         Else
@@ -241,14 +241,14 @@ Public Class fWnd200SEt04
         End If
         mctrlValue(IDX_BNK).ComboValue() = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = {"0:RUN:制御開始", "1:MAN:マニュアル", "2:RdY:制御停止", "3:tIME1:タイマ1動作", "4:tIME2:タイマ2動作", "5:tIME3:タイマ3動作"}
         Else
             strCombo = {"0:RUN:Control start", "1:MAN:Manual", "2:RdY:Control stop", "3:tIME1:Timer 1 operation", "4:tIME2:Timer 2 operation", "5:tIME3:Timer 3 operation"}
         End If
         mctrlValue(IDX__MD).ComboValue() = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = {"0:無し/無し", "1:PID制御/無し", "2:ONOFF制御/無し", "3:PID制御/PID制御", "4:PID制御/ONOFF制御", "5:ONOFF制御/ONOFF制御", "6:位置比例"}
         Else
             strCombo = {"0: Primary-None / Secondary-None", "1: Primary-PID control / Secondary-None", "2: Primary-ONOFF control / Secondary-None", "3: Primary-PID control / Secondary-PID control", _
@@ -256,7 +256,7 @@ Public Class fWnd200SEt04
         End If
         mctrlValue(IDX_CNT).ComboValue() = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             ' Kept in the shared gstrCboParamTYP because SetFunctionSettings rebuilds the TYP list
             ' from it, dropping the last entry when needed.
             gstrCboParamTYP = {"0:type A(ノーマルPID制御)", "1:type B(オーバーシュート抑制機能)", "2:type C(外乱抑制機能)"}
@@ -265,14 +265,14 @@ Public Class fWnd200SEt04
         End If
         mctrlValue(IDX_TYP).ComboValue() = clsSystemDef.ConvNarrow(gstrCboParamTYP)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = {"0:オーバーシュート抑制---弱", "1:オーバーシュート抑制---中", "2:オーバーシュート抑制---強"}
         Else
             strCombo = {"0: Overshoot suppression - moderate", "1: Overshoot suppression - intermediate", "2: Overshoot suppression - intense"}
         End If
         mctrlValue(IDX_BMD).ComboValue() = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = {"0:逆動作", "1:正動作"}
         Else
             strCombo = {"0: Reverse operation", "1: Forward operation"}
@@ -288,7 +288,7 @@ Public Class fWnd200SEt04
         Next
         mctrlValue(IDX_TUN).ComboValue() = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = _
             {"0:停止", "1:開始"}
         Else
@@ -301,7 +301,7 @@ Public Class fWnd200SEt04
         ' three digits GetValue sends.
         ReDim strCombo(499)
         For intIdx = 0 To strCombo.Length - 1
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strCombo(intIdx) = intIdx.ToString + ":分"
             Else
                 strCombo(intIdx) = intIdx.ToString + IIf(intIdx = 0 Or intIdx = 1, ":minute", ":minutes")
@@ -313,7 +313,7 @@ Public Class fWnd200SEt04
         ReDim strCombo(59)
         Array.Clear(strCombo, 0, strCombo.Length)
         For intIdx = 0 To strCombo.Length - 1
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strCombo(intIdx) = intIdx.ToString + ":秒"
             Else
                 strCombo(intIdx) = intIdx.ToString + IIf(intIdx = 0 Or intIdx = 1, ":second", ":seconds")
@@ -321,7 +321,7 @@ Public Class fWnd200SEt04
         Next
         mctrlValue(IDX_SFT).ComboValue(1) = clsSystemDef.ConvNarrow(strCombo)
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strCombo = {"0:SV単位設定", "1:上", "2:中", "3:下"}
         Else
             strCombo = {"0: SV unit setting", "1: Upper", "2: Middle", "3: Lower"}
@@ -434,7 +434,7 @@ Public Class fWnd200SEt04
 
             grpBase.Enabled = False
             For intLp = 0 To mctrlValue.Length - 1
-                If value = False Then mctrlValue(intLp).SendStatus() = cSystemDef.SEND_STATUS.NonSend
+                If value = False Then mctrlValue(intLp).SendStatus() = cSystemDef.SEND_STATUS.IDLE
             Next
             ctrlBlind.Enabled = value
             ctrlFunction.Enabled = value
@@ -745,7 +745,7 @@ Public Class fWnd200SEt04
         Dim intIdx As Integer
         intIdx = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus() = cSystemDef.SEND_STATUS.GetErr
+            mctrlValue(intIdx).SendStatus() = cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -756,7 +756,7 @@ Public Class fWnd200SEt04
         Dim intIdx As Integer
         intIdx = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus() = cSystemDef.SEND_STATUS.SetErr
+            mctrlValue(intIdx).SendStatus() = cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -1167,7 +1167,7 @@ Public Class fWnd200SEt04
             ' values, later ones are left as they were, and the message names this form.
             Dim strMsg As String
             Dim strCaption As String
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" + ControlChars.CrLf _
                        + "表示の更新ができません。" + ControlChars.CrLf _
                        + ex.Message + ControlChars.CrLf _
@@ -1194,7 +1194,7 @@ Public Class fWnd200SEt04
         If mblnRefleshFlg = True Then Return
         Dim clsSystemDef As New cSystemDef
         Dim strName As String
-        Dim ctrlSV As ButtonControl.uEditIfControl
+        Dim ctrlSV As uEditIfControl
 
         ctrlSV = sender
         strName = ctrlSV.Name
@@ -1372,7 +1372,7 @@ Public Class fWnd200SEt04
         Dim intScrollPoint As Integer
         ' The row index comes from the last two characters of the control name set in InitControl,
         ' e.g. "ctrlValue 27" gives 27, which is FA1.
-        strCtrlName = CType(sender, ButtonControl.uEditIfControl).Name
+        strCtrlName = CType(sender, uEditIfControl).Name
         '配列添え字を取り出す
         intIdx = CInt(strCtrlName.Substring(strCtrlName.Length - 2, 2))
         'ヘルプページＮＯ選択
@@ -1496,7 +1496,7 @@ Public Class fWnd200SEt04
         Dim blnVal As Boolean = True
 
         'Ver2301以前の時は使用不能
-        If intWorkVer = cSystemDef.WORK_VER.SPEC400SDVER2301 Then blnVal = False
+        If intWorkVer = cSystemDef.WORK_VER.Ver2_06Under Then blnVal = False
         mctrlValue(IDX_TS1).Enabled = blnVal  '主制御ループ異常PV判定閾値
         mctrlValue(IDX_MS1).Enabled = blnVal  '主制御ループ異常MV判定閾値
         mctrlValue(IDX_PS1).Enabled = blnVal  '主制御ループ異常PV変化量判定閾値
@@ -1504,7 +1504,7 @@ Public Class fWnd200SEt04
         mctrlValue(IDX_MS2).Enabled = blnVal  '副制御ループ異常MV判定閾値
         mctrlValue(IDX_PS2).Enabled = blnVal  '副制御ループ異常PV変化量判定閾値
 
-        If intWorkVer = cSystemDef.WORK_VER.SPEC400SDVER2501 Then
+        If intWorkVer = cSystemDef.WORK_VER.Ver3_xxUpper Then
             '使用可
             mctrlValue(1).Enabled = True
             mctrlValue(IDX_ND1).Enabled = True
@@ -1869,7 +1869,7 @@ Public Class fWnd200SEt04
         mctrlValue(IDX__C2).IsUnit = gstrUnitCFD(intWork)
         mctrlValue(IDX_CP2).IsUnit = gstrUnitCFD(intWork)
         mctrlValue(IDX__DB).IsUnit = gstrUnitCFD(intWork)
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             ' RMP is a rate, so it shows the same unit per minute.
             mctrlValue(IDX_RMP).IsUnit = gstrUnitCFD(intWork) + "/分"
         Else

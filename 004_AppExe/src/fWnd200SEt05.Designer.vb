@@ -110,7 +110,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.Tag = ""
         Me.ctrlValue07.TextLength = 32767
@@ -146,7 +146,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue12.Name = "ctrlValue12"
         Me.ctrlValue12.SelectEnabled = True
         Me.ctrlValue12.SelectVisible = True
-        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue12.SetValueEnabled = True
         Me.ctrlValue12.Tag = ""
         Me.ctrlValue12.TextLength = 32767
@@ -182,7 +182,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue11.Name = "ctrlValue11"
         Me.ctrlValue11.SelectEnabled = True
         Me.ctrlValue11.SelectVisible = True
-        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue11.SetValueEnabled = True
         Me.ctrlValue11.Tag = ""
         Me.ctrlValue11.TextLength = 32767
@@ -218,7 +218,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue10.Name = "ctrlValue10"
         Me.ctrlValue10.SelectEnabled = True
         Me.ctrlValue10.SelectVisible = True
-        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue10.SetValueEnabled = True
         Me.ctrlValue10.Tag = ""
         Me.ctrlValue10.TextLength = 32767
@@ -254,7 +254,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.Tag = ""
         Me.ctrlValue09.TextLength = 32767
@@ -290,7 +290,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.Tag = ""
         Me.ctrlValue08.TextLength = 32767
@@ -326,7 +326,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -362,7 +362,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -398,7 +398,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -434,7 +434,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.Tag = ""
         Me.ctrlValue06.TextLength = 32767
@@ -470,7 +470,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -506,7 +506,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.Tag = ""
         Me.ctrlValue04.TextLength = 32767
@@ -542,7 +542,7 @@ Partial Class fWnd200SEt05
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.Tag = ""
         Me.ctrlValue05.TextLength = 32767

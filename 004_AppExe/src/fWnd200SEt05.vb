@@ -149,7 +149,7 @@ Public Class fWnd200SEt05
 
         ' The first OxF list is built as if the output were not analog, so item 17 is absent until
         ' ChangeComboBoxItem rebuilds the list with the real output type.
-        lColletion.AddRange(ComboItem.GetOxFItemText(gintOsLanguage, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.PROCON, _
+        lColletion.AddRange(ComboItem.GetOxFItemText(gintOsLanguage, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper, _
                                                          cTypeParam200.OUT_TYPE.None, cLimitParam200.CP_TYPE.Normal_Mode))
 
 
@@ -159,7 +159,7 @@ Public Class fWnd200SEt05
 
         Dim strX As String()
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:全モード", _
                                      "1:RUN/MANモードのみ", _
                                      "2:RUNモードのみ"}
@@ -173,7 +173,7 @@ Public Class fWnd200SEt05
         ' follows ComboCount in the designer: three for Ex1, Ex2 and Ex3, and two for Ex4 and TRx.
         mctrlValue(1)(0) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:保持", _
                                 "2:待機", _
@@ -195,7 +195,7 @@ Public Class fWnd200SEt05
 
         mctrlValue(1)(1) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                             "1:偏差上下限", _
                             "2:偏差上限", _
@@ -219,7 +219,7 @@ Public Class fWnd200SEt05
 
         mctrlValue(1)(2) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:全モード", _
                             "1:RUN/MANモードのみ", _
                             "2:RUNモードのみ"}
@@ -231,7 +231,7 @@ Public Class fWnd200SEt05
 
         mctrlValue(6)(0) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:保持", _
                                 "2:ディレイ", _
@@ -245,7 +245,7 @@ Public Class fWnd200SEt05
 
         mctrlValue(6)(1) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:有り"}
         Else
@@ -255,7 +255,7 @@ Public Class fWnd200SEt05
 
         mctrlValue(6)(2) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:全モード", _
                                 "1:RUN/MANモードのみ", _
                                 "2:RUNモードのみ"}
@@ -266,7 +266,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(7)(0) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:保持", _
                                 "2:ディレイ", _
@@ -279,7 +279,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(7)(1) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:CT1異常", _
                                 "2:CT2異常", _
@@ -292,7 +292,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(7)(2) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:保持"}
         Else
@@ -301,7 +301,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(8)(0) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:無し", _
                                 "1:有り"}
         Else
@@ -310,7 +310,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(8)(1) = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:ノーマルオープン", _
                                 "1:ノーマルクローズ"}
         Else
@@ -319,7 +319,7 @@ Public Class fWnd200SEt05
         End If
         mctrlValue(9).ComboValue = MyCs2000.ConvNarrow(strX)
 
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             strX = New String() {"0:正動作", _
                     "1:逆動作"}
         Else
@@ -329,7 +329,7 @@ Public Class fWnd200SEt05
         mctrlValue(IDX_TRx)(0) = MyCs2000.ConvNarrow(strX)
 
         ' TRx items start at "1:", not "0:".
-        lColletion.AddRange(ComboItem.GetTRxItemText(gintOsLanguage, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.PROCON))
+        lColletion.AddRange(ComboItem.GetTRxItemText(gintOsLanguage, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper))
         mctrlValue(IDX_TRx)(1) = MyCs2000.ConvNarrow(lColletion.ToArray)
 
     End Sub
@@ -419,7 +419,7 @@ Public Class fWnd200SEt05
 
             Dim lColletion As New List(Of String)
 
-            If intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE Then intLang = 1
+            If intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then intLang = 1
             For i As Integer = 0 To mstrOxFNormal.GetLength(1) - 1
                 lColletion.Add(mstrOxFNormal(intLang, i))
             Next
@@ -428,7 +428,7 @@ Public Class fWnd200SEt05
                 lColletion.Add(mstrOxFAnalogOut(intLang, 0))
             End If
 
-            If (WorkVer >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.PROCON) Then
+            If (WorkVer >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper) Then
                 lColletion.Add(mstrOxFProcon(intLang, 0))
             End If
 
@@ -441,14 +441,14 @@ Public Class fWnd200SEt05
 
             Dim lColletion As New List(Of String)
 
-            If intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE Then intLang = 1
+            If intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then intLang = 1
             For i As Integer = 0 To mstrTRxNormal.GetLength(1) - 1
                 lColletion.Add(mstrTRxNormal(intLang, i))
             Next
 
             ' Item 5 is added only when WorkVer equals PROCON exactly, unlike the OxF test, which
             ' also accepts later versions.
-            If (WorkVer = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.PROCON) Then
+            If (WorkVer = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper) Then
                 lColletion.Add(mstrTRxProcon(intLang, 0))
             End If
 
@@ -637,7 +637,7 @@ Public Class fWnd200SEt05
             mctrlValue(IDX_TLx).CaptionButton = mstrCaption(IDX_TLx)
             mctrlValue(IDX_TLx).IsUnit = mstrUnit(CInt(gintOsLanguage), IDX_TLx)
 
-            If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE) Then
+            If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
                 ' The set number is the output number plus 4 as two digits, so output 1 is titled
                 ' "SEt05" and output 2 "SEt06".
                 grpBase.Text = MyCs2000.ConvNarrow("出力" & strIndex & "種類設定(SEt" & _
@@ -691,7 +691,7 @@ Public Class fWnd200SEt05
             grpBase.Enabled = False
             Dim I As Integer
             For I = 0 To mctrlValue.Length - 1
-                If Not Value Then mctrlValue(I).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Normal
+                If Not Value Then mctrlValue(I).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
             Next
             ctrlBlind.Enabled = Value
             ctrlFunction.Enabled = Value
@@ -985,7 +985,7 @@ Public Class fWnd200SEt05
         idx = System.Array.IndexOf(mstrCommand, strCommand)
         ' Errors for commands not on this screen give index -1 and are ignored.
         If idx >= 0 Then
-            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Error
+            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
 
 
@@ -996,7 +996,7 @@ Public Class fWnd200SEt05
 
         idx = System.Array.IndexOf(mstrCommand, strCommand)
         If idx >= 0 Then
-            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Sending
+            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -1149,7 +1149,7 @@ Public Class fWnd200SEt05
             ctrlBlind.IsBlindChecked = MyCs2000.ConvBoolean(intBlind(idx))
 
         Catch ex As Exception
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 Call MessageBox.Show("設定データが不正です。" & vbCrLf _
                                         & "表示の更新ができません。" & vbCrLf _
                                         & ex.Message & vbCrLf & Me.Name, "表示更新エラー", _
@@ -1529,7 +1529,7 @@ Public Class fWnd200SEt05
             End If
         Next I
 
-        blnEnabled = CBool(IIf(intKeyLoc = SystemDef.SystemDefWrap.cSystemDef.LOC_PARAM.LOC_LOCK, False, True))
+        blnEnabled = CBool(IIf(intKeyLoc = SystemDef.SystemDefWrap.cSystemDef.KEYLOCK.KEY_ON, False, True))
         ctrlFunction.KeyLoc = blnEnabled
         ctrlBlind.KeyLoc = intKeyLoc
 
@@ -1618,16 +1618,16 @@ Public Class fWnd200SEt05
                     Case IDX_ExH
                         ' The range is assigned before the value, so the value is applied under
                         ' the new limits.
-                        mctrlValue(IDX_ExH).LimitParam = item.LimitParam()
+                        mctrlValue(IDX_ExH).LimitParam = item.LimitParam
                         mctrlValue(IDX_ExH).IsNumericValue = item.EditValue.decParam
                     Case IDX_ExL
-                        mctrlValue(IDX_ExL).LimitParam = item.LimitParam()
+                        mctrlValue(IDX_ExL).LimitParam = item.LimitParam
                         mctrlValue(IDX_ExL).IsNumericValue = item.EditValue.decParam
                     Case IDX_ExC
-                        mctrlValue(IDX_ExC).LimitParam = item.LimitParam()
+                        mctrlValue(IDX_ExC).LimitParam = item.LimitParam
                         mctrlValue(IDX_ExC).IsNumericValue = item.EditValue.decParam
                     Case IDX_ExT
-                        mctrlValue(IDX_ExT).LimitParam = item.LimitParam()
+                        mctrlValue(IDX_ExT).LimitParam = item.LimitParam
                         mctrlValue(IDX_ExT).IsNumericValue = item.EditValue.decParam
                     Case IDX_Ex2
                         mctrlValue(IDX_Ex2).IsComboValueString(0) = item.EditValue.strIdx(0)
@@ -1646,12 +1646,12 @@ Public Class fWnd200SEt05
                         mctrlValue(IDX_TRx).IsComboValueString(0) = item.EditValue.strIdx(0)
                         mctrlValue(IDX_TRx).IsComboValueString(1) = item.EditValue.strIdx(1)
                     Case IDX_THx
-                        mctrlValue(IDX_THx).LimitParam() = item.LimitParam()
+                        mctrlValue(IDX_THx).LimitParam() = item.LimitParam
                         ' For the scaling limits, the value returned by SetNumericValue is written
                         ' back to mclsLimitParam.
                         mclsLimitParam.ValTHx(mintOutpNo - 1) = mctrlValue(IDX_THx).SetNumericValue(item.EditValue.decParam, item.LimitParam)
                     Case IDX_TLx
-                        mctrlValue(IDX_TLx).LimitParam() = item.LimitParam()
+                        mctrlValue(IDX_TLx).LimitParam() = item.LimitParam
                         mclsLimitParam.ValTLx(mintOutpNo - 1) = mctrlValue(IDX_TLx).SetNumericValue(item.EditValue.decParam, item.LimitParam)
                 End Select
             End If

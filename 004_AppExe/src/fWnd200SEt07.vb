@@ -118,10 +118,10 @@ Public Class fWnd200SEt07
 
         lst_oxFCombox.AddRange(clsCombo.GetOxFItemText( _
                                mMemo.gintOsLanguage _
-                           , WORK_VER.ProCon _
+                           , WORK_VER.Ver3_xxUpper _
                            , cLimitParam200.CP_TYPE.Normal_Mode)
                     )
-        ' The first list always uses WORK_VER.ProCon, so the extra entry is present until
+        ' The first list always uses WORK_VER.Ver3_xxUpper, so the extra entry is present until
         ' ChangeComboBoxItem rebuilds the list on the first refresh.
         mctrlValue(IDX_OxF).ComboValue = clsSysDef.ConvNarrow(lst_oxFCombox.ToArray())
 
@@ -129,7 +129,7 @@ Public Class fWnd200SEt07
         '--- Ex_(1) ----------------- Start
 
         Dim Ex_1_0_Items() As String
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_1_0_Items = New String() {"0:全モード", _
                                          "1:RUN/MANモードのみ", _
                                          "2:RUNモードのみ"}
@@ -144,7 +144,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_1_1_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_1_1_Items = New String() {"0:無し", _
                                          "1:保持", _
                                          "2:待機", _
@@ -168,7 +168,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_1_2_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_1_2_Items = New String() {"0:無し", _
                                          "1:偏差上下限", _
                                          "2:偏差上限", _
@@ -197,7 +197,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_2_0_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_2_0_Items = New String() {"0:全モード", _
                                          "1:RUN/MANモードのみ", _
                                          "2:RUNモードのみ"}
@@ -211,7 +211,7 @@ Public Class fWnd200SEt07
         Dim Ex_2_1_Items() As String
 
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_2_1_Items = New String() {"0:無し", _
                                          "1:保持", _
                                          "2:ディレイ", _
@@ -225,7 +225,7 @@ Public Class fWnd200SEt07
         mctrlValue(IDX_Ex2)(1) = clsSysDef.ConvNarrow(Ex_2_1_Items)
 
         Dim Ex_2_2_Items() As String
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_2_2_Items = New String() {"0:無し", _
                                          "1:有り"}
         Else
@@ -239,7 +239,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_3_0_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_3_0_Items = New String() {"0:全モード", _
                                          "1:RUN/MANモードのみ", _
                                          "2:RUNモードのみ"}
@@ -252,7 +252,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_3_1_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_3_1_Items = New String() {"0:無し", _
                                          "1:保持", _
                                          "2:ディレイ", _
@@ -267,7 +267,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_3_2_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_3_2_Items = New String() {"0:無し", _
                                          "1:CT1異常", _
                                          "2:CT2異常", _
@@ -284,7 +284,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_4_0_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_4_0_Items = New String() {"0:無し", _
                                          "1:保持"}
         Else
@@ -297,7 +297,7 @@ Public Class fWnd200SEt07
 
         Dim Ex_4_1_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             Ex_4_1_Items = New String() {"0:無し", _
                                          "1:有り"}
         Else
@@ -310,7 +310,7 @@ Public Class fWnd200SEt07
 
         Dim ExP_0_Items() As String
 
-        If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+        If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
             ExP_0_Items = New String() {"0:ノーマルオープン", _
                                          "1:ノーマルクローズ"}
         Else
@@ -500,7 +500,7 @@ Public Class fWnd200SEt07
             Me.mctrlValue(IDX_ExP).CaptionButton = mstrCaption(IDX_ExP)
             Me.mctrlValue(IDX_ExP).IsUnit = mstrUnit(mMemo.gintOsLanguage, IDX_ExP)
 
-            If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+            If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
                 ' The set number shown is the output number plus 4 in two digits, so output 3
                 ' gives "SEt07".
                 grpBase.Text = clsSysDef.ConvNarrow("出力" & strOutNo & "種類設定" & "(SEt" & Format(Me.mintOutpNo + 4, "00") & ")")
@@ -571,7 +571,7 @@ Public Class fWnd200SEt07
             For idx As Integer = 0 To mctrlValue.Length - 1
 
                 ' Disabling clears every item's send status; enabling leaves it as it is.
-                If value = False Then mctrlValue(idx).SendStatus = SEND_STATUS.None
+                If value = False Then mctrlValue(idx).SendStatus = SEND_STATUS.IDLE
 
             Next
 
@@ -873,7 +873,7 @@ Public Class fWnd200SEt07
         intIndex = Array.IndexOf(Me.mstrCommand, strCommand)
         ' Commands that do not belong to this form give index -1 and are ignored.
         If intIndex >= 0 Then
-            Me.mctrlValue(intIndex).SendStatus = SEND_STATUS.GetError
+            Me.mctrlValue(intIndex).SendStatus = SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -886,7 +886,7 @@ Public Class fWnd200SEt07
         ' パラメータ送信に失敗した場合、エラーとする
         intIndex = Array.IndexOf(Me.mstrCommand, strCommand)
         If intIndex >= 0 Then
-            Me.mctrlValue(intIndex).SendStatus = SEND_STATUS.SetError
+            Me.mctrlValue(intIndex).SendStatus = SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -1037,7 +1037,7 @@ Public Class fWnd200SEt07
             Dim msg As String
             Dim ttl As String
 
-            If mMemo.gintOsLanguage = OS_LANGUAGE.Japan Then
+            If mMemo.gintOsLanguage = OS_LANGUAGE.JPN Then
                 msg = "設定データが不正です。" & vbCrLf & _
                       "表示の更新ができません。" & vbCrLf & _
                       ex.Message & vbCrLf & _
@@ -1405,7 +1405,7 @@ Public Class fWnd200SEt07
     ''' 設定パラメータの値を表示に反映する
     ''' </summary>
     ''' <remarks></remarks>
-    Public Sub RefleshValue(Optional ByVal intShowMsg As Integer = LimitMessage.None)
+    Public Sub RefleshValue(Optional ByVal intShowMsg As Integer = uEditIfControl.LIMIT_MESSAGE.NONE)
 
         ' RefleshValue sets mblnRefleshFlg while it loads the controls. During that time the combo
         ' and numeric change handlers return at once, so values pushed into the controls are not
@@ -1507,7 +1507,7 @@ Public Class fWnd200SEt07
         '----------------------------
         'PVの範囲表示
         '----------------------------
-        clsSysDef.SetLimitMessageState(mctrlValue, LimitMessage.OnChoose)
+        clsSysDef.SetLimitMessageState(mctrlValue, uEditIfControl.LIMIT_MESSAGE.ON_CHOOSE)
 
     End Sub
 
@@ -1596,7 +1596,7 @@ Public Class fWnd200SEt07
 
             Dim intLang_index As Integer = 0
             ' Any language other than Japanese uses the English row.
-            If intOsLanguage <> OS_LANGUAGE.Japan Then intLang_index = 1
+            If intOsLanguage <> OS_LANGUAGE.JPN Then intLang_index = 1
 
             Dim lst_oxFCombox As New List(Of String)
 
@@ -1606,7 +1606,7 @@ Public Class fWnd200SEt07
 
             ' This relies on the WORK_VER order: ProCon and every later version get the extra
             ' entry.
-            If WorkVer >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.ProCon Then
+            If WorkVer >= SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
                 lst_oxFCombox.Add(Me.mstrOxFProcon(intLang_index, 0))
             End If
 

@@ -150,7 +150,7 @@ Public Class fWnd200SEt12
     Private Sub SetComboItem()
 
         Dim cSysDef As New SystemDef.SystemDefWrap.cSystemDef
-        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             ' The list is in OUT1 to OUT7 order. OnValChanged_AnalogOut1234567 picks items from it
             ' by position, so the order must stay as it is.
             Me.strParam_CICombox = New String() {"1:OUT1に接続(D0の場合設定可)", "2:OUT2に接続(D0の場合設定可)", "3:OUT3に接続(オプション有りの場合設定可)", "4:OUT4に接続(オプション有りの場合設定可)", _
@@ -287,7 +287,7 @@ Public Class fWnd200SEt12
                 If Value = False Then
                     '取りやめにてエラーメッセージ削除
 
-                    mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_NONE
+                    mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
 
@@ -529,7 +529,7 @@ Public Class fWnd200SEt12
         If intIdx >= 0 Then
             ' A failed receive marks the row with the receive status, and a failed send marks it
             ' with the send status.
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_RECEIVE
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
 
     End Sub
@@ -540,7 +540,7 @@ Public Class fWnd200SEt12
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
 
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.STS_SEND
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
 
     End Sub
@@ -647,7 +647,7 @@ Public Class fWnd200SEt12
             Me.ctrlBlind.IsBlindChecked = cSysDef.ConvBoolean(intBlind(intIdx))
 
         Catch ex As System.Exception
-            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbNewLine & "表示の更新ができません。" & vbNewLine & ex.Message & vbNewLine & Me.Name
                 strTitle = "表示更新エラー"
             Else

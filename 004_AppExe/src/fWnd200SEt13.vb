@@ -65,7 +65,7 @@ Public Class fWnd200SEt13
             For intCnt = 0 To mctrlValue.Length - 1
                 If value = False Then
                     ' Disabling the page clears any send or receive error mark.
-                    mctrlValue(intCnt).SendStatus = SEND_STATUS.None
+                    mctrlValue(intCnt).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = value
@@ -106,9 +106,9 @@ Public Class fWnd200SEt13
             Dim intIndex As Integer = Array.IndexOf(mstrCommand, strCmd)
             ' An unknown command gives index -1 and throws here.
             If mctrlValue(intIndex).IsSelectChecked = True Then
-                Return SELECT_STATE.SETVALUE
+                Return SELECT_STATE.STATE_SELECT_ON
             Else
-                Return SELECT_STATE.NOTSETVALUE
+                Return SELECT_STATE.STATE_SELECT_OFF
             End If
         End Get
     End Property
@@ -120,9 +120,9 @@ Public Class fWnd200SEt13
             Dim intIndex As Integer = Array.IndexOf(mstrCommand, strCmd)
             ' A checked blind box maps to NOTBLIND, the inverse of the box state.
             If mctrlValue(intIndex).IsBlindChecked = True Then
-                Return BLIND_STATE.NOTBLIND
+                Return BLIND_STATE.STATE_BLIND_OFF
             Else
-                Return BLIND_STATE.BLIND
+                Return BLIND_STATE.STATE_BLIND_ON
             End If
         End Get
     End Property
@@ -137,10 +137,10 @@ Public Class fWnd200SEt13
                 typComboInfo(intLoopID).strCommand = mstrCommand(intLoopID)
                 typComboInfo(intLoopID).strCaption = mstrCaption(intLoopID)
                 typComboInfo(intLoopID).intComboCount = mctrlValue(intLoopID).ComboCount
-                typComboInfo(intLoopID).strItems1 = mctrlValue(intLoopID).IsComboSet(0)
-                typComboInfo(intLoopID).strItems2 = mctrlValue(intLoopID).IsComboSet(1)
-                typComboInfo(intLoopID).strItems3 = mctrlValue(intLoopID).IsComboSet(2)
-                typComboInfo(intLoopID).strItems4 = mctrlValue(intLoopID).IsComboSet(3)
+                typComboInfo(intLoopID).strItems1 = mctrlValue(intLoopID).ComboValue(0)
+                typComboInfo(intLoopID).strItems2 = mctrlValue(intLoopID).ComboValue(1)
+                typComboInfo(intLoopID).strItems3 = mctrlValue(intLoopID).ComboValue(2)
+                typComboInfo(intLoopID).strItems4 = mctrlValue(intLoopID).ComboValue(3)
                 ' Each snapshot holds the selected indexes of all four combos.
                 ReDim typComboInfo(intLoopID).intSelectedIndex(3)
                 For intLoopID2 = 0 To 3
@@ -209,7 +209,7 @@ Public Class fWnd200SEt13
 
         ' Starts with the Ver2 normal-mode list. RefleshValue replaces it with the list that
         ' matches mclsTypeParam.
-        lstStr.AddRange(objComboItem.GetDIFItemText(gintOsLanguage, WORK_VER.Ver2, cLimitParam200.CP_TYPE.Normal_Mode))
+        lstStr.AddRange(objComboItem.GetDIFItemText(gintOsLanguage, WORK_VER.Ver3_xxUpper, cLimitParam200.CP_TYPE.Normal_Mode))
 
         For intLoopID = 0 To 3
             mctrlValue(IDX_DIF)(intLoopID) = lstStr.ToArray
@@ -218,7 +218,7 @@ Public Class fWnd200SEt13
             mctrlValue(IDX_DIF).IsComboSelectedIndex(intLoopID) = 0
         Next
 
-        If gintOsLanguage = OS_LANGUAGE.Japanese Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strComboItem = New String() {"0:ｸﾛｰｽﾞｱｸﾃｨﾌﾞ", _
                                          "1:ｵｰﾌﾟﾝｱｸﾃｨﾌﾞ"}
         Else
@@ -322,7 +322,7 @@ Public Class fWnd200SEt13
 
             ' Any exception above ends here. mclsLimitParam may already hold the DIF digits while
             ' DIP was never read.
-            If gintOsLanguage = OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 Dim strMsg As String = "設定データが不正です。" & vbNewLine & _
                     "表示の更新ができません。" & vbNewLine & _
                     ex.Message & vbNewLine & _
@@ -428,14 +428,14 @@ Public Class fWnd200SEt13
         Dim intIndex As Integer = Array.IndexOf(mstrCommand, strCommand)
         ' Errors for commands of other pages are ignored.
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.RcvErr
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.GET_NG
         End If
     End Sub
 
     Private Sub mctrlMain_OnSetParamError(ByVal strCommand As String) Handles mctrlMain.OnSetParamError
         Dim intIndex As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.SndErr
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -552,20 +552,20 @@ Public Class fWnd200SEt13
         ' An input that is not available is also reset to item 0 in both rows, so an earlier
         ' choice does not stay on a disabled input.
         If Not blnDI(0) Then
-            mctrlValue(IDX_DIF).SetComboItemsIndex(0, 0)
-            mctrlValue(IDX_DIP).SetComboItemsIndex(0, 0)
+            mctrlValue(IDX_DIF).IsComboSelectedIndex(0) = 0
+            mctrlValue(IDX_DIP).IsComboSelectedIndex(0) = 0
         End If
         If Not blnDI(1) Then
-            mctrlValue(IDX_DIF).SetComboItemsIndex(1, 0)
-            mctrlValue(IDX_DIP).SetComboItemsIndex(1, 0)
+            mctrlValue(IDX_DIF).IsComboSelectedIndex(1) = 0
+            mctrlValue(IDX_DIP).IsComboSelectedIndex(1) = 0
         End If
         If Not blnDI(2) Then
-            mctrlValue(IDX_DIF).SetComboItemsIndex(2, 0)
-            mctrlValue(IDX_DIP).SetComboItemsIndex(2, 0)
+            mctrlValue(IDX_DIF).IsComboSelectedIndex(2) = 0
+            mctrlValue(IDX_DIP).IsComboSelectedIndex(2) = 0
         End If
         If Not blnDI(3) Then
-            mctrlValue(IDX_DIF).SetComboItemsIndex(3, 0)
-            mctrlValue(IDX_DIP).SetComboItemsIndex(3, 0)
+            mctrlValue(IDX_DIF).IsComboSelectedIndex(3) = 0
+            mctrlValue(IDX_DIP).IsComboSelectedIndex(3) = 0
         End If
     End Sub
 
@@ -723,7 +723,7 @@ Public Class fWnd200SEt13
         Public Function GetDIFItemText(ByVal intOsLanguage As OS_LANGUAGE, ByVal WorkVer As WORK_VER, ByVal TypeCP As cLimitParam200.CP_TYPE) As String()
             Dim intLang As Integer = 0
             ' Any language other than Japanese uses the English row.
-            If intOsLanguage <> OS_LANGUAGE.Japanese Then
+            If intOsLanguage <> OS_LANGUAGE.JPN Then
                 intLang = 1
             End If
 
@@ -734,7 +734,7 @@ Public Class fWnd200SEt13
             For intLoopID = 0 To mstrDIFNormal.GetLength(1) - 1
                 ' On Ver2, entry 2 is replaced by index 0 of mstrDIFEdit in normal mode and by
                 ' index 1 for any other CP type.
-                If intLoopID = 2 AndAlso WorkVer = WORK_VER.Ver2 Then
+                If intLoopID = 2 AndAlso WorkVer = WORK_VER.Ver3_xxUpper Then
                     lstStr.Add(mstrDIFEdit(intLang, CInt(IIf(TypeCP = cLimitParam200.CP_TYPE.Normal_Mode, 0, 1))))
                 Else
                     lstStr.Add(mstrDIFNormal(intLang, intLoopID))
@@ -742,7 +742,7 @@ Public Class fWnd200SEt13
             Next
 
             ' Ver2 appends the items 7 to A, giving 11 items instead of 7.
-            If WorkVer = WORK_VER.Ver2 Then
+            If WorkVer = WORK_VER.Ver3_xxUpper Then
                 For intLoopID2 = 0 To mstrDIFProcon.GetLength(1) - 1
                     lstStr.Add(mstrDIFProcon(intLang, intLoopID2))
                 Next

@@ -137,7 +137,7 @@ Public Class fWnd200SEt14
             Next
 
             ' The two program-mode items are added only when the mode is PROG.
-            If WorkVer = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.PROG Then
+            If WorkVer = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
                 For idx As Integer = 0 To mstrTMFProcon.GetLength(1) - 1
                     strItems.Add(mstrTMFProcon(idxLayer, idx))
                 Next
@@ -217,11 +217,11 @@ Public Class fWnd200SEt14
         'TMFコンボアイテム
         Dim lstTMFItem As New List(Of String)
         Dim clsTmfSelecter As New ComboItemSelecter
-        lstTMFItem.AddRange(clsTmfSelecter.GetTMFItemText(gintOsLanguage, mblnDI, mblnOUT, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.MEAS, cLimitParam200.CP_TYPE.Normal_Mode))
+        lstTMFItem.AddRange(clsTmfSelecter.GetTMFItemText(gintOsLanguage, mblnDI, mblnOUT, SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver2_06Under, cLimitParam200.CP_TYPE.Normal_Mode))
         mctrlValue(IDX_TMF).ComboValue = lstTMFItem.ToArray
         'H/Mコンボアイテム
         Dim strHM() As String
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strHM = New String() {"1:時/分", "2:分/秒"}
         Else
             strHM = New String() {"1:Hour / minute", "2:Minute / second"}
@@ -230,7 +230,7 @@ Public Class fWnd200SEt14
         'ONTコンボアイテム
         ReDim strHM(99)
         For idx1 = 0 To strHM.Length - 1
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strHM(idx1) = idx1.ToString & ":時間"
 
             Else
@@ -244,7 +244,7 @@ Public Class fWnd200SEt14
         ReDim strHM(59)
         Array.Clear(strHM, 0, strHM.Length)
         For idx1 = 0 To strHM.Length - 1
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strHM(idx1) = idx1.ToString & ":分"
             Else
                 strHM(idx1) = idx1.ToString & IIf(idx1 = 0 Or idx1 = 1, ":minute", ":minutes")
@@ -359,7 +359,7 @@ Public Class fWnd200SEt14
             mctrlValue(6).CaptionButton = mstrCaption(IDX_TAI)
             mctrlValue(6).IsUnit = mstrUnit(gintOsLanguage, IDX_TAI)
 
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 ' The set number is the timer number plus IDX_EVT7 (13). Timer 1 gives "SEt14" and
                 ' timer 2 gives "SEt15".
                 grpBase.Text = cls.ConvNarrow("タイマ" & strTimerNo & "機能設定(SEt" & Format(mintTimerNo + IDX_EVT7, "00") & ")")
@@ -411,7 +411,7 @@ Public Class fWnd200SEt14
             For idx As Integer = 0 To mctrlValue.Length - 1
                 If blnValue = False Then
                     ' Disabling resets every send status to "yet".
-                    mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.yet
+                    mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = blnValue
@@ -466,11 +466,11 @@ Public Class fWnd200SEt14
             ' strCmd must be one of mstrCommand. Any other value gives index -1, and
             ' mctrlValue(-1) throws.
             If mctrlValue(idx).IsSelectChecked Then
-                ' A checked select box maps to Exec. In BlindState, a checked blind box maps to
-                ' Blind, so the two checkbox meanings are mapped in opposite ways.
-                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATUS.Exec
+                ' A checked select box maps to STATE_SELECT_ON (1). In BlindState, a checked blind box maps to
+                ' STATE_BLIND_OFF (0), so the two checkbox meanings are mapped in opposite ways.
+                Return SystemDef.SystemDefWrap.cSystemDef.SELECT_STATE.STATE_SELECT_ON
             Else
-                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATUS.Blind
+                Return SystemDef.SystemDefWrap.cSystemDef.SELECT_STATE.STATE_SELECT_OFF
             End If
         End Get
     End Property
@@ -481,9 +481,9 @@ Public Class fWnd200SEt14
 
             idx = Array.IndexOf(Of String)(mstrCommand, strCmd)
             If mctrlValue(idx).IsBlindChecked Then
-                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATUS.Blind
+                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATE.STATE_BLIND_OFF
             Else
-                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATUS.Exec
+                Return SystemDef.SystemDefWrap.cSystemDef.BLIND_STATE.STATE_BLIND_ON
             End If
         End Get
     End Property
@@ -619,7 +619,7 @@ Public Class fWnd200SEt14
         intIndex = Array.IndexOf(Of String)(mstrCommand, strCommand)
         If intIndex >= 0 Then
             ' An error for a command not on this screen is ignored.
-            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.err
+            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
 
         End If
 
@@ -636,8 +636,8 @@ Public Class fWnd200SEt14
 
         intIndex = Array.IndexOf(Of String)(mstrCommand, strCommand)
         If intIndex >= 0 Then
-            ' This marks the item as set. Commands not on this screen are ignored.
-            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.sets
+            ' This marks the item as failed to set. Commands not on this screen are ignored.
+            mctrlValue(intIndex).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
 
         End If
 
@@ -732,7 +732,7 @@ Public Class fWnd200SEt14
             idx = mctrlMain.IsSendCommandIndex(Format(mintTimerNo + IDX_EVT7, "000"))
             ctrlBlind.IsBlindChecked = cls.ConvBoolean(intBlind(idx))
         Catch ex
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strCaption = "表示更新エラー"
             Else
@@ -792,7 +792,7 @@ Public Class fWnd200SEt14
                 If old_TimeUnit(idx) < 0 Then old_TimeUnit(idx) = 0
                 ReDim strItem(old_MaxVal(idx))
                 For idxU As Integer = 0 To strItem.Length - 1
-                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                         strItem(idxU) = idxU.ToString & strTimeUnit(idx)
                     Else
                         ' In English, the suffix is worked out for each item, so 0 and 1 take the
@@ -818,7 +818,7 @@ Public Class fWnd200SEt14
                 If old_TimeUnit(idx) < 0 Then old_TimeUnit(idx) = 0
                 ReDim strItem(old_MaxVal(idx))
                 For idxU As Integer = 0 To strItem.Length - 1
-                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                         strItem(idxU) = idxU.ToString & strTimeUnit(idx)
                     Else
                         Select Case intValH_M
@@ -1048,7 +1048,7 @@ Public Class fWnd200SEt14
 
         ' Limit messages stay off while values are loaded and are turned back on only at the end
         ' of the refresh.
-        cls.SetLimitMessageState(CType(mctrlValue, Object()), MainControl.uMainControl.LM_OFF)
+        cls.SetLimitMessageState(CType(mctrlValue, Object()), SystemDef.SystemDefWrap.cSystemDef.LIMIT_MODE.LIMIT_CLEAR)
 
         dicParam = mclsLimitParam.GetSEt1xTImerxParam(idxTMx)
 
@@ -1107,7 +1107,7 @@ Public Class fWnd200SEt14
         mblnRefleshFlg = False
         ' 再描画中は書き換えチェックをおこなわないフラグをＯFF
 
-        cls.SetLimitMessageState(CType(mctrlValue, Object()), MainControl.uMainControl.LM_ON)
+        cls.SetLimitMessageState(CType(mctrlValue, Object()), SystemDef.SystemDefWrap.cSystemDef.LIMIT_MODE.LIMIT_SET)
 
 
     End Sub

@@ -130,7 +130,7 @@ Public Class fWnd200SEt17
             ' status unchanged.
             For i As Integer = 0 To mctrlValue.Length - 1
                 If Not value Then
-                    mctrlValue(i).SendStatus = SEND_STATUS.SEND_READY
+                    mctrlValue(i).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
 
@@ -416,7 +416,7 @@ Public Class fWnd200SEt17
 
         Dim strItems() As String
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"0:専用プロトコル", "1:MODBUS(RTU)", "2:MODBUS(ASCII)"}
         Else
             strItems = {"0:ALRELIA protocol", "1:MODBUS protocol (RTU mode)", "2:MODBUS protocol (ASCII mode)"}
@@ -425,7 +425,7 @@ Public Class fWnd200SEt17
         mctrlValue(IDX_PRT).ComboValue = lstBase.ConvNarrow(strItems)
 
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"N:無し", "b:有り"}
         Else
             strItems = {"N:BCC check nonexistent(settable for ALRELIA protocol)", _
@@ -435,7 +435,7 @@ Public Class fWnd200SEt17
         ' stop bit.
         mctrlValue(IDX_COM)(0) = lstBase.ConvNarrow(strItems)
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"7:7ビット", "8:8ビット"}
         Else
             strItems = {"7:Data length 7 bits", _
@@ -443,7 +443,7 @@ Public Class fWnd200SEt17
         End If
         mctrlValue(IDX_COM)(1) = lstBase.ConvNarrow(strItems)
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"N:なし", "o:奇数", "E:偶数"}
         Else
             strItems = {"N:Parity none", _
@@ -452,7 +452,7 @@ Public Class fWnd200SEt17
         End If
         mctrlValue(IDX_COM)(2) = lstBase.ConvNarrow(strItems)
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"1:1ビット", "2:2ビット"}
         Else
             strItems = {"1:Stop bit length 1 bit", _
@@ -470,7 +470,7 @@ Public Class fWnd200SEt17
                     "38" & gstrOsDecimalSymbol & "4:38400bps"}
         mctrlValue(IDX_BPS).ComboValue = lstBase.ConvNarrow(strItems)
 
-        If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strItems = {"0:書き込み禁止", _
                         "1:書き込み可", _
                         "2:同時昇温マスタ", _
@@ -622,7 +622,7 @@ Public Class fWnd200SEt17
             Dim strMsg As String
             Dim strTitle As String
 
-            If gintOsLanguage = OS_LANGUAGE.LANG_JAPANESE Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & _
                          "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strTitle = "表示更新エラー"
@@ -728,7 +728,7 @@ Public Class fWnd200SEt17
 
         ' Commands that this screen does not own are ignored.
         If inIndex >= 0 Then
-            mctrlValue(inIndex).SendStatus = SEND_STATUS.SEND_ERROR
+            mctrlValue(inIndex).SendStatus = SEND_STATUS.GET_NG
         End If
 
     End Sub
@@ -737,7 +737,7 @@ Public Class fWnd200SEt17
         Dim inIndex As Integer = Array.IndexOf(mstrCommand, strCommand)
 
         If inIndex >= 0 Then
-            mctrlValue(inIndex).SendStatus = SEND_STATUS.SEND_NOSUPPORT
+            mctrlValue(inIndex).SendStatus = SEND_STATUS.SET_NG
         End If
 
     End Sub

@@ -144,7 +144,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue12.Name = "ctrlValue12"
         Me.ctrlValue12.SelectEnabled = true
         Me.ctrlValue12.SelectVisible = false
-        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue12.SetValueEnabled = true
         Me.ctrlValue12.Tag = ""
         Me.ctrlValue12.TextLength = 4
@@ -180,7 +180,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue11.Name = "ctrlValue11"
         Me.ctrlValue11.SelectEnabled = True
         Me.ctrlValue11.SelectVisible = True
-        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue11.SetValueEnabled = True
         Me.ctrlValue11.Tag = ""
         Me.ctrlValue11.TextLength = 32767
@@ -216,7 +216,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = true
         Me.ctrlValue07.SelectVisible = true
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = true
         Me.ctrlValue07.Tag = ""
         Me.ctrlValue07.TextLength = 32767
@@ -252,7 +252,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue10.Name = "ctrlValue10"
         Me.ctrlValue10.SelectEnabled = true
         Me.ctrlValue10.SelectVisible = true
-        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue10.SetValueEnabled = true
         Me.ctrlValue10.Tag = ""
         Me.ctrlValue10.TextLength = 32767
@@ -288,7 +288,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = true
         Me.ctrlValue08.SelectVisible = true
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = true
         Me.ctrlValue08.Tag = ""
         Me.ctrlValue08.TextLength = 32767
@@ -324,7 +324,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = true
         Me.ctrlValue09.SelectVisible = true
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = true
         Me.ctrlValue09.Tag = ""
         Me.ctrlValue09.TextLength = 32767
@@ -360,7 +360,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = true
         Me.ctrlValue00.SelectVisible = true
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = true
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -396,7 +396,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = true
         Me.ctrlValue06.SelectVisible = true
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = true
         Me.ctrlValue06.Tag = ""
         Me.ctrlValue06.TextLength = 32767
@@ -432,7 +432,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = true
         Me.ctrlValue02.SelectVisible = true
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = true
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -468,7 +468,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = true
         Me.ctrlValue05.SelectVisible = true
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = true
         Me.ctrlValue05.Tag = ""
         Me.ctrlValue05.TextLength = 32767
@@ -504,7 +504,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = true
         Me.ctrlValue03.SelectVisible = true
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = true
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -540,7 +540,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = true
         Me.ctrlValue01.SelectVisible = true
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = true
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -576,7 +576,7 @@ Partial Class fWnd200SEt18
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = true
         Me.ctrlValue04.SelectVisible = true
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = true
         Me.ctrlValue04.Tag = ""
         Me.ctrlValue04.TextLength = 32767

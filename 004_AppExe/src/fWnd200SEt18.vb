@@ -194,14 +194,14 @@ Public Class fWnd200SEt18
         Dim cls As New cSystemDef
         Dim strComboValue(-1) As String
 
-        If gintSubWorkType = cSystemDef.SUBWORK_TYPE.PV Then
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintSubWorkType = cSystemDef.SUBWORK_TYPE.TTM210 Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strComboValue = {"0:緑", "1:赤", "2:橙", "3:自動(NdSPのみ)"}
             Else
                 strComboValue = {"0:Green", "1:Red", "2:Orange", "3:Automatic (NdSP only)"}
             End If
         Else
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strComboValue = {"0:点灯", "1:点滅(高速)", "2:点滅(低速)", "3:自動"}
             Else
                 strComboValue = {"0:Lighting", "1:Flashing (fast)", "2:Flashing (slow)", "3:Auto"}
@@ -210,14 +210,14 @@ Public Class fWnd200SEt18
         ' Only NdSP gets the fourth, automatic choice.
         mctrlValue(IDX_NDS).ComboValue = strComboValue
 
-        If gintSubWorkType = cSystemDef.SUBWORK_TYPE.PV Then
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintSubWorkType = cSystemDef.SUBWORK_TYPE.TTM210 Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strComboValue = {"0:緑", "1:赤", "2:橙"}
             Else
                 strComboValue = {"0:Green", "1:Red", "2:Orange"}
             End If
         Else
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strComboValue = {"0:点灯", "1:点滅(高速)", "2:点滅(低速)"}
             Else
                 strComboValue = {"0:Lighting", "1:Flashing (fast)", "2:Flashing (slow)"}
@@ -234,7 +234,7 @@ Public Class fWnd200SEt18
         mctrlValue(IDX_E3D).ComboValue = strComboValue
         mctrlValue(IDX_E4D).ComboValue = strComboValue
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strComboValue = {"0:ブラインド機能無し", "1:ブラインド機能有り"}
         Else
             strComboValue = {"0:Blind function nonexistent", "1:Blind function existent"}
@@ -242,7 +242,7 @@ Public Class fWnd200SEt18
         mctrlValue(IDX_BLD).ComboValue = strComboValue
 
 
-        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             strComboValue = {"0:工場出荷時設定", "1:バックアップ設定"}
         Else
             strComboValue = {"0:Setting at factory shipment", "1:Backup setting"}
@@ -326,7 +326,7 @@ Public Class fWnd200SEt18
             For i As Integer = 0 To mctrlValue.Length - 1
                 ' Disabling clears every row's send status.
                 If value = False Then
-                    mctrlValue(i).SendStatus = SEND_STATUS.NONE
+                    mctrlValue(i).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = value
@@ -481,7 +481,7 @@ Public Class fWnd200SEt18
         Dim strMsg As String = "バックアップ実行完了。"
         Dim strCaption As String = "バックアップ"
 
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsg = "Backup completed."
             strCaption = "Backup"
         End If
@@ -498,7 +498,7 @@ Public Class fWnd200SEt18
         Dim strMsg As String = "初期化実行完了"
         Dim strCaption As String = "初期化"
 
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsg = "Initialization completed."
             strCaption = "Initialize"
         End If
@@ -515,7 +515,7 @@ Public Class fWnd200SEt18
         intIndex = Array.IndexOf(mstrCommand, strCommand)
         ' An unknown command gives -1 and is ignored.
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.GETPARAM
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -523,7 +523,7 @@ Public Class fWnd200SEt18
         Dim intIndex As Integer
         intIndex = Array.IndexOf(mstrCommand, strCommand)
         If intIndex >= 0 Then
-            mctrlValue(intIndex).SendStatus = SEND_STATUS.SETPARM
+            mctrlValue(intIndex).SendStatus = SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -630,7 +630,7 @@ Public Class fWnd200SEt18
             intIndex = mctrlMain.IsSendCommandIndex("018")
             ctrlBlind.IsBlindChecked = cls.ConvBoolean(intBlind(intIndex))
         Catch ex As Exception
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf _
                         & "表示の更新ができません。" & vbCrLf _
                         & ex.Message & vbCrLf _
@@ -872,7 +872,7 @@ Public Class fWnd200SEt18
         Dim strUnitNo As String = mctrlValue(IDX_PAS).IsTextValue
         Dim intRes As Integer
 
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsgText = "Execute backup?"
             strCaption = "Backup"
         End If
@@ -885,7 +885,7 @@ Public Class fWnd200SEt18
                 mfrmMdiMain.ControlEnabled = False
             Else
                 'Count = 0の時、コマンドを送信していないので失敗と判断する
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strMsgText = "バックアップ処理実行に失敗しました。"
                 Else
                     strMsgText = "Backup process failed."
@@ -905,7 +905,7 @@ Public Class fWnd200SEt18
         Dim intResType As Integer = mctrlValue(IDX_RES).IsComboValue
         Dim intRes As Integer
 
-        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JAPAN Then
+        If gintOsLanguage <> cSystemDef.OS_LANGUAGE.JPN Then
             strMsgText = "Initialize?"
             strCaption = "Initialize"
         End If
@@ -917,7 +917,7 @@ Public Class fWnd200SEt18
                 mfrmMdiMain.ControlEnabled = False
             Else
                 'Count = 0の時、コマンドを送信していないので失敗と判断する
-                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JAPAN Then
+                If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                     strMsgText = "初期化処理実行に失敗しました。"
                 Else
                     strMsgText = "Initialization failed."

@@ -111,7 +111,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -153,7 +153,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -189,7 +189,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue15.Name = "ctrlValue15"
         Me.ctrlValue15.SelectEnabled = True
         Me.ctrlValue15.SelectVisible = True
-        Me.ctrlValue15.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue15.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue15.SetValueEnabled = True
         Me.ctrlValue15.Tag = ""
         Me.ctrlValue15.TextLength = 32767
@@ -225,7 +225,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -261,7 +261,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue14.Name = "ctrlValue14"
         Me.ctrlValue14.SelectEnabled = True
         Me.ctrlValue14.SelectVisible = True
-        Me.ctrlValue14.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue14.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue14.SetValueEnabled = True
         Me.ctrlValue14.Tag = ""
         Me.ctrlValue14.TextLength = 32767
@@ -297,7 +297,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -333,7 +333,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue13.Name = "ctrlValue13"
         Me.ctrlValue13.SelectEnabled = True
         Me.ctrlValue13.SelectVisible = True
-        Me.ctrlValue13.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue13.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue13.SetValueEnabled = True
         Me.ctrlValue13.Tag = ""
         Me.ctrlValue13.TextLength = 32767
@@ -369,7 +369,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.Tag = ""
         Me.ctrlValue05.TextLength = 32767
@@ -405,7 +405,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue12.Name = "ctrlValue12"
         Me.ctrlValue12.SelectEnabled = True
         Me.ctrlValue12.SelectVisible = True
-        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue12.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue12.SetValueEnabled = True
         Me.ctrlValue12.Tag = ""
         Me.ctrlValue12.TextLength = 32767
@@ -441,7 +441,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.Tag = ""
         Me.ctrlValue06.TextLength = 32767
@@ -477,7 +477,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue11.Name = "ctrlValue11"
         Me.ctrlValue11.SelectEnabled = True
         Me.ctrlValue11.SelectVisible = True
-        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue11.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue11.SetValueEnabled = True
         Me.ctrlValue11.Tag = ""
         Me.ctrlValue11.TextLength = 32767
@@ -513,7 +513,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.Tag = ""
         Me.ctrlValue07.TextLength = 32767
@@ -549,7 +549,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue10.Name = "ctrlValue10"
         Me.ctrlValue10.SelectEnabled = True
         Me.ctrlValue10.SelectVisible = True
-        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue10.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue10.SetValueEnabled = True
         Me.ctrlValue10.Tag = ""
         Me.ctrlValue10.TextLength = 32767
@@ -585,7 +585,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.Tag = ""
         Me.ctrlValue04.TextLength = 32767
@@ -621,7 +621,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.Tag = ""
         Me.ctrlValue09.TextLength = 32767
@@ -657,7 +657,7 @@ Partial Class fWnd200SEt19
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOT_SEND
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.Tag = ""
         Me.ctrlValue08.TextLength = 32767

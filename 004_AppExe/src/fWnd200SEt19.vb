@@ -319,7 +319,7 @@ Public Class fWnd200SEt19
                 If value = False Then
                     ' Disabling the form resets every slot's send status to NOT_SEND. Enabling it
                     ' leaves the status as it is.
-                    mctrlValue(i).SendStatus = SEND_STATUS.NOT_SEND
+                    mctrlValue(i).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = value
@@ -521,7 +521,7 @@ Public Class fWnd200SEt19
 
         ' Commands that do not belong to this screen give -1 and are ignored.
         If i >= 0 Then
-            mctrlValue(i).SendStatus = SEND_STATUS.RECEIVE_ERROR
+            mctrlValue(i).SendStatus = SEND_STATUS.GET_NG
         End If
     End Sub
 
@@ -534,7 +534,7 @@ Public Class fWnd200SEt19
         i = Array.IndexOf(mstrCommand, strCommand)
 
         If i >= 0 Then
-            mctrlValue(i).SendStatus = SEND_STATUS.SEND_ERROR
+            mctrlValue(i).SendStatus = SEND_STATUS.SET_NG
         End If
     End Sub
 #End Region
@@ -585,7 +585,7 @@ Public Class fWnd200SEt19
 
         Catch ex As Exception
 
-            If gintOsLanguage = OS_LANGUAGE.OS_LANGUAGE_JAPANESE Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
 
                 stMessage = "設定データが不正です。" & vbCrLf & _
                             "表示の更新ができません。" & vbCrLf & _

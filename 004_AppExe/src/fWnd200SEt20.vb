@@ -378,7 +378,7 @@ Public Class fWnd200SEt20
 
                 ' Disabling marks every slot NOSEND. Enabling leaves SendStatus as it was.
                 If Not value Then
-                    mctrlValue(intCnt).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NOSEND
+                    mctrlValue(intCnt).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
                 End If
 
             Next
@@ -562,7 +562,7 @@ Public Class fWnd200SEt20
 
         ' Commands not in mstrCommand are ignored.
         If idx >= 0 Then
-            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.PARAM_ERROR_GET
+            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
 
     End Sub
@@ -572,7 +572,7 @@ Public Class fWnd200SEt20
         Dim idx As Integer = Array.IndexOf(mstrCommand, strCommand)
 
         If idx >= 0 Then
-            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.PARAM_ERROR_SET
+            mctrlValue(idx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
 
     End Sub
@@ -617,7 +617,7 @@ Public Class fWnd200SEt20
             ' values, and a message box is shown instead of rethrowing.
             Dim strMsg As String
             Dim strCaption As String
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" + vbCrLf + "表示の更新ができません。" + vbCrLf + ex.Message + vbCrLf + Me.Name
                 strCaption = "表示更新エラー"
             Else
@@ -681,7 +681,7 @@ Public Class fWnd200SEt20
                     Dim strMsg As New Text.StringBuilder
                     Dim strCaption As String = String.Empty
 
-                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+                    If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                         strMsg.Append("SEt23[bAF] = 1 の時、SEt20[")
                         strMsg.Append(CType(objCtrl.cboValue1, ComboBox).SelectedItem)
                         strMsg.Append("]の設定は無効です。")

@@ -29,7 +29,7 @@ Partial Class fWnd200SEt22
         Me.pnlEditIf = New System.Windows.Forms.Panel()
         Me.btnGridHelp = New System.Windows.Forms.Button()
         Me.cboGridHelpSelect = New System.Windows.Forms.ComboBox()
-        Me.ctrlValue03 = New ButtonControl.uEditIfControl()
+        Me.ctrlValue03 = New AppExe.uEditIfControl()
         Me.dgdStep = New System.Windows.Forms.DataGridView()
         Me.Column1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Column2 = New System.Windows.Forms.DataGridViewComboBoxColumn()
@@ -38,11 +38,11 @@ Partial Class fWnd200SEt22
         Me.DataGridViewTextBoxColumn1 = New System.Windows.Forms.DataGridViewComboBoxColumn()
         Me.DataGridViewComboBoxColumn1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.DataGridViewComboBoxColumn2 = New System.Windows.Forms.DataGridViewComboBoxColumn()
-        Me.ctrlValue01 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue02 = New ButtonControl.uEditIfControl()
-        Me.ctrlValue00 = New ButtonControl.uEditIfControl()
-        Me.ctrlBlind = New ButtonControl.uCheckBlindControl()
-        Me.ctrlFunction = New ButtonControl.uFunctionControl()
+        Me.ctrlValue01 = New AppExe.uEditIfControl()
+        Me.ctrlValue02 = New AppExe.uEditIfControl()
+        Me.ctrlValue00 = New AppExe.uEditIfControl()
+        Me.ctrlBlind = New AppExe.uCheckBlindControl()
+        Me.ctrlFunction = New AppExe.uFunctionControl()
         Me.pnlBase.SuspendLayout()
         Me.grpBase.SuspendLayout()
         Me.pnlEditIf.SuspendLayout()
@@ -115,13 +115,13 @@ Partial Class fWnd200SEt22
         Me.ctrlValue03.IsTextValue = ""
         Me.ctrlValue03.IsUnit = "lblUnit"
         Me.ctrlValue03.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue03.ItemType = ButtonControl.uEditIfControl.ItemTypes.ComboBoxType
+        Me.ctrlValue03.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue03.LimitMessage = CType(0, Short)
         Me.ctrlValue03.LocationButtion = 176
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.Tag = ""
         Me.ctrlValue03.TextLength = 32767
@@ -209,13 +209,13 @@ Partial Class fWnd200SEt22
         Me.ctrlValue01.IsTextValue = ""
         Me.ctrlValue01.IsUnit = "lblUnit"
         Me.ctrlValue01.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue01.ItemType = ButtonControl.uEditIfControl.ItemTypes.ComboBoxType
+        Me.ctrlValue01.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue01.LimitMessage = CType(0, Short)
         Me.ctrlValue01.LocationButtion = 176
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.Tag = ""
         Me.ctrlValue01.TextLength = 32767
@@ -245,13 +245,13 @@ Partial Class fWnd200SEt22
         Me.ctrlValue02.IsTextValue = ""
         Me.ctrlValue02.IsUnit = "lblUnit"
         Me.ctrlValue02.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue02.ItemType = ButtonControl.uEditIfControl.ItemTypes.TimeBoxType
+        Me.ctrlValue02.ItemType = AppExe.uEditIfControl.ITEM_TYPE.CONTROL_ITEM
         Me.ctrlValue02.LimitMessage = CType(0, Short)
         Me.ctrlValue02.LocationButtion = 176
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.Tag = ""
         Me.ctrlValue02.TextLength = 32767
@@ -281,13 +281,13 @@ Partial Class fWnd200SEt22
         Me.ctrlValue00.IsTextValue = ""
         Me.ctrlValue00.IsUnit = "lblUnit"
         Me.ctrlValue00.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue00.ItemType = ButtonControl.uEditIfControl.ItemTypes.ComboBoxType
+        Me.ctrlValue00.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue00.LimitMessage = CType(0, Short)
         Me.ctrlValue00.LocationButtion = 176
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NONE
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.Tag = ""
         Me.ctrlValue00.TextLength = 32767
@@ -324,11 +324,11 @@ Partial Class fWnd200SEt22
     Friend WithEvents pnlBase As System.Windows.Forms.Panel
     Friend WithEvents grpBase As System.Windows.Forms.GroupBox
     Friend WithEvents pnlEditIf As System.Windows.Forms.Panel
-    Friend WithEvents ctrlValue01 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue02 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlValue00 As ButtonControl.uEditIfControl
-    Friend WithEvents ctrlBlind As ButtonControl.uCheckBlindControl
-    Friend WithEvents ctrlFunction As ButtonControl.uFunctionControl
+    Friend WithEvents ctrlValue01 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue02 As AppExe.uEditIfControl
+    Friend WithEvents ctrlValue00 As AppExe.uEditIfControl
+    Friend WithEvents ctrlBlind As AppExe.uCheckBlindControl
+    Friend WithEvents ctrlFunction As AppExe.uFunctionControl
     Friend WithEvents dgdStep As System.Windows.Forms.DataGridView
     Friend WithEvents Column1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents Column2 As System.Windows.Forms.DataGridViewComboBoxColumn
@@ -337,7 +337,7 @@ Partial Class fWnd200SEt22
     Friend WithEvents DataGridViewTextBoxColumn1 As System.Windows.Forms.DataGridViewComboBoxColumn
     Friend WithEvents DataGridViewComboBoxColumn1 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents DataGridViewComboBoxColumn2 As System.Windows.Forms.DataGridViewComboBoxColumn
-    Friend WithEvents ctrlValue03 As ButtonControl.uEditIfControl
+    Friend WithEvents ctrlValue03 As AppExe.uEditIfControl
     Friend WithEvents btnGridHelp As System.Windows.Forms.Button
     Friend WithEvents cboGridHelpSelect As System.Windows.Forms.ComboBox
 

@@ -731,7 +731,7 @@ Public Class fWnd200SEt22
 
 
         Select Case intSendStatus
-            Case SEND_STATUS.NONE
+            Case SEND_STATUS.IDLE
                 '送信していない
                 '選択されていたら清録(Yellow)
                 '選択されていなかったらWhite
@@ -740,11 +740,11 @@ Public Class fWnd200SEt22
                 Else
                     dgdStep.Rows(intRowIdx).Cells(iGargetCol).Style.BackColor = Color.White
                 End If
-            Case SEND_STATUS.SEND_SUCCESS
+            Case SEND_STATUS.GET_NG
                 '送信した、レスポンス成功、制御値
                 '緑(Lime)
                 dgdStep.Rows(intRowIdx).Cells(iGargetCol).Style.BackColor = Color.Lime
-            Case SEND_STATUS.SEND_FUILURE
+            Case SEND_STATUS.SET_NG
                 '送信した、レスポンス失敗、制御値外
                 '赤(Red)
                 dgdStep.Rows(intRowIdx).Cells(iGargetCol).Style.BackColor = Color.Red
@@ -812,7 +812,7 @@ Public Class fWnd200SEt22
 
             For i = 0 To mctrlValue.Length - 1
                 If Not value Then
-                    mctrlValue(i).SendStatus = SEND_STATUS.NONE
+                    mctrlValue(i).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
 
@@ -822,7 +822,7 @@ Public Class fWnd200SEt22
                 ' select state.
                 For i = 0 To Convert.ToInt32(mctrlValue(0).IsNumericValue) - 1
                     For j = 0 To 2
-                        Call SetGridStepCellBackColor(i, j, SEND_STATUS.NONE)
+                        Call SetGridStepCellBackColor(i, j, SEND_STATUS.IDLE)
                     Next
                 Next
             End If
@@ -999,10 +999,10 @@ Public Class fWnd200SEt22
                 objList(intIdx).strCommand = mstrCommand(intIdx)
                 objList(intIdx).strCaption = mstrCaption(intIdx)
                 objList(intIdx).intComboCount = mctrlValue(intIdx).ComboCount
-                objList(intIdx).strItems1 = mctrlValue(intIdx).IsComboValue(0)
-                objList(intIdx).strItems2 = mctrlValue(intIdx).IsComboValue(1)
-                objList(intIdx).strItems3 = mctrlValue(intIdx).IsComboValue(2)
-                objList(intIdx).strItems4 = mctrlValue(intIdx).IsComboValue(3)
+                objList(intIdx).strItems1 = mctrlValue(intIdx).ComboValue(0)
+                objList(intIdx).strItems2 = mctrlValue(intIdx).ComboValue(1)
+                objList(intIdx).strItems3 = mctrlValue(intIdx).ComboValue(2)
+                objList(intIdx).strItems4 = mctrlValue(intIdx).ComboValue(3)
 
                 ReDim objList(intIdx).intSelectedIndex(3)
                 For intIdx2 = 0 To 3
@@ -1123,7 +1123,7 @@ Public Class fWnd200SEt22
             ' follows.
             Case COL_SBX_SELECT
                 'SBx
-                Call SetGridStepCellBackColor(e.RowIndex, 0, SEND_STATUS.NONE)
+                Call SetGridStepCellBackColor(e.RowIndex, 0, SEND_STATUS.IDLE)
                 Exit Sub
             Case COL_SBX_VALUE
                 'SBx
@@ -1180,14 +1180,14 @@ Public Class fWnd200SEt22
                 mblnSSxEditEnd = False
             Case COL_SSX_SELECT
                 'SSx
-                Call SetGridStepCellBackColor(e.RowIndex, 1, SEND_STATUS.NONE)
+                Call SetGridStepCellBackColor(e.RowIndex, 1, SEND_STATUS.IDLE)
                 Exit Sub
             Case COL_SSX_BLIND
                 'SSxブラインド
                 Exit Sub
             Case COL_STX_SELECT
                 'STx
-                Call SetGridStepCellBackColor(e.RowIndex, 2, SEND_STATUS.NONE)
+                Call SetGridStepCellBackColor(e.RowIndex, 2, SEND_STATUS.IDLE)
                 Exit Sub
             Case COL_STX_VALUE
                 'STx
@@ -1498,7 +1498,7 @@ Public Class fWnd200SEt22
 
         ' Only RCM1000 keeps the items and grid usable. Any other version disables them and clears
         ' all blind ticks.
-        If intWorkVer <> WORK_VER.RCM1000 Then
+        If intWorkVer <> WORK_VER.Ver3_xxUpper Then
             blnEnabled = False
         End If
 
@@ -1641,7 +1641,7 @@ Public Class fWnd200SEt22
         intIdx = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
             'システムパラメータ
-            mctrlValue(intIdx).SendStatus = SEND_STATUS.SEND_SUCCESS
+            mctrlValue(intIdx).SendStatus = SEND_STATUS.GET_NG
         Else
             ' Only names in mstrStepCommand reach the step parsing below.
             intIdx = Array.IndexOf(mstrStepCommand, strCommand)
@@ -1651,11 +1651,11 @@ Public Class fWnd200SEt22
                 intIdx = CType(strCommand.Substring(2, 1), Integer) - 1
                 Select Case strCommand
                     Case "SB1", "SB2", "SB3", "SB4", "SB5", "SB6", "SB7", "SB8"
-                        Call SetGridStepCellBackColor(intIdx, 0, SEND_STATUS.SEND_SUCCESS)
+                        Call SetGridStepCellBackColor(intIdx, 0, SEND_STATUS.GET_NG)
                     Case "SS1", "SS2", "SS3", "SS4", "SS5", "SS6", "SS7", "SS8"
-                        Call SetGridStepCellBackColor(intIdx, 1, SEND_STATUS.SEND_SUCCESS)
+                        Call SetGridStepCellBackColor(intIdx, 1, SEND_STATUS.GET_NG)
                     Case "ST1", "ST2", "ST3", "ST4", "ST5", "ST6", "ST7", "ST8" 'ＳＴは時間のため、１桁送り
-                        Call SetGridStepCellBackColor(intIdx, 2, SEND_STATUS.SEND_SUCCESS)
+                        Call SetGridStepCellBackColor(intIdx, 2, SEND_STATUS.GET_NG)
                 End Select
             End If
         End If
@@ -1674,7 +1674,7 @@ Public Class fWnd200SEt22
         intIdx = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
             'システムパラメータ
-            mctrlValue(intIdx).SendStatus = SEND_STATUS.SEND_FUILURE
+            mctrlValue(intIdx).SendStatus = SEND_STATUS.SET_NG
         Else
             intIdx = Array.IndexOf(mstrStepCommand, strCommand)
             'ステップパラメータ
@@ -1682,11 +1682,11 @@ Public Class fWnd200SEt22
                 intIdx = CType(strCommand.Substring(2, 1), Integer) - 1
                 Select Case strCommand
                     Case "SB1", "SB2", "SB3", "SB4", "SB5", "SB6", "SB7", "SB8"
-                        Call SetGridStepCellBackColor(intIdx, 0, SEND_STATUS.SEND_FUILURE)
+                        Call SetGridStepCellBackColor(intIdx, 0, SEND_STATUS.SET_NG)
                     Case "SS1", "SS2", "SS3", "SS4", "SS5", "SS6", "SS7", "SS8"
-                        Call SetGridStepCellBackColor(intIdx, 1, SEND_STATUS.SEND_FUILURE)
+                        Call SetGridStepCellBackColor(intIdx, 1, SEND_STATUS.SET_NG)
                     Case "ST1", "ST2", "ST3", "ST4", "ST5", "ST6", "ST7", "ST8" 'ＳＴは時間のため、１桁送り
-                        Call SetGridStepCellBackColor(intIdx, 2, SEND_STATUS.SEND_FUILURE)
+                        Call SetGridStepCellBackColor(intIdx, 2, SEND_STATUS.SET_NG)
                 End Select
             End If
         End If
@@ -1792,7 +1792,7 @@ Public Class fWnd200SEt22
                     dgdStep.Item(COL_SBX_BLIND, intRow).Value = clsCommonte.ConvBoolean(intBlind(intIdx))
 
                     '送信失敗SBX結果色を白にする
-                    Call SetGridStepCellBackColor(intRow, 0, SEND_STATUS.NONE)
+                    Call SetGridStepCellBackColor(intRow, 0, SEND_STATUS.IDLE)
                 End If
 
                 '***< SSx >--------------------------------------------------------------------------------
@@ -1832,7 +1832,7 @@ Public Class fWnd200SEt22
                     dgdStep.Item(COL_SSX_BLIND, intRow).Value = clsCommonte.ConvBoolean(intBlind(intIdx))
 
                     '送信失敗SSx結果色を白にする
-                    Call SetGridStepCellBackColor(intRow, 1, SEND_STATUS.NONE)
+                    Call SetGridStepCellBackColor(intRow, 1, SEND_STATUS.IDLE)
                 End If
 
                 '***< STx >--------------------------------------------------------------------------------
@@ -1854,7 +1854,7 @@ Public Class fWnd200SEt22
                     dgdStep.Item(COL_STX_BLIND, intRow).Value = clsCommonte.ConvBoolean(intBlind(intIdx))
 
                     '送信失敗STx結果色を白にする
-                    Call SetGridStepCellBackColor(intRow, 2, SEND_STATUS.NONE)
+                    Call SetGridStepCellBackColor(intRow, 2, SEND_STATUS.IDLE)
                 End If
 
             Next

@@ -107,13 +107,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue05.IsTextValue = ""
         Me.ctrlValue05.IsUnit = "lblUnit"
         Me.ctrlValue05.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue05.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue05.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue05.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue05.LocationButtion = 176
         Me.ctrlValue05.Name = "ctrlValue05"
         Me.ctrlValue05.SelectEnabled = True
         Me.ctrlValue05.SelectVisible = True
-        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue05.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue05.SetValueEnabled = True
         Me.ctrlValue05.TextLength = 32767
         '
@@ -141,13 +141,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue06.IsTextValue = ""
         Me.ctrlValue06.IsUnit = "lblUnit"
         Me.ctrlValue06.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue06.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue06.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue06.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue06.LocationButtion = 176
         Me.ctrlValue06.Name = "ctrlValue06"
         Me.ctrlValue06.SelectEnabled = True
         Me.ctrlValue06.SelectVisible = True
-        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue06.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue06.SetValueEnabled = True
         Me.ctrlValue06.TextLength = 32767
         '
@@ -175,13 +175,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue08.IsTextValue = ""
         Me.ctrlValue08.IsUnit = "lblUnit"
         Me.ctrlValue08.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue08.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue08.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue08.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue08.LocationButtion = 176
         Me.ctrlValue08.Name = "ctrlValue08"
         Me.ctrlValue08.SelectEnabled = True
         Me.ctrlValue08.SelectVisible = True
-        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue08.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue08.SetValueEnabled = True
         Me.ctrlValue08.TextLength = 32767
         '
@@ -209,13 +209,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue09.IsTextValue = ""
         Me.ctrlValue09.IsUnit = "lblUnit"
         Me.ctrlValue09.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue09.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue09.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue09.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue09.LocationButtion = 176
         Me.ctrlValue09.Name = "ctrlValue09"
         Me.ctrlValue09.SelectEnabled = True
         Me.ctrlValue09.SelectVisible = True
-        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue09.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue09.SetValueEnabled = True
         Me.ctrlValue09.TextLength = 32767
         '
@@ -243,13 +243,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue07.IsTextValue = ""
         Me.ctrlValue07.IsUnit = "lblUnit"
         Me.ctrlValue07.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue07.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue07.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue07.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue07.LocationButtion = 176
         Me.ctrlValue07.Name = "ctrlValue07"
         Me.ctrlValue07.SelectEnabled = True
         Me.ctrlValue07.SelectVisible = True
-        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue07.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue07.SetValueEnabled = True
         Me.ctrlValue07.TextLength = 32767
         '
@@ -277,13 +277,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue00.IsTextValue = ""
         Me.ctrlValue00.IsUnit = "lblUnit"
         Me.ctrlValue00.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue00.ItemType = AppExe.uEditIfControl.ITEM_TYPE.COMBO_SELECT
+        Me.ctrlValue00.ItemType = AppExe.uEditIfControl.ITEM_TYPE.CONTROL_ITEM
         Me.ctrlValue00.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue00.LocationButtion = 176
         Me.ctrlValue00.Name = "ctrlValue00"
         Me.ctrlValue00.SelectEnabled = True
         Me.ctrlValue00.SelectVisible = True
-        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue00.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue00.SetValueEnabled = True
         Me.ctrlValue00.TextLength = 32767
         '
@@ -311,13 +311,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue01.IsTextValue = ""
         Me.ctrlValue01.IsUnit = "lblUnit"
         Me.ctrlValue01.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue01.ItemType = AppExe.uEditIfControl.ITEM_TYPE.COMBO_SELECT
+        Me.ctrlValue01.ItemType = AppExe.uEditIfControl.ITEM_TYPE.CONTROL_ITEM
         Me.ctrlValue01.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue01.LocationButtion = 176
         Me.ctrlValue01.Name = "ctrlValue01"
         Me.ctrlValue01.SelectEnabled = True
         Me.ctrlValue01.SelectVisible = True
-        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue01.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue01.SetValueEnabled = True
         Me.ctrlValue01.TextLength = 32767
         '
@@ -345,13 +345,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue03.IsTextValue = ""
         Me.ctrlValue03.IsUnit = "lblUnit"
         Me.ctrlValue03.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue03.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue03.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue03.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue03.LocationButtion = 176
         Me.ctrlValue03.Name = "ctrlValue03"
         Me.ctrlValue03.SelectEnabled = True
         Me.ctrlValue03.SelectVisible = True
-        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue03.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue03.SetValueEnabled = True
         Me.ctrlValue03.TextLength = 32767
         '
@@ -379,13 +379,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue04.IsTextValue = ""
         Me.ctrlValue04.IsUnit = "lblUnit"
         Me.ctrlValue04.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue04.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue04.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue04.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue04.LocationButtion = 176
         Me.ctrlValue04.Name = "ctrlValue04"
         Me.ctrlValue04.SelectEnabled = True
         Me.ctrlValue04.SelectVisible = True
-        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue04.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue04.SetValueEnabled = True
         Me.ctrlValue04.TextLength = 32767
         '
@@ -413,13 +413,13 @@ Partial Class fWnd200SEt23
         Me.ctrlValue02.IsTextValue = ""
         Me.ctrlValue02.IsUnit = "lblUnit"
         Me.ctrlValue02.IsUnits = New String() {"lblUnit1", "lblUnit2", "lblUnit3", "lblUnit4"}
-        Me.ctrlValue02.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_SETTING
+        Me.ctrlValue02.ItemType = AppExe.uEditIfControl.ITEM_TYPE.NUMERIC_ITEM
         Me.ctrlValue02.LimitMessage = AppExe.uEditIfControl.LIMIT_MESSAGE.NONE
         Me.ctrlValue02.LocationButtion = 176
         Me.ctrlValue02.Name = "ctrlValue02"
         Me.ctrlValue02.SelectEnabled = True
         Me.ctrlValue02.SelectVisible = True
-        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.NON
+        Me.ctrlValue02.SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
         Me.ctrlValue02.SetValueEnabled = True
         Me.ctrlValue02.TextLength = 32767
         '

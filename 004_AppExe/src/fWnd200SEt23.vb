@@ -190,7 +190,7 @@ Public Class fWnd200SEt23
         Dim clsSystem As New cSystemDef
         Dim strCmb() As String
         'コンボボックス項目設定(各設定部操作ボックスの宣言時にコンボ表示項目共通としたほうが望ましい)
-        If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCmb = New String() {"0:バンク自動切替運転OFF", _
                               "1:バンク自動切替運転ON" _
                               }
@@ -201,7 +201,7 @@ Public Class fWnd200SEt23
         End If
         mctrlValue(IDX_BAF).ComboValue = strCmb
 
-        If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCmb = New String() {"0:SV値を選択", _
                               "1:ランプSV値を選択", _
                               "2:PV値を選択" _
@@ -216,7 +216,7 @@ Public Class fWnd200SEt23
         ' combo 0 gets the mode list below.
         mctrlValue(IDX_BAS)(1) = strCmb
 
-        If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = OS_LANGUAGE.JPN Then
             strCmb = New String() {"0:全モード", _
                               "1:RUN/MANモードのみ", _
                               "2:RUNモードのみ" _
@@ -364,7 +364,7 @@ Public Class fWnd200SEt23
             grpBase.Enabled = False
             For intCnt As Integer = 0 To mctrlValue.Length - 1
                 If value = False Then
-                    mctrlValue(intCnt).SendStatus = SEND_STATUS.NON
+                    mctrlValue(intCnt).SendStatus = SEND_STATUS.IDLE
                 End If
             Next
             ctrlBlind.Enabled = value
@@ -514,8 +514,8 @@ Public Class fWnd200SEt23
         clsSystem.SetLimitMessageState(mctrlValue, intShowMsg)
 
         ' Zone units follow ValCF only when IsInpType is -1. Any other input type uses the
-        ' CF_4_20_MODE unit.
-        Dim intMode As Integer = IIf(mclsLimitParam.IsInpType = -1, mclsLimitParam.ValCF, CF_4_20_MODE)
+        ' CF_WIDE unit.
+        Dim intMode As Integer = IIf(mclsLimitParam.IsInpType = -1, mclsLimitParam.ValCF, CF_WIDE)
 
         '各コマンドの最新値を表示
         For intCnt As Integer = 0 To mstrCommand.Length - 1
@@ -672,13 +672,13 @@ Public Class fWnd200SEt23
         For intCnt As Integer = 0 To mctrlValue.Length - 1
             ' Under key lock, every item and the function bar are locked. ctrlBlind receives the
             ' raw lock value instead of a Boolean.
-            If intKeyLoc = KEY_LOC.LOC Then
+            If intKeyLoc = KEYLOCK.KEY_ON Then
                 mctrlValue(intCnt).KeyLockEnabled = False
             Else
                 mctrlValue(intCnt).KeyLockEnabled = True
             End If
         Next
-        Dim blnAllCtlEnb As Boolean = CType(IIf(intKeyLoc = KEY_LOC.LOC, False, True), Boolean)
+        Dim blnAllCtlEnb As Boolean = CType(IIf(intKeyLoc = KEYLOCK.KEY_ON, False, True), Boolean)
         ctrlFunction.KeyLoc = blnAllCtlEnb
         ctrlBlind.KeyLoc = intKeyLoc
     End Sub
@@ -731,7 +731,7 @@ Public Class fWnd200SEt23
         Dim blnEnb As Boolean = True
         ' Items are editable only for PROTECTED_USE_CANCEL. In any other work mode they are
         ' disabled and the group blind box is cleared.
-        If intWorkVer <> cSystemDef.WORK_VER.PROTECTED_USE_CANCEL Then
+        If intWorkVer <> cSystemDef.WORK_VER.Ver3_xxUpper Then
             blnEnb = False
         End If
 
@@ -751,14 +751,14 @@ Public Class fWnd200SEt23
         If intCnt >= 0 Then
             ' A read failure marks the item RECV and a write failure marks it SEND. Commands not
             ' on this screen are ignored.
-            mctrlValue(intCnt).SendStatus = SEND_STATUS.RECV
+            mctrlValue(intCnt).SendStatus = SEND_STATUS.GET_NG
         End If
     End Sub
 
     Private Sub mctrlMain_OnSetParamError(ByVal strCommand As String) Handles mctrlMain.OnSetParamError
         Dim intCnt As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intCnt >= 0 Then
-            mctrlValue(intCnt).SendStatus = SEND_STATUS.SEND
+            mctrlValue(intCnt).SendStatus = SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -818,7 +818,7 @@ Public Class fWnd200SEt23
         Catch ex As Exception
             Dim strMessage As String
             Dim strTitle As String
-            If gintOsLanguage = OS_LANGUAGE.JAPANESE Then
+            If gintOsLanguage = OS_LANGUAGE.JPN Then
                 strMessage = String.Concat("設定データが不正です。", vbCrLf, _
                                            "表示の更新ができません。", vbCrLf, _
                                            ex.Message, vbCrLf, _

@@ -70,7 +70,7 @@ Public Class fWnd200SEt21
     Private Sub SetComboItem()
         Dim mcls As New SystemDef.SystemDefWrap.cSystemDef
         Dim strItems() As String
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.IsJapanease Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strItems = New String() {"0:定値運転モード", _
                                      "1:プログラムモード"}
         Else
@@ -79,7 +79,7 @@ Public Class fWnd200SEt21
         End If
         mctrlValue(IDX__CP).ComboValue = strItems
 
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.IsJapanease Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strItems = New String() {"0:プログラム1（停電補償無し）", _
                                      "1:プログラム2（停電補償無し）", _
                                      "2:プログラム1（停電補償有り）", _
@@ -92,7 +92,7 @@ Public Class fWnd200SEt21
         End If
         mctrlValue(IDX_PMD).ComboValue = strItems
 
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.IsJapanease Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             strItems = New String() {"0:ステップ時間(時：分)", _
                                      "1:ソーク時間1(時：分)", _
                                      "2:ソーク時間2(時：分)", _
@@ -182,7 +182,7 @@ Public Class fWnd200SEt21
             Me.grpBase.Enabled = False
             For i As Integer = 0 To mctrlValue.Length - 1
                 ' Disabling the form resets every item's send status to Ready.
-                If Not value Then mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.Ready
+                If Not value Then mctrlValue(i).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.IDLE
             Next i
             Me.ctrlBlind.Enabled = value
             Me.ctrlFunction.Enabled = value
@@ -218,7 +218,7 @@ Public Class fWnd200SEt21
         Get
             ' Only the IsType2 work version reports any item as selected. Hidden items always
             ' report 0 as well.
-            If mclsTypeParam.WorkVerType <> SystemDef.SystemDefWrap.cSystemDef.WORK_VER.IsType2 Then
+            If mclsTypeParam.WorkVerType <> SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
                 Return 0
             End If
             ' strCmd must be one of mstrCommand, because the index is used without a range check.
@@ -413,7 +413,7 @@ Public Class fWnd200SEt21
 
         ' Only the IsType2 work version enables the items. Any other version also clears the
         ' set-wide hide box.
-        If intWorkVer <> SystemDef.SystemDefWrap.cSystemDef.WORK_VER.IsType2 Then
+        If intWorkVer <> SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
             blnEnabled = False
         End If
 
@@ -430,14 +430,14 @@ Public Class fWnd200SEt21
         ' A command that does not belong to this form is ignored.
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GetError
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.GET_NG
         End If
     End Sub
 
     Private Sub mctrlMain_OnSetParamError(ByVal strCommand As String) Handles mctrlMain.OnSetParamError
         Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCommand)
         If intIdx >= 0 Then
-            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SetError
+            mctrlValue(intIdx).SendStatus = SystemDef.SystemDefWrap.cSystemDef.SEND_STATUS.SET_NG
         End If
     End Sub
 
@@ -493,7 +493,7 @@ Public Class fWnd200SEt21
         Catch ex As Exception
             Dim strMsg As String
             Dim strCaption As String
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.IsJapanease Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "設定データが不正です。" & vbCrLf & "表示の更新ができません。" & vbCrLf & ex.Message & vbCrLf & Me.Name
                 strCaption = "表示更新エラー"
             Else

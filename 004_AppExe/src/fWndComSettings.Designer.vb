@@ -28,7 +28,7 @@ Partial Class fWndComSettings
         Me.chkUseLDW = New System.Windows.Forms.CheckBox
         Me.btnAllCancel = New System.Windows.Forms.Button
         Me.btnAllSelect = New System.Windows.Forms.Button
-        Me.ctrlBlindSelecter = New ButtonControl.uBlindSelecter
+        Me.ctrlBlindSelecter = New AppExe.uBlindSelecter
         Me.grpKeyLoc = New System.Windows.Forms.GroupBox
         Me.chkKeyLoc = New System.Windows.Forms.CheckBox
         Me.grp09 = New System.Windows.Forms.GroupBox
@@ -62,8 +62,8 @@ Partial Class fWndComSettings
         Me.lblTitle01 = New System.Windows.Forms.Label
         Me.btnHelp = New System.Windows.Forms.Button
         Me.grp07 = New System.Windows.Forms.GroupBox
-        Me.ctrlErrStatus = New ButtonControl.uLampControl
-        Me.ctrlSndStatus = New ButtonControl.uLampControl
+        Me.ctrlErrStatus = New AppExe.uLampControl
+        Me.ctrlSndStatus = New AppExe.uLampControl
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
         Me.lblRcvData = New System.Windows.Forms.Label
@@ -138,8 +138,8 @@ Partial Class fWndComSettings
         Me.ctrlBlindSelecter.MaximumSize = New System.Drawing.Size(350, 200)
         Me.ctrlBlindSelecter.MinimumSize = New System.Drawing.Size(270, 80)
         Me.ctrlBlindSelecter.Name = "ctrlBlindSelecter"
-        Me.ctrlBlindSelecter.WorkTypeSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200
-        Me.ctrlBlindSelecter.WorkVerSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.VER2
+        Me.ctrlBlindSelecter.WorkTypeSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200
+        Me.ctrlBlindSelecter.WorkVerSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper
         '
         'grpKeyLoc
         '
@@ -375,13 +375,13 @@ Partial Class fWndComSettings
         '
         'ctrlErrStatus
         '
-        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
+        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
         resources.ApplyResources(Me.ctrlErrStatus, "ctrlErrStatus")
         Me.ctrlErrStatus.Name = "ctrlErrStatus"
         '
         'ctrlSndStatus
         '
-        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
+        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
         resources.ApplyResources(Me.ctrlSndStatus, "ctrlSndStatus")
         Me.ctrlSndStatus.Name = "ctrlSndStatus"
         '
@@ -497,12 +497,12 @@ Partial Class fWndComSettings
     Friend WithEvents grp09 As System.Windows.Forms.GroupBox
     Friend WithEvents btnVer As System.Windows.Forms.Button
     Friend WithEvents lblVer As System.Windows.Forms.Label
-    Friend WithEvents ctrlSndStatus As ButtonControl.uLampControl
-    Friend WithEvents ctrlErrStatus As ButtonControl.uLampControl
+    Friend WithEvents ctrlSndStatus As AppExe.uLampControl
+    Friend WithEvents ctrlErrStatus As AppExe.uLampControl
     Friend WithEvents grpKeyLoc As System.Windows.Forms.GroupBox
     Friend WithEvents chkKeyLoc As System.Windows.Forms.CheckBox
     Friend WithEvents pnlBase As System.Windows.Forms.Panel
-    Friend WithEvents ctrlBlindSelecter As ButtonControl.uBlindSelecter
+    Friend WithEvents ctrlBlindSelecter As AppExe.uBlindSelecter
     Friend WithEvents btnAllSelect As System.Windows.Forms.Button
     Friend WithEvents btnAllCancel As System.Windows.Forms.Button
     Friend WithEvents grpUseLDW As System.Windows.Forms.GroupBox

@@ -174,7 +174,7 @@ Partial Public Class fWndComSettings
         Me.cboPort.Items.AddRange(ports.ToArray)
 
         'ボーレート 04SPは1200bpsをリストに追加
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
             ' 1200 goes first and 38400 is added last, so the list stays in ascending order. Each
             ' rate is offered only for its own work type.
             Me.cboBaudrate.Items.Add("1200")
@@ -186,7 +186,7 @@ Partial Public Class fWndComSettings
         Me.cboBaudrate.Items.Add("19200")
 
         'ボーレート 200SP、200Hは38400bpsをリストに追加
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200) Then
             Me.cboBaudrate.Items.Add("38400")
         End If
 
@@ -204,7 +204,7 @@ Partial Public Class fWndComSettings
         Me.cboStopBit.Items.Add("2")
 
         '----パリティチェック設定値----
-        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             ' The Bcc value is the item index (0 none, 1 exists), and it is written to and read
             ' from intBcc. Both languages must therefore keep these two items in this order.
             Me.cboBcc.Items.Add("なし")
@@ -264,7 +264,7 @@ Partial Public Class fWndComSettings
         '---Blindプロパティの作成------
         '種類設定、Ver設定
         Me.ctrlBlindSelecter.WorkTypeSetting = gintWorkType
-        Me.ctrlBlindSelecter.WorkVerSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.VER2
+        Me.ctrlBlindSelecter.WorkVerSetting = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper
         'チェックBox初期状態は「OFF」とする
         Me.ctrlBlindSelecter.chkBlindSV_Checked = False
         Me.ctrlBlindSelecter.chkBlindPV_Checked = False
@@ -379,7 +379,7 @@ Partial Public Class fWndComSettings
         ' Filling the combo and numeric boxes below raises the handlers that turn Apply on. That
         ' is why Apply and mblnApply are cleared again at the very end. mctrlMain must already be
         ' set through CtrlMain, because this handler reads it throughout.
-        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             Me.Text = "通信設定"
         Else
             Me.Text = "Communication setting"
@@ -422,7 +422,7 @@ Partial Public Class fWndComSettings
         Me.lblVer.Text = String.Empty
 
         'LDW設定の表示
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200) Then
             Me.grpUseLDW.Visible = True
             ' LDW applies to VARI_200 only. Other types hide the option and leave Main's setting
             ' untouched.
@@ -448,7 +448,7 @@ Partial Public Class fWndComSettings
             ' warning, not just this form.
             Dim stMsg As String = "使用可能なCOMポートが見つかりません。"
             Dim stTitle As String = "初期化"
-            If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+            If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
                 stMsg = "Usable COM port not found."
                 stTitle = "Initialize"
             End If
@@ -485,7 +485,7 @@ Partial Public Class fWndComSettings
                               "最小値で設定します。" + vbCrLf + _
                               "通信設定を確認して下さい。"
         Dim stTitle As String = "設定エラー"
-        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             stMsg = "Out-of-Range preset value was read-in." + vbCrLf + _
                     "Set at minimum value." + vbCrLf + _
                     "Check communication setting."
@@ -656,7 +656,7 @@ Partial Public Class fWndComSettings
 
         Dim stMsg As String = "不正な基本設定です。"
         Dim stTitle As String = "基本設定エラー"
-        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             stMsg = "Incorrect basic setting."
             stTitle = "Basic setting error"
         End If
@@ -692,7 +692,7 @@ Partial Public Class fWndComSettings
         Me.mctrlMain.PoolingInterval = CInt(Me.nudSmplTime.Value)
 
         '各ウィンドウの通信設定を同期(04SP専用)
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
 
             ' The child in slot 6 for 04SP, or slot 18 for VARI_200, keeps its own copy of the
             ' settings. The slot must hold that window type, or the conversion throws.
@@ -702,7 +702,7 @@ Partial Public Class fWndComSettings
         End If
 
         '各ウィンドウの通信設定を同期(200専用)
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200) Then
 
             Dim ff As fWnd200SEt17 = mMemo.gfrmMdiChild(18)
             ff.SetCommSettings = cs
@@ -788,7 +788,7 @@ Partial Public Class fWndComSettings
         stTitle = "送信エラー"
         Dim ff As fMdiMain = mMemo.gfrmMdiMain
 
-        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             stMsg = "Communication port initialization failed."
             stTitle = "Transmission error"
         End If
@@ -797,8 +797,8 @@ Partial Public Class fWndComSettings
         ' The form stays disabled until mctrlMain_OnTestComplete sets Enabled back. The reply
         ' label and lamps are cleared so an earlier reply is not read as the new one.
         Me.lblRcvData.Text = String.Empty
-        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
-        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
+        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
+        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
 
         '反映する為に一度操作して適用閉じる
         If (Me.mctrlMain.CtrlEnabled = False) Then
@@ -828,7 +828,7 @@ Partial Public Class fWndComSettings
             Me.grpBase.Enabled = True
 
             '送信失敗エラー文よカクロロイ鳴らす
-            Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.ERR
+            Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.NG
 
         End If
 
@@ -847,7 +847,7 @@ Partial Public Class fWndComSettings
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
 
         ' Help exists only for VARI_200 and MICON_04SP; other work types do nothing here.
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200) Then
             '200シリーズの場合はVB6側ルーチン使用
             gdlgHelp.Hide()
             gdlgHelp.PageNo = 84
@@ -856,7 +856,7 @@ Partial Public Class fWndComSettings
 
         End If
 
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
 
             'cPdfReaderクラス呼び出し
             Dim clsjob As New cPdfReader()
@@ -898,14 +898,14 @@ Partial Public Class fWndComSettings
         stTitle = "送信エラー"
         Dim ff As fMdiMain = mMemo.gfrmMdiMain
 
-        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+        If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
             stMsg = "Communication port initialization failed."
             stTitle = "Transmission error"
         End If
         '操作不能設定
         Me.Enabled = False
-        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
-        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OFF
+        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
+        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.IDEL
 
         '反映する為に一度操作して適用閉じる
         If (Me.mctrlMain.CtrlEnabled = False) Then
@@ -1276,7 +1276,7 @@ Partial Public Class fWndComSettings
     Private Sub mctrlMain_OnTimeOutEvent() Handles mctrlMain.OnTestTimeOut
 
         'エラー通知ランプ表示(内部的に点滅)
-        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.ERR
+        Me.ctrlErrStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.NG
 
     End Sub
 
@@ -1291,7 +1291,7 @@ Partial Public Class fWndComSettings
     Private Sub mctrlMain_OnSendError() Handles mctrlMain.OnTestSendError
 
         '送信失敗エラー文よカクロロイ鳴らす
-        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.ERR
+        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.NG
 
     End Sub
 
@@ -1316,7 +1316,7 @@ Partial Public Class fWndComSettings
         '操作可能にする(奏功時エラー時にかかわらずイネーブルとする)
         Me.Enabled = True
         '応答完了なので色を初期化
-        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.ON
+        Me.ctrlSndStatus.LampStatus = SystemDef.SystemDefWrap.cSystemDef.LAMP_STATUS.OK
 
         '選択されたIDに応じて操作名を取得
         Select Case Me.mintSndManu
@@ -1328,7 +1328,7 @@ Partial Public Class fWndComSettings
                 If Not blnFlg Then
                     '応答NG
                     Select Case (gintOsLanguage)
-                        Case SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE
+                        Case SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN
                             Me.lblVer.Text = "Ver.読取失敗"
                         Case Else
                             Me.lblVer.Text = "Ver.Read Error"
@@ -1354,7 +1354,7 @@ Partial Public Class fWndComSettings
                 '['までの部分を間引いて配置する
                 Dim cmdverNewData As String = String.Empty
                 '04SPと200若干違うので、隔でカットする
-                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
                     '04SP('までの部分を間引いて配置する)
 
                     Me.lblVer.Text = strData.Substring(strData.IndexOf("R") + 1, strData.LastIndexOf("[") - strData.IndexOf("R") - 1)
@@ -1392,7 +1392,7 @@ Partial Public Class fWndComSettings
 
                 End If
                 '補足：A03(04SPの始まり)のVersion: 1.01よりの【世紀機能】追加に伴い、A03にかぎりタイマー認証を変更しなければならないのでソースコードにハードコーディングで指針をいれる
-                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
 
                     ' For 04SP, lblVer holds the whole sliced text, so this is an exact comparison
                     ' against "0A.03".
@@ -1400,7 +1400,7 @@ Partial Public Class fWndComSettings
 
                         Dim msg As String
                         Dim title As String
-                        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE) Then
+                        If (gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
                             msg = "本バージョンでは、非表示画面を優先画面に設定出来ません"
                             title = "Version情報"
                         Else
@@ -1454,7 +1454,7 @@ Partial Public Class fWndComSettings
             ' not yet reached keep their earlier state.
             If (intCnt >= 0) Then
                 Select Case (gintWorkType)
-                    Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP
+                    Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP
                         ' The 04SP codes are: 0 means neither box is checked, 1 checks SV only and
                         ' 2 checks PV only; any other value clears both. BlindState encodes the
                         ' same table in reverse, so the two must change together.
@@ -1478,7 +1478,7 @@ Partial Public Class fWndComSettings
                                 Exit Select
                         End Select
 
-                    Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200
+                    Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200
                         ' The 200 codes differ from 04SP: 0 checks SV, 1 checks PV and 2 checks
                         ' neither. BlindState returns these same codes for VARI_200.
                         Select Case intBlind(intCnt)
@@ -1511,7 +1511,7 @@ Partial Public Class fWndComSettings
 
             ' 04SP has only the PV1 setting, so the timer, step and program boxes are read only
             ' for the other work types.
-            If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+            If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
                 Exit Sub
             End If
 
@@ -1548,7 +1548,7 @@ Partial Public Class fWndComSettings
             End If
 
             'Verチェック
-            If Me.mclsTypeParam.WorkVerType = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.VER2 Then
+            If Me.mclsTypeParam.WorkVerType = SystemDef.SystemDefWrap.cSystemDef.WORK_VER.Ver3_xxUpper Then
 
 
                 'データセット
@@ -1603,12 +1603,12 @@ Partial Public Class fWndComSettings
     Private Sub mclsTypeParam_OnReadTypeComplete() Handles mclsTypeParam.OnReadTypeComplete
 
         '機種が200の場合
-        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200) Then
+        If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200) Then
 
             '200シリーズのセレクトオール制御
             SelectAll200(True)
 
-        ElseIf (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP) Then
+        ElseIf (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
             '04SP
             SelectAll04SP(True)
 
@@ -1666,7 +1666,7 @@ Partial Public Class fWndComSettings
             ' matches no case, and the property returns -1. Any work type other than the two
             ' handled also returns -1.
             Select Case (gintWorkType)
-                Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP
+                Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP
 
                     'PV1に対して実行
                     If i = IDX_PV1 Then
@@ -1683,7 +1683,7 @@ Partial Public Class fWndComSettings
                         End If
                     End If
 
-                Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200
+                Case SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200
 
                     'SV、PVはIndex0でしか非表示ONOFF切替、それ以降はTag単位でしかONOFF切替が無いため
                     '場合わけを行う
@@ -1973,11 +1973,11 @@ Partial Public Class fWndComSettings
     Private Sub ctrlBlindSelecter_OnAllBlind_Click(ByVal blnClickFlg As Boolean) Handles ctrlBlindSelecter.OnAllBlind_Click
         '全選択、全解除制御
 
-        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200 Then
+        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             '200シリーズを全Blind表示状態に制御
             BlindAll200(blnClickFlg)
 
-        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP Then
+        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
             '04SPを全Blind表示状態に制御
             BlindAll04SP(blnClickFlg)
 
@@ -2015,11 +2015,11 @@ Partial Public Class fWndComSettings
         End Select
 
         '全選択時、全選択対象フォームの全てのグループに対して全選択状態とする
-        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.VARI_200 Then
+        If gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
             '200シリーズを全選択状態に制御
             SelectAll200(blnClickFlg)
 
-        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.MICON_04SP Then
+        ElseIf gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
             '04SPを全選択状態に制御
             SelectAll04SP(blnClickFlg)
 

@@ -32,8 +32,8 @@ Public Class uBlindSelecter
     Private mstrPrgStartStopCaption As String(,) = {{"ﾌﾟﾛｸﾞﾗﾑ運転" & vbCrLf & "開始/停止" & vbCrLf & "表示", "ﾌﾟﾛｸﾞﾗﾑ運転" & vbCrLf & "開始/停止" & vbCrLf & "非表示"}, _
                                                {"Program" & vbCrLf & "Start/Stop" & vbCrLf & "B.on", "Program" & vbCrLf & "Start/Stop" & vbCrLf & "B.off"}}
 
-    Private mintWorkType As cSystemDef.WORK_TYPE = cSystemDef.WORK_TYPE.NORMAL
-    Private mintWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.Ver2
+    Private mintWorkType As cSystemDef.WORK_TYPE = cSystemDef.WORK_TYPE.TTM200
+    Private mintWorkVer As cSystemDef.WORK_VER = cSystemDef.WORK_VER.Ver3_xxUpper
 
 #Region " Delegate "
 
@@ -57,7 +57,7 @@ Public Class uBlindSelecter
         ' This must run before InitControl, which reads mintOsIdx. Any language other than
         ' JAPANESE gets the English row.
         Select Case gintOsLanguage
-            Case cSystemDef.OS_LANGUAGE.JAPANESE
+            Case cSystemDef.OS_LANGUAGE.JPN
                 mintOsIdx = FALSE_IDX
             Case Else
                 mintOsIdx = TRUE_IDX
@@ -163,7 +163,7 @@ Public Class uBlindSelecter
 
         ' The loops below cast every child to CheckBox, so pnlBlindTimer and pnlBlindProcon must
         ' hold only check boxes. Any other control would throw InvalidCastException.
-        If mintWorkType = cSystemDef.WORK_TYPE.PUMP Then
+        If mintWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             For Each chk As CheckBox In pnlBlindTimer.Controls
                 ' Boxes are unchecked before their panel is hidden, so no blind setting stays on
                 ' for an item the user can no longer see. Each uncheck raises CheckedChanged and
@@ -182,12 +182,12 @@ Public Class uBlindSelecter
 
         ' Enabled is only changed for NORMAL. For any other type, the program items keep whatever
         ' Enabled state they already had.
-        If mintWorkType = cSystemDef.WORK_TYPE.NORMAL AndAlso mintWorkVer <> cSystemDef.WORK_VER.Ver2 Then
+        If mintWorkType = cSystemDef.WORK_TYPE.TTM200 AndAlso mintWorkVer <> cSystemDef.WORK_VER.Ver3_xxUpper Then
             For Each chk As CheckBox In pnlBlindProcon.Controls
                 If chk.Checked Then chk.Checked = False
                 chk.Enabled = False
             Next
-        ElseIf mintWorkType = cSystemDef.WORK_TYPE.NORMAL AndAlso mintWorkVer = cSystemDef.WORK_VER.Ver2 Then
+        ElseIf mintWorkType = cSystemDef.WORK_TYPE.TTM200 AndAlso mintWorkVer = cSystemDef.WORK_VER.Ver3_xxUpper Then
             For Each chk As CheckBox In pnlBlindProcon.Controls
                 chk.Enabled = True
             Next

@@ -61,7 +61,7 @@ Public Class uCheckBlindControl
             Dim strOnBlind As String
             Dim strOffBlind As String
             'ボタンに表示する文字列を生成します。
-            If gintOsLanguage = cSystemDef.OS_LANGUAGE.OS_LANG_JAPANESE Then
+            If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
                 strOnBlind = "表示"
                 strOffBlind = "非表示"
             Else

@@ -22,14 +22,14 @@ Public Class uLampControl
         ' Drawn inset by 1 with size minus 2, so the black outline stays inside the box. Any other
         ' status draws nothing.
         Select Case mintLampStatus
-            Case LAMP_STATUS.LAMP_OFF
+            Case LAMP_STATUS.IDEL
                 e.Graphics.DrawEllipse(Pens.Black, 1, 1, pctCal.Width - 2, pctCal.Height - 2)
 
-            Case LAMP_STATUS.LAMP_MASK
+            Case LAMP_STATUS.OK
                 e.Graphics.FillEllipse(Brushes.Lime, 1, 1, pctCal.Width - 2, pctCal.Height - 2)
                 e.Graphics.DrawEllipse(Pens.Black, 1, 1, pctCal.Width - 2, pctCal.Height - 2)
 
-            Case LAMP_STATUS.LAMP_ON
+            Case LAMP_STATUS.NG
                 e.Graphics.FillEllipse(Brushes.Red, 1, 1, pctCal.Width - 2, pctCal.Height - 2)
                 e.Graphics.DrawEllipse(Pens.Black, 1, 1, pctCal.Width - 2, pctCal.Height - 2)
         End Select

@@ -2,7 +2,7 @@ Public Class fWndErrorMsg
 
     Private Sub fWndErrorMsg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblTitle.Text = "エラーメッセージ一覧"
-        If mTrendMemo.gTransToTrend.intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_JAPANESE Then
+        If mTrendMemo.gTransToTrend.intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             lblTitle.Text = "Error Message List"
         End If
         Me.Text = lblTitle.Text

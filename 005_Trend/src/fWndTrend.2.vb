@@ -101,7 +101,7 @@ Partial Public Class fWndTrend
             ' means data exists.
             Dim strMsg As String = "情報"
             Dim strTitle As String = "データを保存しますか？"
-            If mTrendMemo.gTransToTrend.intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+            If mTrendMemo.gTransToTrend.intOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMsg = "Information"
                 strTitle = "Save data?"
             End If
@@ -120,14 +120,14 @@ Partial Public Class fWndTrend
     Private Sub fWndTrend_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         'タイトル設定
-        If mTrendMemo.gTransToTrend.intWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.OTHER Then
-            If mTrendMemo.gTransToTrend.intSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.NORMAL Then
+        If mTrendMemo.gTransToTrend.intWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM200 Then
+            If mTrendMemo.gTransToTrend.intSubWorkType = SystemDef.SystemDefWrap.cSystemDef.SUBWORK_TYPE.TTM200 Then
                 ' The version is appended with no separator.
                 Text = "TTM-200" & mTrendMemo.gTransToTrend.strVersion
             Else
                 Text = "TTM-210" & mTrendMemo.gTransToTrend.strVersion
             End If
-        ElseIf mTrendMemo.gTransToTrend.intWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.SP Then
+        ElseIf mTrendMemo.gTransToTrend.intWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP Then
             Text = "TTM-04SP" & mTrendMemo.gTransToTrend.strVersion
         Else
             ' Any other work type falls back to the assembly title.
@@ -136,7 +136,7 @@ Partial Public Class fWndTrend
 
         '「開始」ボタン表示設定
         mnuMonitorTest.Text = "開始"
-        If Not mTrendMemo.gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JAPANESE Then
+        If Not mTrendMemo.gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             'メニュー切り替え
             mnuMonitorTest.Text = "Start"
         End If

@@ -463,7 +463,7 @@ Partial Public Class fWndTrend
                     strCmd(i) = ""
                 End If
             Next
-        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM4SP Then
+        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             For i = 0 To 15
                 If gTrendSetting.AISet(i).intSelIdx > 0 And gTrendSetting.AISet(i).blnCheck = True Then
                     strCmd(i) = gstrAICmdTTM4SP(gTrendSetting.AISet(i).intSelIdx)
@@ -477,7 +477,7 @@ Partial Public Class fWndTrend
         intDOCount = 0
         For i = 0 To 6
             If gTrendSetting.DOSet(i).intSelIdx > 0 And gTrendSetting.DOSet(i).blnCheck = True Then
-                If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM4SP Then
+                If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                     strCmd(15 + 1 + i) = gstrDOCmdTTM4SP(gTrendSetting.DOSet(i).intSelIdx)
                 ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                     strCmd(15 + 1 + i) = gstrDOCmdTTM200(gTrendSetting.DOSet(i).intSelIdx)
@@ -529,7 +529,7 @@ Partial Public Class fWndTrend
                     intAdr(i) = 0
                 End If
             Next
-        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM4SP Then
+        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             For i = 0 To 15
                 If gTrendSetting.AISet(i).intSelIdx > 0 Then
                     strCmd(i) = gstrAICmdTTM4SP(gTrendSetting.AISet(i).intSelIdx)
@@ -545,7 +545,7 @@ Partial Public Class fWndTrend
         intDOCount = 0
         For i = 0 To 6
             If gTrendSetting.DOSet(i).intSelIdx > 0 Then
-                If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM4SP Then
+                If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                     strCmd(15 + 1 + i) = gstrDOCmdTTM4SP(gTrendSetting.DOSet(i).intSelIdx)
                 ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                     strCmd(15 + 1 + i) = gstrDOCmdTTM200(gTrendSetting.DOSet(i).intSelIdx)

@@ -114,7 +114,7 @@ Partial Public Class fWndTrend
             'ファイル名がない場合
             If gTrendInfo.StrFileName = String.Empty Then Exit Sub
 
-            If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+            If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 mstrSaveMsg = vbCrLf & "ファイル名 : " & gTrendInfo.StrFileName
             Else
                 mstrSaveMsg = vbCrLf & "File name : " & gTrendInfo.StrFileName
@@ -136,7 +136,7 @@ Partial Public Class fWndTrend
         Dim intTemp As Integer
         Dim sbMessageBuilder As New System.Text.StringBuilder
 
-        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             sbMessageBuilder.Append("開始時刻 : " & Format(gTrendInfo.dteTrendStart, "yyyy/MM/dd HH:mm:ss") & " , 周期 : " & gTrendSetting.intCircle & "s , 総時間 : ")
         Else
             sbMessageBuilder.Append("START : " & Format(gTrendInfo.dteTrendStart, "yyyy/MM/dd HH:mm:ss") & " , PERIOD : " & gTrendSetting.intCircle & " S , Total time : ")
@@ -161,7 +161,7 @@ Partial Public Class fWndTrend
 
         sbMessageBuilder.Append(Format(intTemp, "00") & "s")
 
-        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             sbMessageBuilder.Append(" , 残時間 : ")
         Else
             sbMessageBuilder.Append(" , Elapsed Time : ")
@@ -178,7 +178,7 @@ Partial Public Class fWndTrend
 
         sbMessageBuilder.Append(Format(intTemp, "00") & "s")
 
-        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.Japanese Then
+        If gTransToTrend.intOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
             sbMessageBuilder.Append(" , リング回数 : ")
         Else
             sbMessageBuilder.Append(" , Ring Times : ")
@@ -219,9 +219,9 @@ Partial Public Class fWndTrend
                 If ChartDO.ChartGroups(1).ChartData.SeriesList(0).X.Length > 0 Then
                     ' OADate values are days, so ×1440 gives minutes: a span of 0.25 days is 360
                     ' minutes, which selects an interval of 60.
-                    decMinutes = CDec((gTrendInfo.Item(gTrendInfo.intDataIndex).ToOADate - ChartDO.ChartGroups(1).ChartData.SeriesList(0).X(0)) * 1440)
+                    decMinutes = CDec((gTrendInfo.dteXData(gTrendInfo.intDataIndex).ToOADate - ChartDO.ChartGroups(1).ChartData.SeriesList(0).X(0)) * 1440)
                 Else
-                    decMinutes = CDec(gTrendInfo.Item(gTrendInfo.intDataIndex).Subtract(gTrendInfo.dteTrendStart).TotalMinutes)
+                    decMinutes = CDec(gTrendInfo.dteXData(gTrendInfo.intDataIndex).Subtract(gTrendInfo.dteTrendStart).TotalMinutes)
                 End If
                 If decMinutes < 15 Then
                     dblInterval = 1
@@ -265,13 +265,13 @@ Partial Public Class fWndTrend
             ' mChangeGraph sets the start to Nothing, which is DateTime.MinValue, so the window
             ' ends at the newest sample and spans one interval back.
             If mdteGraphStartTime = DateTime.MinValue Then
-                dblMax = gTrendInfo.Item(gTrendInfo.intDataIndex).ToOADate
-                dblMin = gTrendInfo.Item(gTrendInfo.intDataIndex).AddMinutes(dblInterval * -1).ToOADate
+                dblMax = gTrendInfo.dteXData(gTrendInfo.intDataIndex).ToOADate
+                dblMin = gTrendInfo.dteXData(gTrendInfo.intDataIndex).AddMinutes(dblInterval * -1).ToOADate
             Else
 
                 dblMin = mdteGraphStartTime.ToOADate
                 If gTrendSetting.intXRangeIdx = 7 Then
-                    dblMax = gTrendInfo.Item(gTrendInfo.intDataIndex).ToOADate
+                    dblMax = gTrendInfo.dteXData(gTrendInfo.intDataIndex).ToOADate
                     ' In automatic mode a start at or after the newest sample would give min >=
                     ' max, so the window runs one interval forward instead.
                     If dblMin >= dblMax Then dblMax = mdteGraphStartTime.AddMinutes(dblInterval).ToOADate
@@ -549,7 +549,7 @@ Label_End:
 
             ReDim dblX(intEIdx - intSIdx)
             For intENum = intSIdx To intEIdx
-                dblX(intENum - intSIdx) = gTrendInfo.Item(intENum).ToOADate
+                dblX(intENum - intSIdx) = gTrendInfo.dteXData(intENum).ToOADate
                 dblTempY = dblX(intENum - intSIdx)
                 intTempX(intBClNum + intENum - intSIdx) = dblTempY
             Next

@@ -667,7 +667,7 @@ Partial Public Class fWndTrend
 
                 Me.pnlToolBar.Enabled = False
                 Me.mnuBase.Enabled = False
-                ' Hides the close box, so the form cannot be closed while trending.
+                ' Hides the close box until OnGetTrendInfo or OnGetTrendInfoError answers.
                 Me.ControlBox = False
                 SetFormControlEnableParam(False)
             End If
@@ -817,6 +817,64 @@ Partial Public Class fWndTrend
         MessageBox.Show(strMessage, strTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
         SetFormControlEnableParam(True)
 
+    End Sub
+
+    ''' <summary>
+    ''' The controller has given the type and decimal point of every polled slot (the 23-slot
+    ''' layout passed to GetTrend), so the recording starts: fresh data, the measuring and
+    ''' auto-save threads, the draw timer, and the button turns into Stop.
+    ''' </summary>
+    Private Sub mctrlMain_OnGetTrendInfo(ByVal udtTrendInfo() As SystemDef.SystemDefWrap.cSystemDef.TrendInfo) Handles mctrlMain.OnGetTrendInfo
+        Dim i As Integer
+
+        mTrendMemo.InitilizeData()
+        Call mClearChartGraph()
+        blnSaveFile = False
+        For i = 0 To udtTrendInfo.Length - 1
+            If i <= TREND_MAX_AIIDX Then
+                gTrendInfo.AIData(i).strType = udtTrendInfo(i).strType
+                gTrendInfo.AIData(i).intchValDP = udtTrendInfo(i).intValDP
+            Else
+                gTrendInfo.DOData(i - TREND_MAX_AIIDX - 1).strType = udtTrendInfo(i).strType
+                gTrendInfo.DOData(i - TREND_MAX_AIIDX - 1).intchValDP = udtTrendInfo(i).intValDP
+            End If
+        Next
+        gTrendInfo.blnTrend = True
+
+        '計測スレッド
+        mTMeasureClass = New mThreadMeasure
+        mTMeasureClass.CtrlMain = mctrlMain
+        mTMeasure = New System.Threading.Thread(AddressOf mTMeasureClass.tMeasure)
+        mTMeasure.IsBackground = True
+        mTMeasure.Start()
+
+        '自動保存スレッド
+        If gTransToTrend.blnTrendAutoSave Then
+            mTDataSaveClass = New mThreadDataSave
+            mTDataSave = New System.Threading.Thread(AddressOf mTDataSaveClass.ThreadMethod)
+            mTDataSave.IsBackground = True
+            mTDataSave.Start()
+        End If
+
+        '描画タイマー(初回は 1000ms 未満)
+        mintErrCount = 0
+        mushtCtrlMainProc = mctrlMain.gushtTrendAliveCount
+        mblnTimerStop = False
+        tmrDraw.Interval = 500
+        tmrDraw.Start()
+
+        '「停止」ボタン
+        mnuMonitorTest.Text = "停止"
+        If gTransToTrend.intOsLanguage <> 0 Then
+            mnuMonitorTest.Text = "Stop"
+        End If
+        btnTest.Text = mnuMonitorTest.Text
+        Me.pnlToolBar.Enabled = True
+        Me.mnuBase.Enabled = True
+        Me.ControlBox = True
+
+        Call mChangeGraph(0)
+        SetTimeAxisTitle()
     End Sub
 
     Private Sub mctrlMain_OnTrendError(ByVal strErrMsg As String) Handles mctrlMain.OnTrendError

@@ -192,7 +192,7 @@ Public Class mThreadMeasure
 
         End If
 
-        gTrendInfo.dteData(gTrendInfo.intDataIndex) = Format(Now, "yyyy/MM/dd HH:mm:ss")
+        gTrendInfo.dteXData(gTrendInfo.intDataIndex) = Format(Now, "yyyy/MM/dd HH:mm:ss")
 
         'AI
         For i = 0 To 15            '全部

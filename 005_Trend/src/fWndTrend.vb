@@ -57,20 +57,15 @@ Partial Public Class fWndTrend
     Private mdteGraphStartTime As Date
 
     ''' <summary>
-    ''' Declared without bounds, so it stays Nothing until it is allocated. Indexing it or reading
-    ''' its Length before then throws.
+    ''' Factor per mChangeGraph type: 1 zooms out, 2 zooms in, 3/4 move right by half and a whole
+    ''' span, 6/7 move left by the same.
     ''' </summary>
-    Private mGraphRate() As Double
+    Private mGraphRate() As Double = {1, 2, 0.5, 0.5, 1, 1, -0.5, -1}
 
     '============================================================================*
     Private Const MAX_ERROR As Integer = 5
 
     Public bitmapImage As Bitmap
-    ''' <summary>
-    ''' Copies a rectangle of pixels from one device context to another. It returns False on
-    ''' failure, so a caller that ignores the result keeps whatever the destination held before.
-    ''' </summary>
-    Private Declare Auto Function BitBlt Lib "gdi32.dll" Alias "BitBlt" (ByVal hdcDest As IntPtr, ByVal nXDest As Int32, ByVal nYDest As Int32, ByVal nWidth As Int32, ByVal nHeight As Int32, ByVal hdcSrc As IntPtr, ByVal nXSrc As Int32, ByVal nYSrc As Int32, ByVal dwRop As Int32) As Boolean
 
     Private mstrInitMsg As String
     Private mstrSaveMsg As String

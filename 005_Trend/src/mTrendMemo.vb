@@ -3,6 +3,7 @@ Option Explicit On
 Imports System.IO
 Imports System.Text
 Imports SystemDef.SystemDefWrap
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Tests")>
 
 Friend Module mTrendMemo
 
@@ -130,7 +131,7 @@ Friend Module mTrendMemo
 
     ''' <summary>
     ''' Row 0 holds the Japanese labels and row 1 the English. intOsLanguage is used directly as the
-    ''' row, so it must be 0 or 1. Columns follow the TREND_IDX_* values set for MULTI_LOOP_V00.
+    ''' row, so it must be 0 or 1. Columns follow the TREND_IDX_* values set for TTM200.
     ''' </summary>
     Public gstrAITTM200(,) As String = {
                                         {
@@ -272,7 +273,7 @@ Friend Module mTrendMemo
                                          } 'DOの選択 Ver 2.00
 
     ''' <summary>
-    ''' Only five entries, so in BASIC_CONTROL a DO selection must stay within 0–4.
+    ''' Only five entries, so in TTM04SP a DO selection must stay within 0–4.
     ''' </summary>
     Public gstrDOTTM4SP(,) As String = {
                                         {
@@ -317,7 +318,7 @@ Friend Module mTrendMemo
         ' use them. Settings from the file are then laid over those defaults, and the sample
         ' buffers are built last. gTransToTrend must already hold the work type and language. For
         ' any other work type, every index stays 0.
-        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00 Then
+        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             TREND_IDX_FU = 0 ' Ver.2.00
             TREND_IDX_PV1 = 1 ' 上段
             TREND_IDX_PV2 = 2 ' 上段
@@ -341,7 +342,7 @@ Friend Module mTrendMemo
             TREND_IDX_STS = 20
             TREND_IDX_STM = 21
             TREND_IDX_PRM = 22
-        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.BASIC_CONTROL Then
+        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             ' Indices 0–11 follow the order of the twelve entries in the TTM4SP tables. PV2, CM1,
             ' CM2, TA2, TA3 and BM1 are placed at 12–17, past the end of those tables. They must
             ' never be stored as a selection in this mode, or the title lookups throw.
@@ -411,6 +412,7 @@ Friend Module mTrendMemo
             myTrendSetting.DOSet(i).intType = TREND_TYPE_FU
         Next
         myTrendSetting.DOSet(0).intSelIdx = TREND_IDX_OUT1
+        myTrendSetting.intDOSetNum = TREND_MAX_DOIDX + 1
         myTrendSetting.DOSet(0).blnCheck = True
 
         myTrendSetting.intXRangeIdx = TREND_IDX_1Min
@@ -431,24 +433,24 @@ Friend Module mTrendMemo
         myTrendSetting.objDOBackColor = Color.White
 
         'ダイナソアトレンドのタイトル
-        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.BASIC_CONTROL Then
+        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             ' Titles come from the name table by selection index. For a work type other than these
             ' two, the titles stay "".
             For i = 0 To TREND_MAX_AIIDX
                 myTrendSetting.AISet(i).strTitle = gstrNameAITTM4SP(gTransToTrend.intOsLanguage, myTrendSetting.AISet(i).intSelIdx)
             Next
-        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00 Then
+        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             For i = 0 To TREND_MAX_AIIDX
                 myTrendSetting.AISet(i).strTitle = gstrNameAITTM200(gTransToTrend.intOsLanguage, myTrendSetting.AISet(i).intSelIdx)
             Next
         End If
 
         'Alarm対応のタイトル
-        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.BASIC_CONTROL Then
+        If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
             For i = 0 To TREND_MAX_DOIDX
                 myTrendSetting.DOSet(i).strTitle = gstrNameDOTTM4SP(gTransToTrend.intOsLanguage, myTrendSetting.DOSet(i).intSelIdx)
             Next
-        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00 Then
+        ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
             For i = 0 To TREND_MAX_DOIDX
                 myTrendSetting.DOSet(i).strTitle = gstrNameDOTTM200(gTransToTrend.intOsLanguage, myTrendSetting.DOSet(i).intSelIdx)
             Next
@@ -534,7 +536,7 @@ Friend Module mTrendMemo
 
     ''' <summary>
     ''' Writes the display settings to Documents\&lt;product&gt;\Settings, in a file per model. Any
-    ''' work type other than MULTI_LOOP_V00 uses the 04SP file. It returns 1 on success and 0 on
+    ''' work type other than TTM200 uses the 04SP file. It returns 1 on success and 0 on
     ''' failure.
     ''' </summary>
     Public Function TrendPara_SaveFile() As Integer
@@ -556,7 +558,7 @@ Friend Module mTrendMemo
                 Directory.CreateDirectory(strPath)
             End If
 
-            If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00) Then
+            If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200) Then
                 strPath = System.IO.Path.Combine(strPath, "TrendPara200.txt")
             Else
                 strPath = System.IO.Path.Combine(strPath, "TrendPara04SP.txt")
@@ -748,7 +750,7 @@ Friend Module mTrendMemo
 
         strPath = System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.Personal), My.Application.Info.ProductName)
         strPath = System.IO.Path.Combine(strPath, "Settings")
-        If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00) Then
+        If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             strPath = System.IO.Path.Combine(strPath, "TrendPara200.txt")
         Else
             strPath = System.IO.Path.Combine(strPath, "TrendPara04SP.txt")
@@ -940,13 +942,13 @@ Friend Module mTrendMemo
             End If
 
             ''<<<<<<<<<<<<<<<<<<<<<<<  For load setting from template CSV not create by system >>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>>
-            If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.BASIC_CONTROL Then
+            If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP Then
                 ' AI titles are always rebuilt from the name table for the stored index, whatever
                 ' the file holds. DO titles are kept as read.
                 For i = 0 To TREND_MAX_AIIDX
                     gTrendSetting.AISet(i).strTitle = gstrNameAITTM4SP(gTransToTrend.intOsLanguage, gTrendSetting.AISet(i).intSelIdx)
                 Next
-            ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00 Then
+            ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 Then
                 For i = 0 To TREND_MAX_AIIDX
                     gTrendSetting.AISet(i).strTitle = gstrNameAITTM200(gTransToTrend.intOsLanguage, gTrendSetting.AISet(i).intSelIdx)
                 Next
@@ -1007,7 +1009,7 @@ Friend Module mTrendMemo
         intDP = -1
         For i = 0 To TREND_MAX_AIIDX
             intIdx = gTrendSetting.AISet(i).intSelIdx
-            ' Under BASIC_CONTROL, TREND_IDX_STP, RUN, STS, STM and PRM are never assigned and
+            ' Under TTM04SP, TREND_IDX_STP, RUN, STS, STM and PRM are never assigned and
             ' stay 0. An unselected slot (index 0) therefore matches the first Case through
             ' TREND_IDX_STS and takes intchValDP.
             Select Case intIdx
@@ -1076,7 +1078,7 @@ Friend Module mTrendMemo
         ' that, a later slot with the same address replaces the type text, but the decimal places
         ' always come from the slot that first added the address. Example: slot 0 at address 1
         ' with type "" and slot 1 at address 1 with type "K" give "ch01:K".
-        If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00) Then
+        If (gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200) Then
             For i As Integer = 0 To TREND_MAX_AIIDX
                 If lstIndex.IndexOf(gTrendSetting.AISet(i).intAdr) < 0 Then
                     If dicTypes.ContainsKey(gTrendSetting.AISet(i).intAdr) Then
@@ -1105,7 +1107,7 @@ Friend Module mTrendMemo
                 End If
             Next
         Else
-            ' lstIndex grows only inside this If, and it starts empty. So outside MULTI_LOOP_V00
+            ' lstIndex grows only inside this If, and it starts empty. So outside TTM200
             ' no entry is added, and both arrays come back empty.
             For i As Integer = 0 To TREND_MAX_AIIDX
                 If lstIndex.IndexOf(gTrendSetting.AISet(i).intAdr) >= 0 Then
@@ -1181,7 +1183,7 @@ Friend Module mTrendMemo
             fw.WriteLine(strLine)
 
             '<<<<<<<<<<<<<<<<<<<<<<<  Work type >>>>>>>>>>>>>>>>>>>>>>>>>>
-            strLine = cSystemDef.CreateCSVOneLine("Type", IIf(gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00, "TTM200", "TTM04SP").ToString())
+            strLine = cSystemDef.CreateCSVOneLine("Type", IIf(gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200, "TTM200", "TTM04SP").ToString())
             ' This two-field line lets the loader reject a file of the other model.
             fw.WriteLine(strLine)
 
@@ -1576,8 +1578,8 @@ Friend Module mTrendMemo
                 If Not blnCheckFile Then
                     If Not str Is Nothing AndAlso str.Length = 2 Then
                         If str(0) = "Type" Then
-                            If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.MULTI_LOOP_V00 AndAlso str(1) = "TTM200" Then
-                            ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.BASIC_CONTROL AndAlso str(1) = "TTM04SP" Then
+                            If gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM200 AndAlso str(1) = "TTM200" Then
+                            ElseIf gTransToTrend.intWorkType = cSystemDef.WORK_TYPE.TTM04SP AndAlso str(1) = "TTM04SP" Then
                             Else
                                 Throw New ApplicationException("read file type error")
                             End If
@@ -1942,6 +1944,7 @@ Friend Module mTrendMemo
         Public objDOBackColor As Color ' DOの背景色
         Public AISet() As TREND_GRAPH
         Public DOSet() As TREND_GRAPH
+        Public intDOSetNum As Integer ' DO の表示数(最大 7)
     End Structure
 
 

@@ -1262,6 +1262,7 @@ Namespace SystemDefWrap
         ''' <summary>INPに応じたタイプ(cLimitParam200.IsInpType の戻り値)</summary>
         Public Enum INP_TYPE As Integer
             TC = 0
+            ANALOG = 1
         End Enum
 
         ''' <summary>IsInpType の引数：-1 は現在のINP設定値</summary>

@@ -11,9 +11,9 @@ Namespace My
             ' Only Japanese gives Japanese messages; every other language falls back to English.
             Select Case osLanguage
                 Case "JPN"
-                    gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_LANGUAGE_JPN
+                    gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN
                 Case Else
-                    gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_LANGUAGE_ENG
+                    gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.ENG
             End Select
 
             gstrOsDecimalSymbol = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
@@ -31,7 +31,7 @@ Namespace My
                 End
             Else
                 ' Every work type other than TTM04SP reads TTM200.xml.
-                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.WORK_TYPE_TTM04SP) Then
+                If (gintWorkType = SystemDef.SystemDefWrap.cSystemDef.WORK_TYPE.TTM04SP) Then
                     ' Settings live under Documents\ProductName\Settings.
                     strFolder = System.IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal), My.Application.Info.ProductName)
                     strFolder = System.IO.Path.Combine(strFolder, "Settings")
@@ -66,7 +66,7 @@ Namespace My
 
             strMessage = "すでにローダーソフトは、起動中です。"
             strTitle = My.Application.Info.ProductName
-            If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_LANGUAGE_JPN) Then
+            If (gintOsLanguage <> SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN) Then
                 strMessage = "Loader software is already running."
             End If
 
@@ -78,7 +78,7 @@ Namespace My
         Private Sub MyApplication_UnhandledException(ByVal sender As Object, ByVal e As Microsoft.VisualBasic.ApplicationServices.UnhandledExceptionEventArgs) Handles Me.UnhandledException
             Dim strMessage As String = String.Empty
             Dim strTitle As String = String.Empty
-            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.OS_LANGUAGE_JPN Then
+            If gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
                 strMessage = "予期せぬエラーが発生しました。" & vbCrLf & "アプリケーションを再起動してください。" & vbCrLf & e.Exception.Message
                 strTitle = "アプリケーションエラー"
             Else
