@@ -242,26 +242,26 @@ Partial Public Class fMdiMain
         ' used for either language.
         If gintOsLanguage = cSystemDef.OS_LANGUAGE.JPN Then
             '操作説明書
-            gstrHelpFilePdf = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_PDF", Application.StartupPath & "\TTM04SP_HELP.pdf")
+            gstrHelpFilePdf = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_PDF", IO.Path.Combine(Application.StartupPath, "TTM04SP_HELP.pdf"))
 
             'ユーザーガイド
-            gstrHelpFileTif = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_TIF", Application.StartupPath & "\user_m.tif")
+            gstrHelpFileTif = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_TIF", IO.Path.Combine(Application.StartupPath, "user_m.tif"))
 
             '管理者権限
-            gstrHelpFileTif210 = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_210_TIF", Application.StartupPath & "\user_210_m.tif")
+            gstrHelpFileTif210 = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_210_TIF", IO.Path.Combine(Application.StartupPath, "user_210_m.tif"))
 
             'ハードウェアマニュアル
-            gstrManualFile = gclsXml.GetParameter("APPLICATION", "FILE", "MANUAL_FILE", Application.StartupPath & "\LoaderManual.pdf")
+            gstrManualFile = gclsXml.GetParameter("APPLICATION", "FILE", "MANUAL_FILE", IO.Path.Combine(Application.StartupPath, "LoaderManual.pdf"))
         Else
             '操作説明書
-            gstrHelpFilePdf = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_PDF", Application.StartupPath & "\TTM04SP_HELP_E.pdf")
+            gstrHelpFilePdf = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_PDF", IO.Path.Combine(Application.StartupPath, "TTM04SP_HELP_E.pdf"))
             'ユーザーガイド
-            gstrHelpFileTif = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_TIF", Application.StartupPath & "\user_m_e.tif")
+            gstrHelpFileTif = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_TIF", IO.Path.Combine(Application.StartupPath, "user_m_e.tif"))
             '管理者権限
-            gstrHelpFileTif210 = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_210_TIF", Application.StartupPath & "\user_210_m_e.tif")
+            gstrHelpFileTif210 = gclsXml.GetParameter("APPLICATION", "FILE", "HELP_210_TIF", IO.Path.Combine(Application.StartupPath, "user_210_m_e.tif"))
 
             'ハードウェアマニュアル
-            gstrManualFile = gclsXml.GetParameter("APPLICATION", "FILE", "MANUAL_FILE", Application.StartupPath & "\LoaderManual_e.pdf")
+            gstrManualFile = gclsXml.GetParameter("APPLICATION", "FILE", "MANUAL_FILE", IO.Path.Combine(Application.StartupPath, "LoaderManual_e.pdf"))
 
         End If
 
