@@ -134,6 +134,33 @@ Public Class fWnd200Bank
 
 #Region "コントロール配置メソッド"
     ''' <summary>
+    ''' Allocates the 16 slot and 8 bank arrays and the row titles, then builds the controls.
+    ''' </summary>
+    Public Sub New()
+        ' この呼び出しは、Windows フォーム デザイナで必要です。
+        InitializeComponent()
+
+        ' InitializeComponent() 呼び出しの後で初期化を追加します。
+        ReDim mBankParam(IDX_PRM16)
+        ReDim mBankError(IDX_PRM16)
+        ReDim mrdoSelect(IDX_PRM16)
+        ReDim mlblTitle(IDX_BNK08)
+        ReDim mnudValue(IDX_BNK08)
+        ReDim mcboValue1(IDX_BNK08)
+        ReDim mcboValue2(IDX_BNK08)
+        ReDim mcboValue3(IDX_BNK08)
+        ReDim mcboValue4(IDX_BNK08)
+        ReDim mInitPoint(IDX_BNK08)
+        ' タイトル（日本語、英語）
+        mstrTitle = New String(,) {{"ﾊﾞﾝｸ0", "ﾊﾞﾝｸ1", "ﾊﾞﾝｸ2", "ﾊﾞﾝｸ3", "ﾊﾞﾝｸ4", "ﾊﾞﾝｸ5", "ﾊﾞﾝｸ6", "ﾊﾞﾝｸ7"}, _
+                                   {"Bank 0", "Bank 1", "Bank 2", "Bank 3", "Bank 4", "Bank 5", "Bank 6", "Bank 7"}}
+        ' Size of every value editor. Rows sit 1.5 heights apart, so 24 keeps the 36-pixel pitch of
+        ' the designer's titles.
+        mInitSize = New Size(200, 24)
+        InitControl()
+    End Sub
+
+    ''' <summary>
     ''' Resets all 8 banks of a slot to off with OK status. The arrays are newly allocated, so each
     ''' slot owns its own.
     ''' </summary>
