@@ -22,6 +22,7 @@ Partial Class fDlgAuto
     'コード エディタを使って変更しないでください。
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
         Me.lblPVTitle = New System.Windows.Forms.Label
         Me.lblPV = New System.Windows.Forms.Label
         Me.lblSVTitle = New System.Windows.Forms.Label
@@ -44,6 +45,7 @@ Partial Class fDlgAuto
         Me.chkLog = New System.Windows.Forms.CheckBox
         Me.btnClose = New System.Windows.Forms.Button
         Me.lblLogFile = New System.Windows.Forms.Label
+        Me.tmrLog = New System.Windows.Forms.Timer(Me.components)
         Me.SuspendLayout()
         '
         'lblPVTitle
@@ -212,6 +214,10 @@ Partial Class fDlgAuto
         Me.lblLogFile.Name = "lblLogFile"
         Me.lblLogFile.Size = New System.Drawing.Size(308, 20)
         '
+        'tmrLog
+        '
+        Me.tmrLog.Interval = 1000
+        '
         'fDlgAuto
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
@@ -270,4 +276,5 @@ Partial Class fDlgAuto
     Friend WithEvents chkLog As System.Windows.Forms.CheckBox
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents lblLogFile As System.Windows.Forms.Label
+    Friend WithEvents tmrLog As System.Windows.Forms.Timer
 End Class
