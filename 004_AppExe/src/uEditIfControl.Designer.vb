@@ -69,7 +69,6 @@ Partial Class uEditIfControl
         Me.nudValue.Name = "nudValue"
         Me.nudValue.Size = New System.Drawing.Size(120, 19)
         Me.nudValue.TabIndex = 2
-        Me.nudValue.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'txtValue
         '

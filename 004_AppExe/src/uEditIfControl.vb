@@ -122,7 +122,7 @@ Public Class uEditIfControl
             mlblUnits(intIdx).SetBounds(intLeft + intSlot * intIdx, 0, intUnit, Me.Height)
             mcboValue(intIdx).SetBounds(intLeft + intSlot * intIdx + intUnit, (Me.Height - mcboValue(intIdx).Height) \ 2, Math.Max(20, intSlot - intUnit - 2), mcboValue(intIdx).Height)
             mcboValue(intIdx).Visible = (mintItemType = ITEM_TYPE.CONTROL_ITEM AndAlso intIdx < mintComboCount)
-            mlblUnits(intIdx).Visible = (mcboValue(intIdx).Visible AndAlso intUnit > 0)
+            mlblUnits(intIdx).Visible = (mintItemType = ITEM_TYPE.CONTROL_ITEM AndAlso intIdx < mintComboCount AndAlso intUnit > 0)
         Next
 
     End Sub
