@@ -20,8 +20,9 @@ if [ ! -f "$LIB" ] || [ stubs/ptyioctl/ptyioctl.c -nt "$LIB" ]; then
     gcc -shared -fPIC -o "$LIB" stubs/ptyioctl/ptyioctl.c -ldl
 fi
 
-mkdir -p run
-cd run
+RUN_DIR="${RUN_DIR:-$ROOT/run}"   # the working directory that holds COM1
+mkdir -p "$RUN_DIR"
+cd "$RUN_DIR"
 rm -f COM1
 socat pty,raw,echo=0,link=COM1 EXEC:"mono $DEV $MODEL" &
 SOCAT=$!
