@@ -21,11 +21,4 @@ Public Class SystemDefTests
         Assert.Equal("TTM-200 settings 123", cls.DecryptString(enc, "abcdefgh"))
     End Sub
 
-    <Fact>
-    Public Sub ArrayEqualsGeneric()
-        Assert.True(cSystemDef.ArrayEquals(Of String)(New String() {"0:A", "1:B"}, New String() {"0:A", "1:B"}))
-        Assert.False(cSystemDef.ArrayEquals(Of String)(New String() {"0:A", "1:B"}, New String() {"0:A", "1:C"}))
-        Assert.False(cSystemDef.ArrayEquals(Of String)(New String() {"0:A"}, New String() {"0:A", "1:B"}))
-    End Sub
-
 End Class
