@@ -1156,9 +1156,9 @@ Friend Module mTrendMemo
         Dim strDP As String() = Nothing
 
         Try
-            ' strFileName must contain a backslash. Without one, Substring throws and the save
-            ' reports an error.
-            strPath = strFileName.Substring(0, strFileName.LastIndexOf("\"))
+            ' strFileName must contain a folder separator ("\" or, as Mono's dialogs give, "/").
+            ' Without one, Substring throws and the save reports an error.
+            strPath = strFileName.Substring(0, strFileName.LastIndexOfAny(New Char() {"\"c, "/"c}))
             If (Not Directory.Exists(strPath)) Then
                 Directory.CreateDirectory(strPath)
             End If

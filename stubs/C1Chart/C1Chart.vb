@@ -129,8 +129,28 @@ Public Class ValueLabelsCollection
 End Class
 
 Public Class Axis
+    ''' <summary>Raised when Min or Max changes, so the chart draws again as the vendor's does.</summary>
+    Friend Event Changed()
+    Private mdblMin As Double
+    Private mdblMax As Double
     Public Property Min As Double
+        Get
+            Return mdblMin
+        End Get
+        Set(ByVal value As Double)
+            mdblMin = value
+            RaiseEvent Changed()
+        End Set
+    End Property
     Public Property Max As Double
+        Get
+            Return mdblMax
+        End Get
+        Set(ByVal value As Double)
+            mdblMax = value
+            RaiseEvent Changed()
+        End Set
+    End Property
     Public Property Origin As Double
     Public Property Text As String = ""
     Public Property ForeColor As Color = Color.Black
@@ -219,6 +239,9 @@ Public Class C1Chart
     Public Sub New()
         DoubleBuffered = True
         BackColor = Color.White
+        For Each ax As Axis In {ChartArea.AxisX, ChartArea.AxisY, ChartArea.AxisY2}
+            AddHandler ax.Changed, Sub() If mblnRepaint Then Invalidate()
+        Next
     End Sub
 
     ''' <summary>False holds drawing back; True draws again.</summary>
