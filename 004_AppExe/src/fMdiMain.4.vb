@@ -37,7 +37,8 @@ Partial Public Class fMdiMain
 
         '要素数に必要なパラメータ数を加算する。
         '配列数は最終要素までなので、1を差し引く
-        ReDim IsBlindState04SP(NumberOfElement)
+        Dim intBlind() As Integer
+        ReDim intBlind(NumberOfElement)
 
         '04SetFormを参照する
         Dim frmCom As fWndComSettings = mMemo.gfrmMdiChild(0)
@@ -62,144 +63,144 @@ Partial Public Class fMdiMain
             ' slots (9 PR items, 58 single items, 6 communication items and 7 screen flags,
             ' indices 0 to 79), so ctrlMain.SendCommand.Length must be at least 80 or a write goes
             ' out of range.
-            IsBlindState04SP(I) = frmSP00.BlindState("PR" & (I + 1).ToString)
+            intBlind(I) = frmSP00.BlindState("PR" & (I + 1).ToString)
         Next
 
-        IsBlindState04SP(I) = frmSP01.BlindState("INP")            ' Inp
+        intBlind(I) = frmSP01.BlindState("INP")            ' Inp
         I += 1
         ' Keys are three characters wide and the leading space is part of the key, so two-letter
         ' names must keep it.
-        IsBlindState04SP(I) = frmSP01.BlindState(" DP")            ' DP_a
+        intBlind(I) = frmSP01.BlindState(" DP")            ' DP_a
         I += 1
-        IsBlindState04SP(I) = frmSP01.BlindState(" CF")            ' CF
+        intBlind(I) = frmSP01.BlindState(" CF")            ' CF
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("SLH")            ' SLH
+        intBlind(I) = frmSP02.BlindState("SLH")            ' SLH
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("SLL")            ' SLL
+        intBlind(I) = frmSP02.BlindState("SLL")            ' SLL
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("SV1")            ' SV1
+        intBlind(I) = frmSP02.BlindState("SV1")            ' SV1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("CNT")            ' CNT
+        intBlind(I) = frmSP02.BlindState("CNT")            ' CNT
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("TUN")            ' Tun
+        intBlind(I) = frmSP02.BlindState("TUN")            ' Tun
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("PBB")            ' PBB
+        intBlind(I) = frmSP02.BlindState("PBB")            ' PBB
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" MD")            ' MD
+        intBlind(I) = frmSP02.BlindState(" MD")            ' MD
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("MH1")            ' MH1
+        intBlind(I) = frmSP02.BlindState("MH1")            ' MH1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("ML1")            ' Ml1
+        intBlind(I) = frmSP02.BlindState("ML1")            ' Ml1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("MV1")            ' MV1
+        intBlind(I) = frmSP02.BlindState("MV1")            ' MV1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("MH2")            ' MH2
+        intBlind(I) = frmSP02.BlindState("MH2")            ' MH2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("ML2")            ' ML2
+        intBlind(I) = frmSP02.BlindState("ML2")            ' ML2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("MV2")            ' MV2
+        intBlind(I) = frmSP02.BlindState("MV2")            ' MV2
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1H")            ' E1H
+        intBlind(I) = frmSP03.BlindState("E1H")            ' E1H
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1L")            ' E1L
+        intBlind(I) = frmSP03.BlindState("E1L")            ' E1L
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1C")            ' E1C
+        intBlind(I) = frmSP03.BlindState("E1C")            ' E1C
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2H")            ' E2H
+        intBlind(I) = frmSP04.BlindState("E2H")            ' E2H
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2L")            ' E2L
+        intBlind(I) = frmSP04.BlindState("E2L")            ' E2L
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2C")            ' E2C
+        intBlind(I) = frmSP04.BlindState("E2C")            ' E2C
         I += 1
         ' Slots are filled in array order, not grouped by screen, and the screens interleave;
         ' inserting or moving a line shifts every later slot.
-        IsBlindState04SP(I) = frmSP01.BlindState("PVG")            ' PVG
+        intBlind(I) = frmSP01.BlindState("PVG")            ' PVG
         I += 1
-        IsBlindState04SP(I) = frmSP01.BlindState("PDF")            ' PDF
+        intBlind(I) = frmSP01.BlindState("PDF")            ' PDF
         I += 1
-        IsBlindState04SP(I) = frmSP01.BlindState("PVS")            ' PVS
+        intBlind(I) = frmSP01.BlindState("PVS")            ' PVS
         I += 1
-        IsBlindState04SP(I) = frmSP01.BlindState(" FU")            ' FU
+        intBlind(I) = frmSP01.BlindState(" FU")            ' FU
         I += 1
-        IsBlindState04SP(I) = frmSP01.BlindState("LOC")            ' LOC
+        intBlind(I) = frmSP01.BlindState("LOC")            ' LOC
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("DIR")            ' DIR
+        intBlind(I) = frmSP02.BlindState("DIR")            ' DIR
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("ATG")            ' ATG
+        intBlind(I) = frmSP02.BlindState("ATG")            ' ATG
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("ATC")            ' ATC
+        intBlind(I) = frmSP02.BlindState("ATC")            ' ATC
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" P1")            ' P1
+        intBlind(I) = frmSP02.BlindState(" P1")            ' P1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" I1")            ' I1
+        intBlind(I) = frmSP02.BlindState(" I1")            ' I1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" D1")            ' D1
+        intBlind(I) = frmSP02.BlindState(" D1")            ' D1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" T1")            ' T1
+        intBlind(I) = frmSP02.BlindState(" T1")            ' T1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("ARW")            ' ARW
+        intBlind(I) = frmSP02.BlindState("ARW")            ' ARW
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" C1")            ' C1
+        intBlind(I) = frmSP02.BlindState(" C1")            ' C1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("CP1")            ' CP1
+        intBlind(I) = frmSP02.BlindState("CP1")            ' CP1
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" P2")            ' P2
+        intBlind(I) = frmSP02.BlindState(" P2")            ' P2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" T2")            ' T2
+        intBlind(I) = frmSP02.BlindState(" T2")            ' T2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" C2")            ' C2
+        intBlind(I) = frmSP02.BlindState(" C2")            ' C2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("CP2")            ' CP2
+        intBlind(I) = frmSP02.BlindState("CP2")            ' CP2
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState(" DB")            ' DB
+        intBlind(I) = frmSP02.BlindState(" DB")            ' DB
         I += 1
-        IsBlindState04SP(I) = frmSP02.BlindState("RP1")            ' RP1
+        intBlind(I) = frmSP02.BlindState("RP1")            ' RP1
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1F")            ' E1F
+        intBlind(I) = frmSP03.BlindState("E1F")            ' E1F
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1T")            ' E1T
+        intBlind(I) = frmSP03.BlindState("E1T")            ' E1T
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1B")            ' E1B
+        intBlind(I) = frmSP03.BlindState("E1B")            ' E1B
         I += 1
-        IsBlindState04SP(I) = frmSP03.BlindState("E1P")            ' E1P
+        intBlind(I) = frmSP03.BlindState("E1P")            ' E1P
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2F")            ' E2F
+        intBlind(I) = frmSP04.BlindState("E2F")            ' E2F
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2T")            ' E2T
+        intBlind(I) = frmSP04.BlindState("E2T")            ' E2T
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2B")            ' E2B
+        intBlind(I) = frmSP04.BlindState("E2B")            ' E2B
         I += 1
-        IsBlindState04SP(I) = frmSP04.BlindState("E2P")            ' E2P
+        intBlind(I) = frmSP04.BlindState("E2P")            ' E2P
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("TMO")            ' TMO
+        intBlind(I) = frmSP07.BlindState("TMO")            ' TMO
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("TMF")            ' TMF
+        intBlind(I) = frmSP07.BlindState("TMF")            ' TMF
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("H/M")            ' H/M
+        intBlind(I) = frmSP07.BlindState("H/M")            ' H/M
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("TSV")            ' TSV
+        intBlind(I) = frmSP07.BlindState("TSV")            ' TSV
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("TIM")            ' TIM
+        intBlind(I) = frmSP07.BlindState("TIM")            ' TIM
         I += 1
         ' PV1 comes from the communication settings screen, not the Timer screen, yet sits between
         ' TIM and TIA.
-        IsBlindState04SP(I) = frmCom.BlindState("PV1")            ' PV1 
+        intBlind(I) = frmCom.BlindState("PV1")            ' PV1 
         I += 1
-        IsBlindState04SP(I) = frmSP07.BlindState("TIA")            ' TIA
+        intBlind(I) = frmSP07.BlindState("TIA")            ' TIA
 
         I += 1
         ' The six Config items take slots 67 to 72.
-        IsBlindState04SP(I) = frmSP06.BlindState("PRT") '通信条件
+        intBlind(I) = frmSP06.BlindState("PRT") '通信条件
         I += 1
-        IsBlindState04SP(I) = frmSP06.BlindState("COM") '通信条件
+        intBlind(I) = frmSP06.BlindState("COM") '通信条件
         I += 1
-        IsBlindState04SP(I) = frmSP06.BlindState("BPS") '通信条件
+        intBlind(I) = frmSP06.BlindState("BPS") '通信条件
         I += 1
-        IsBlindState04SP(I) = frmSP06.BlindState("ADR") '通信条件
+        intBlind(I) = frmSP06.BlindState("ADR") '通信条件
         I += 1
-        IsBlindState04SP(I) = frmSP06.BlindState("AWT") '通信条件
+        intBlind(I) = frmSP06.BlindState("AWT") '通信条件
         I += 1
-        IsBlindState04SP(I) = frmSP06.BlindState("MOD") '通信条件
+        intBlind(I) = frmSP06.BlindState("MOD") '通信条件
 
         I += 1
 
@@ -208,25 +209,25 @@ Partial Public Class fMdiMain
         Dim sd As New SystemDef.SystemDefWrap.cSystemDef
 
         'チェック状態をセット
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP00.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP00.ctrlBlind.IsBlindChecked)
         ' Screen flags follow in the order SetUp, Input, Scale, Eco1, Eco2, Config, Timer, in
         ' slots 73 to 79; the communication settings screen has no flag here.
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP01.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP01.ctrlBlind.IsBlindChecked)
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP02.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP02.ctrlBlind.IsBlindChecked)
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP03.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP03.ctrlBlind.IsBlindChecked)
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP04.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP04.ctrlBlind.IsBlindChecked)
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP06.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP06.ctrlBlind.IsBlindChecked)
         I += 1
-        IsBlindState04SP(I) = sd.ConvInteger(frmSP07.ctrlBlind.IsBlindChecked)
+        intBlind(I) = sd.ConvInteger(frmSP07.ctrlBlind.IsBlindChecked)
         I += 1
 
         ' Any slots past index 79 keep the Integer default of 0 from ReDim.
-        Return IsBlindState04SP
+        Return intBlind
 
     End Function
 #End Region
