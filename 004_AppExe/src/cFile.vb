@@ -234,15 +234,15 @@ Public Class cFile
         Dim strName As String
 
         'フォルダチェック
-        strName = strFileName.Substring(0, strFileName.LastIndexOf("\"))
-        ' strFileName must contain a backslash. The Substring above and this folder creation run
-        ' before Try, so their exceptions reach the caller and not the message box.
+        strName = Path.GetDirectoryName(strFileName)
+        ' This and the folder creation run before Try, so their exceptions reach the caller and
+        ' not the message box.
         If Not Directory.Exists(strName) Then
             Directory.CreateDirectory(strName)
         End If
         ' Everything is written to temp.csv in the target folder first, so the target file is
         ' touched only after every section is written and the writer is closed.
-        strName += "\temp.csv"
+        strName = Path.Combine(strName, "temp.csv")
 
         Try
             'ファイルに書込む

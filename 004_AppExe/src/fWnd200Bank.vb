@@ -126,10 +126,10 @@ Public Class fWnd200Bank
     Private WithEvents mctrlMain As MainControl.uMainControl
     Private WithEvents mclsLimitParam As cLimitParam200
     ''' <summary>
-    ''' True means editing is allowed and False means locked. It starts False, so the panel stays
-    ''' disabled until a key-lock event reports a value other than 1.
+    ''' True means editing is allowed and False means locked. It starts True, as the key lock
+    ''' starts off, and follows each key-lock event.
     ''' </summary>
-    Private mblnKeyLock As Boolean
+    Private mblnKeyLock As Boolean = True
 #End Region
 
 #Region "コントロール配置メソッド"

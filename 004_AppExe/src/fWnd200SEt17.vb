@@ -384,7 +384,7 @@ Public Class fWnd200SEt17
 
         mctrlValue(IDX_MOD) = ctrlValue05
         mctrlValue(IDX_MOD).CaptionTitle = csBase.ConvNarrow(mstrTitle(gintOsLanguage, IDX_MOD))
-        mctrlValue(IDX_AWT).IsUnit = mstrUnit(gintOsLanguage, IDX_AWT)
+        mctrlValue(IDX_MOD).IsUnit = mstrUnit(gintOsLanguage, IDX_MOD)
         mctrlValue(IDX_MOD).SetValueEnabled = False
 
         For i As Integer = 0 To mctrlValue.Length - 1

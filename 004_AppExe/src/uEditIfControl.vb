@@ -114,6 +114,8 @@ Public Class uEditIfControl
         nudValue.Visible = (mintItemType = ITEM_TYPE.NUMERIC_ITEM)
         txtValue.Visible = (mintItemType = ITEM_TEXT)
         lblValue.Visible = (mintItemType = ITEM_LABEL)
+        ' コンボ行の単位はコンボごとの IsUnits で表示します。
+        lblUnit.Visible = (mintItemType <> ITEM_TYPE.CONTROL_ITEM)
 
         ' ComboPosition = 1 のとき各コンボの前に単位(IsUnits)を表示します。
         intSlot = intWidth \ intCount
@@ -418,9 +420,9 @@ Public Class uEditIfControl
             mintSendStatus = value
             Select Case value
                 Case cSystemDef.SEND_STATUS.SET_NG
-                    lblTitle.BackColor = Color.Salmon
+                    lblTitle.BackColor = Color.Red
                 Case cSystemDef.SEND_STATUS.GET_NG
-                    lblTitle.BackColor = Color.Yellow
+                    lblTitle.BackColor = Color.Lime
                 Case Else
                     lblTitle.BackColor = Color.Transparent
             End Select
@@ -653,6 +655,9 @@ Public Class uEditIfControl
     End Sub
 
     Private Sub chkSelect_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkSelect.CheckedChanged
+        ' 選択中は黄色 (ページの凡例と同じ色) で表示します。
+        chkSelect.BackColor = If(chkSelect.Checked, Color.Yellow, SystemColors.Control)
+        chkSelect.UseVisualStyleBackColor = Not chkSelect.Checked
         RaiseEvent OnSelectCheckedChanged(sender, e)
     End Sub
 
