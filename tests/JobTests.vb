@@ -28,20 +28,11 @@ Public Class JobTests
 
         ' device: stand-in model, or Nothing for a plain COM95 entry that is never opened.
         Public Sub New(ByVal work As cSystemDef.WORK_TYPE, ByVal subWork As cSystemDef.SUBWORK_TYPE, ByVal device As String)
-            File.Delete(mLink)
             If device Is Nothing Then
+                File.Delete(mLink)
                 File.WriteAllText(mLink, "")
             Else
-                Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-                While Not File.Exists(Path.Combine(dir.FullName, "Main.sln"))
-                    dir = dir.Parent
-                End While
-                Dim standIn As String = "EXEC:mono " & Path.Combine(dir.FullName, "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe") & " " & device
-                mSocat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & mLink & " """ & standIn & """") With {.UseShellExecute = False})
-                Dim sw As Stopwatch = Stopwatch.StartNew()
-                While Not File.Exists(mLink) AndAlso sw.ElapsedMilliseconds < 10000
-                    Thread.Sleep(20)
-                End While
+                mSocat = PtyDevice.Start(mLink, StandIn(device))
             End If
             gintWorkType = work
             gintSubWorkType = subWork

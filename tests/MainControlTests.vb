@@ -81,20 +81,10 @@ Public Class MainControlTests
     ' first finished round raises OnGetTrendInfo and the readings carry the address's DP.
     <Fact>
     Public Sub TrendRoundRaisesInfoAndStoresReadings()
-        Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "Main.sln"))
-            dir = dir.Parent
-        End While
-        Dim standIn As String = "EXEC:mono " & Path.Combine(dir.FullName, "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe") & " TTM200"
         Dim link As String = Path.Combine(Directory.GetCurrentDirectory(), "COM94")
-        File.Delete(link)
-        Dim socat As Process = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & link & " """ & standIn & """") With {.UseShellExecute = False})
+        Dim socat As Process = PtyDevice.Start(link, StandIn("TTM200"))
         Dim ctrl As New uMainControl
         Try
-            Dim sw As Stopwatch = Stopwatch.StartNew()
-            While Not File.Exists(link) AndAlso sw.ElapsedMilliseconds < 10000
-                Thread.Sleep(20)
-            End While
             Dim cs As New cSystemDef.COM_SETTINGS
             cs.intPortNo = 94 : cs.intBaudrate = 9600 : cs.intDataLen = 8 : cs.strParity = "N" : cs.intStopBit = 2
             cs.intBcc = 1 : cs.intAddr = 1 : cs.intTimeOut = 1000 : cs.intRetryInterval = 1 : cs.intMaxRetry = 2
@@ -107,7 +97,7 @@ Public Class MainControlTests
             AddHandler ctrl.OnGetTrendInfoError, Sub(s) err = s
 
             Assert.Equal(1, ctrl.GetTrend(1000, {1, 0, 1}, {"SV1", "", " DP"}))
-            sw.Restart()
+            Dim sw As Stopwatch = Stopwatch.StartNew()
             While info Is Nothing AndAlso err Is Nothing AndAlso sw.ElapsedMilliseconds < 15000
                 Application.DoEvents()
                 Thread.Sleep(5)

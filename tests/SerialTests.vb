@@ -50,23 +50,10 @@ Public Class SerialTests
         Loop
     End Function
 
-    Private Shared Function StandIn() As String
-        Dim dir As New DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "Main.sln"))
-            dir = dir.Parent
-        End While
-        Return "EXEC:mono " & Path.Combine(dir.FullName, "stubs", "DeviceStandIn", "bin", "Debug", "net48", "DeviceStandIn.exe") & " TTM200"
-    End Function
-
     ' Puts the device command on a pty named COM<port> and opens the control on it.
     Private Sub Connect(ByVal port As Integer, ByVal bcc As Integer, ByVal device As String)
         mLink = Path.Combine(Directory.GetCurrentDirectory(), "COM" & port)
-        File.Delete(mLink)
-        mSocat = Process.Start(New ProcessStartInfo("socat", "pty,raw,echo=0,link=" & mLink & " """ & device & """") With {.UseShellExecute = False})
-        Dim sw As Stopwatch = Stopwatch.StartNew()
-        While Not File.Exists(mLink) AndAlso sw.ElapsedMilliseconds < 10000
-            Thread.Sleep(20)
-        End While
+        mSocat = PtyDevice.Start(mLink, device)
         Dim cs As New cSystemDef.COM_SETTINGS
         cs.intPortNo = port : cs.intBaudrate = 9600 : cs.intDataLen = 8 : cs.strParity = "N" : cs.intStopBit = 2
         cs.intBcc = bcc : cs.intAddr = 1 : cs.intTimeOut = 1000 : cs.intRetryInterval = 1
@@ -77,7 +64,7 @@ Public Class SerialTests
 
     <Fact>
     Public Sub WrittenValueReadsBackWithBcc()
-        Connect(91, 1, StandIn())
+        Connect(91, 1, StandIn("TTM200"))
         Assert.Equal(1, mCtrl.SendWriteRequest(1, "SV1", "00123"))
         Assert.Equal({"sent [STX]01WSV100123[ETX](53)", "write ok"}, WaitEvents(2))
         Assert.Equal(1, mCtrl.SendReadRequest(1, "SV1"))
@@ -88,7 +75,7 @@ Public Class SerialTests
     ' so that request times out; it takes the next frame's STX as that BCC and answers NAK 5.
     <Fact>
     Public Sub UnansweredRequestTimesOutAndWrongBccGetsNak5()
-        Connect(92, 0, StandIn())
+        Connect(92, 0, StandIn("TTM200"))
         mCtrl.SendReadRequest(1, "PV1")
         Assert.Equal({"sent [STX]01RPV1[ETX]", "timeout PV1"}, WaitEvents(2))
         mCtrl.SendReadRequest(1, " DP")
