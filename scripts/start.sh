@@ -29,6 +29,14 @@ SOCAT=$!
 trap 'kill $SOCAT 2>/dev/null || true' EXIT
 for _ in $(seq 100); do [ -e COM1 ] && break; sleep 0.1; done
 
+# Print goes to CUPS's PDF printer (packages cups, cups-pdf) where they are installed.
+if command -v cupsd >/dev/null && [ -d /usr/share/ppd/cups-pdf ]; then
+    lpstat -r 2>/dev/null | grep -q "is running" || { cupsd; for _ in $(seq 50); do lpstat -r 2>/dev/null | grep -q "is running" && break; sleep 0.1; done; }
+    if ! lpstat -d 2>/dev/null | grep -q 'destination:'; then
+        lpadmin -p PDF -E -v cups-pdf:/ -P "$(ls /usr/share/ppd/cups-pdf/*.ppd | head -1)" && lpadmin -d PDF
+    fi
+fi
+
 if [ -z "$DISPLAY" ]; then RUN="xvfb-run -a"; else RUN=""; fi
 # The PDF reader that Help starts is a stand-in too (stubs/pdfreader).
 PATH="$ROOT/stubs/pdfreader:$PATH" LD_PRELOAD="$LIB" MONO_IOMAP=all $RUN mono "$APP"
