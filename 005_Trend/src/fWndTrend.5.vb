@@ -563,6 +563,9 @@ Partial Public Class fWndTrend
         PrintDocument.PrinterSettings = dlgPrint.PrinterSettings
         AddHandler PrintDocument.PrintPage, AddressOf PrintDocument_PrintPage
         PrintDocument.Print()
+
+        ' The bitmap is released after printing, so each print needs a new mGetPrintImage call.
+        bitmapImage.Dispose()
     End Sub
 
     Private Sub PrintDocument_PrintPage(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
@@ -573,9 +576,6 @@ Partial Public Class fWndTrend
         ev.Graphics.DrawImage(bitmapImage, topLeft, topRight)
         ' The image always prints as a single page.
         ev.HasMorePages = False
-
-        ' The bitmap is released after the page, so each print needs a new mGetPrintImage call.
-        bitmapImage.Dispose()
     End Sub
     '印刷イベント
     Private Sub mnuClip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClip.Click, mnuClip.Click
