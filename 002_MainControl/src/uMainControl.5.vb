@@ -568,6 +568,7 @@ ChkLoop:
     ''' <remarks></remarks>
     Public Sub ExecCancel()
         ' Setting Idle first makes DoBackup stop at its next entry.
+        If mintMainStatus = MAIN_STATE.Backup Then ctrlRs232c.ComSettings = mudtComSet
         mintMainStatus = MAIN_STATE.Idle
 
 
@@ -905,6 +906,7 @@ ChkLoop:
                 If mintRetryCount <= ctrlRs232c.ComSettings.intMaxRetry Then
                     Me.BeginInvoke(Me.mdelRetry, True)
                 Else
+                    ctrlRs232c.ComSettings = mudtComSet
                     RaiseEvent OnCommunicationError()
                 End If
             Case COM_RESULT.RECIEVED_OK
