@@ -210,8 +210,8 @@ Partial Public Class uMainControl
                 End If
                 Me.BeginInvoke(kickDel)
             Case 12
-                If Not mstrBankInfo(mintBankInfoCount) Is Nothing And _
-                    Not mstrSetBankData(mintBankInfoCount, mintBankNoCount) Is Nothing Then
+                If Not mstrBankInfo(mintBankTurn(mintBankInfoCount)) Is Nothing And _
+                    Not mstrSetBankData(mintBankTurn(mintBankInfoCount), mintBankNoCount) Is Nothing Then
                     If ctrlRs232c.SendWriteRequest(ADDR, mstrBankInfo(mintBankTurn(mintBankInfoCount)), _
                                                    mstrSetBankData(mintBankTurn(mintBankInfoCount), mintBankNoCount)) = 1 Then
                         resCom = COM_RESULT.SEND_OK
