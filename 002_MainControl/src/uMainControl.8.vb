@@ -173,7 +173,7 @@ Partial Public Class uMainControl
                         msgAppend.AppendLine("No  : Skip Bank switching.")
                     End If
                     ' Yes moves to the next step while mintStepIdxCount is below mintbANKHVal, and
-                    ' otherwise goes to step 11 to restore the bank. No sets step 13, so steps 11
+                    ' otherwise goes to step 11 to restore the bank. No goes to step 13, so steps 11
                     ' and 12 are not run, and reports progress as complete.
                     If MessageBox.Show(msgAppend.ToString, sMsg, MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
                         If Not (mintbANKHVal <= mintStepIdxCount) Then
@@ -183,7 +183,7 @@ Partial Public Class uMainControl
                             mintLoopCount = 10
                         End If
                     Else
-                        mintLoopCount = 13
+                        mintLoopCount = 12
                         RaiseEvent OnProgresStatusChanged(1, 1)
                     End If
                 End If
