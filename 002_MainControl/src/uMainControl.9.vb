@@ -691,9 +691,9 @@ Partial Public Class uMainControl
             End If
         End If
 
-        ' Any read reply clears the retry count before it is dispatched, so earlier failures do
-        ' not count against the next step.
-        mintRetryCount = 0
+        ' A reply the step rejects keeps its retry count; any other read reply clears it after
+        ' it is dispatched, so earlier failures do not count against the next step.
+        Dim intRetryCount As Integer = mintRetryCount
 
         '********************************
         '各状態遷移イベントのトリガー
@@ -783,6 +783,7 @@ Partial Public Class uMainControl
                 DoCheckLDWState(strCommand, strData, False)
 
         End Select
+        If mintRetryCount = intRetryCount Then mintRetryCount = 0
 
     End Sub
 
