@@ -370,6 +370,7 @@ Namespace SystemDefWrap
                 ' 項目の幅が既定値より小さいため、コンボボックスの幅を設定します。
                 cbo.DropDownWidth = cbo.Width
             End If
+            g.Dispose()
         End Sub
 
         ''' <summary>コンボボックスの文字列を参照し、ドロップダウン幅を自動的に調節します。</summary>
