@@ -379,8 +379,8 @@ Partial Public Class cLimitParam200
                 For i As Integer = intIdx + 1 To mdecValPMx.Length - 1
                     If decTempPM(i) < decValue Then
                         decTempPM(i) = decValue
-                        ' The caption uses the zero-based index i, so index 3 reports as "PM3".
-                        RaiseEvent OnLowerLimitOver(Me, "PM" & (i.ToString), decValue)
+                        ' The caption is one-based, so index 3 reports as "PM4".
+                        RaiseEvent OnLowerLimitOver(Me, "PM" & ((i + 1).ToString), decValue)
                     End If
                 Next
                 Array.Copy(decTempPM, mdecValPMx, decTempPM.Length)
@@ -406,22 +406,22 @@ Partial Public Class cLimitParam200
         ' copy below.
         Dim myClone As cLimitParam200 = CType(Me.Clone, cLimitParam200)
         ' None of these arrays may be Nothing, or Clone throws; only the four bank tables below
-        ' may be Nothing. Array.Clone copies one level only, so jagged arrays such as mstrIdxSTx
-        ' and mstrIdxFUx still share their inner arrays with the original, and a write through
-        ' IdxSTx on one shows in the other.
-        myClone.Clone_FUx = mstrIdxFUx.Clone
+        ' may be Nothing. Array.Clone copies one level only, so the jagged arrays such as
+        ' mstrIdxSTx and mstrIdxFUx are copied through CloneJagged, which also copies their
+        ' inner arrays.
+        myClone.Clone_FUx = CloneJagged(mstrIdxFUx)
         myClone.Clone_SFT = mstrIdxSFT.Clone
         myClone.Clone_OxF = mstrIdxOxF.Clone
-        myClone.Clone_Ex1 = mstrIdxEx1.Clone
+        myClone.Clone_Ex1 = CloneJagged(mstrIdxEx1)
         myClone.Clone_ExH = mdecValExH.Clone
         myClone.Clone_ExL = mdecValExL.Clone
         myClone.Clone_ExC = mdecValExC.Clone
         myClone.Clone_ExT = mdecValExT.Clone
-        myClone.Clone_Ex2 = mstrIdxEx2.Clone
-        myClone.Clone_Ex3 = mstrIdxEx3.Clone
-        myClone.Clone_Ex4 = mstrIdxEx4.Clone
+        myClone.Clone_Ex2 = CloneJagged(mstrIdxEx2)
+        myClone.Clone_Ex3 = CloneJagged(mstrIdxEx3)
+        myClone.Clone_Ex4 = CloneJagged(mstrIdxEx4)
         myClone.Clone_ExP = mstrIdxExP.Clone
-        myClone.Clone_TRx = mstrIdxTRx.Clone
+        myClone.Clone_TRx = CloneJagged(mstrIdxTRx)
         myClone.Clone_THx = mdecValTHx.Clone
         myClone.Clone_TLx = mdecValTLx.Clone
         myClone.Clone_DIF = mstrIdxDIF.Clone
@@ -429,8 +429,8 @@ Partial Public Class cLimitParam200
         myClone.Clone_TMx = mstrIdxTMx.Clone
         myClone.Clone_HMx = mstrIdxHMx.Clone
         myClone.Clone_TSx = mdecValTSx.Clone
-        myClone.Clone_ONx = mstrIdxONx.Clone
-        myClone.Clone_OFx = mstrIdxOFx.Clone
+        myClone.Clone_ONx = CloneJagged(mstrIdxONx)
+        myClone.Clone_OFx = CloneJagged(mstrIdxOFx)
         myClone.Clone_TCx = mdecValTCx.Clone
         myClone.Clone_TAx = mstrValTAx.Clone
         myClone.Clone_COM = mstrIdxCOM.Clone
@@ -438,7 +438,7 @@ Partial Public Class cLimitParam200
         myClone.Clone_Bxx = mstrValBxx.Clone
         myClone.Clone_SBx = mstrIdxSBx.Clone
         myClone.Clone_SSx = mdecValSSx.Clone
-        myClone.Clone_STx = mstrIdxSTx.Clone
+        myClone.Clone_STx = CloneJagged(mstrIdxSTx)
         myClone.Clone_BAS = mstrIdxBAS.Clone
         myClone.Clone_PMx = mdecValPMx.Clone
         myClone.Clone_WorkTypeOut = mintWorkTypeOut.Clone
@@ -476,6 +476,13 @@ Partial Public Class cLimitParam200
     ''' </summary>
     Public Function Clone() As Object Implements System.ICloneable.Clone
         Return MemberwiseClone()
+    End Function
+    Private Shared Function CloneJagged(ByVal src()() As String) As String()()
+        Dim dst(src.Length - 1)() As String
+        For i As Integer = 0 To src.Length - 1
+            If src(i) IsNot Nothing Then dst(i) = CType(src(i).Clone, String())
+        Next
+        Return dst
     End Function
     ''' <summary>
     ''' DeepCopy writes its cloned arrays through these setters. Assigning an Array to a typed field
