@@ -287,7 +287,7 @@ Partial Public Class cLimitParam200
     ITEM_INFO.EditValue.strIdx(0) = mstrIdxCI2
     RtnHS("CI2") = ITEM_INFO
     ' CMx
-    ITEM_INFO.EditValue.decParam = mdecValCM1
+    ITEM_INFO.EditValue.decParam = mdecValCM2
     RtnHS("CM2") = ITEM_INFO
     ' CTx
     ITEM_INFO = SystemDef.SystemDefWrap.cSystemDef.ITEM_INFO.Init
