@@ -27,6 +27,7 @@ Partial Public Class cLimitParam200
         tbl("PMD") = item
 
         'POC
+        item = SystemDef.SystemDefWrap.cSystemDef.ITEM_INFO.Init
         Select Case IsInpEvt(-1)
             ' Case 1 always allows 0 to 999 in whole steps and ignores the decimal point position.
             ' WAI treats case 1 like case 0.
