@@ -273,6 +273,7 @@ Partial Public Class cLimitParam200
 
                 If IsInpType(-1) <> 0 Then
                     decMax = 9999 * 10 ^ -mintValDP
+                    decMin = -9999 * 10 ^ -mintValDP
                 Else
                     ' For type 0 the range is -999 to 999 with DP 0, and -999.9 to 999.9 with any
                     ' other DP.
@@ -408,7 +409,7 @@ Partial Public Class cLimitParam200
                     End If
                     If mdecValExC(cnt) < decMin Then
                         Me.ValExC(cnt) = decMin
-                        RaiseEvent OnLowerLimitOver(Me, "ExC", decMin)
+                        RaiseEvent OnLowerLimitOver(Me, "E" & (cnt + 1.ToString()) & "C", decMin)
                     End If
                 Next
 
