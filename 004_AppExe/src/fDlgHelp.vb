@@ -50,9 +50,11 @@ Public Class fDlgHelp
     ''' <remarks></remarks>
     Private Sub fDlgHelp_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ' Cancelling and hiding keeps the form alive; closing never disposes it.
-        e.Cancel = True
-        Me.Hide()
+        ' Cancelling and hiding keeps the form alive; only application exit or shutdown disposes it.
+        If e.CloseReason <> CloseReason.ApplicationExitCall AndAlso e.CloseReason <> CloseReason.WindowsShutDown Then
+            e.Cancel = True
+            Me.Hide()
+        End If
 
     End Sub
 
@@ -219,13 +221,14 @@ Public Class fDlgHelp
         g.DrawImage(imgDocument, r)
         ' 画像を描画
         g.DrawImage(imgDocument, 0, 100, late(intIdx) * imgDocument.Width, late(intIdx) * imgDocument.Height)
+        g.Dispose()
         pctDocument.Visible = True
         ' Refresh raises Paint, which redraws at the new factor and resizes the PictureBox. That
         ' resize re-centres it.
         pctDocument.Refresh()
 
         ' スクロール位置退避
-        mintScroll = splBase.Panel1.AutoScrollPosition.Y
+        mintScroll = -splBase.Panel1.AutoScrollPosition.Y
     End Sub
 
     ''' <summary>
@@ -253,11 +256,12 @@ Public Class fDlgHelp
         g.DrawImage(imgDocument, r)
         ' 画像を描画
         g.DrawImage(imgDocument, 0, 100, late(intIdx) * imgDocument.Width, late(intIdx) * imgDocument.Height)
+        g.Dispose()
         pctDocument.Visible = True
         pctDocument.Refresh()
 
         ' スクロール位置退避
-        mintScroll = splBase.Panel1.AutoScrollPosition.Y
+        mintScroll = -splBase.Panel1.AutoScrollPosition.Y
 
     End Sub
 
