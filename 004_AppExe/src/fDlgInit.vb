@@ -131,6 +131,7 @@ Public Class fDlgInit
                     MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
 
                     '「はい」の場合
+                    mintCloseFlg = 1
                     DialogResult = Windows.Forms.DialogResult.Cancel
                 End If
 
