@@ -282,6 +282,7 @@ Partial Public Class fMdiMain
         fDlg.CtrlMain = Me.ctrlMain
         fDlg.ShowDialog()
         '参照をクローズ
+        fDlg.Dispose()
         fDlg = Nothing
 
         'コントロールを再表示
