@@ -266,7 +266,7 @@ Partial Public Class fMdiMain
                     ' Posting the reset through BeginInvoke delays it until the current tag-change
                     ' handling has returned. Tag values are turned into property data during the
                     ' receive step, so a reset done inline here would be overwritten by that step.
-                    BeginInvoke(objInitWorkVer, New Object() {intWorkVer})
+                    BeginInvoke(objInitWorkVer, New Object() {mintVerType})
                     ' On No, mintVerType is left as it was, and the three buttons above stay
                     ' disabled.
                     Exit Sub
