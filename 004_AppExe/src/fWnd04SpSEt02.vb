@@ -47,7 +47,7 @@ Public Class fWnd04SpSEt02
           "マニュアルリセット", "出力２制御感度設定", "出力２OFF点位置設定", "デッドバンド設定", "SVランプ時間設定"}, _
          {"Control setting", "SV limiter upper limit", "SV limiter lower limit", "Control mode", "Control type", _
           "Forward /reverse operation", "Output1 control operating amount", "Tuning type", _
-          "AT gain", "AT sensitivity", "output1 control proportional cycle", "Integral time", _
+          "AT gain", "AT sensitivity", "Output1 control proportional band", "Integral time", _
           "Derivative time", "Output1 control proportional cycle", "Anti-reset windup", _
           "Output1 control operating amount limiter upper limit", "Output1 control operating amount limiter lower limit", _
           "Output1 control sensitivity", "Output1 control off-point position", "Output2 control operating amount", _
@@ -62,7 +62,7 @@ Public Class fWnd04SpSEt02
                 "℃", "℃", "℃", "0.1℃/分"}, _
          {"°C", "°C", "°C", "", "", "", "%", "", "times", "°C", "%", "sec", "sec", "sec", _
                 "%", "%", "%", "°C", "°C", "%", "times", "sec", "%", "%", "%", _
-                "°C", "°C", "°C", "0.1°C/sec"}}
+                "°C", "°C", "°C", "0.1°C/min"}}
 
         'デザイナで作成したコントロールの初期化
         InitializeComponent()
