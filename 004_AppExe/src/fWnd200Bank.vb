@@ -664,12 +664,11 @@ Public Class fWnd200Bank
                                         If bankTmpCtrlValue.cboInfo(0).intComboCount >= 2 Then
                                             ' ONT（測定周期とオンディレイ）やOFT（測定周期とオフディレイ）の場合、2桁に揃える
                                             strCommand = GetComboSendData(bankTmpCtrlValue.cboInfo(z).intSelectedIndex(1), bankTmpCtrlValue.cboInfo(z).strItems2, bankTmpCtrlValue.cboInfo(z).strCommand)
-                                            strConverted = StrConv(mBankParam(i).cboInfo(0).strCaption.Trim, VbStrConv.Lowercase)
+                                            strConverted = StrConv(bankTmpCtrlValue.cboInfo(0).strCaption.Trim, VbStrConv.Lowercase)
                                             ' Only the second combo is padded to two digits, and
                                             ' the first combo is sent as is. For example, 3 and 5
                                             ' are sent as "305", which pads to "00305". The
-                                            ' condition tests the stored slot's caption, not the
-                                            ' pending one.
+                                            ' condition tests the pending selection's caption.
                                             If strConverted.IndexOf("ont") >= 0 Or strConverted.IndexOf("oft") >= 0 Or strConverted.IndexOf("sft") >= 0 Then
                                                 ' 2桁に整形し、末尾から2文字を確定する
                                                 strCommand = "00" & strCommand
@@ -682,7 +681,7 @@ Public Class fWnd200Bank
                                         End If
                                         If bankTmpCtrlValue.cboInfo(0).intComboCount >= 4 Then
                                             strData(c, z) &= GetComboSendData(bankTmpCtrlValue.cboInfo(z).intSelectedIndex(3), bankTmpCtrlValue.cboInfo(z).strItems4, bankTmpCtrlValue.cboInfo(z).strCommand)
-                                            strConverted = StrConv(mBankParam(i).cboInfo(0).strCaption.Trim, VbStrConv.Lowercase)
+                                            strConverted = StrConv(bankTmpCtrlValue.cboInfo(0).strCaption.Trim, VbStrConv.Lowercase)
                                             ' +++ 2010/12/13追加　↓ +++
                                             If (strConverted.IndexOf("dif") >= 0 Or strConverted.IndexOf("dip") >= 0) And strData(c, z).Length >= 4 Then
                                                 strConverted = strData(c, z)
