@@ -119,7 +119,7 @@ Public Class fWnd200SEt00
     ''' to CHK_OPT10.
     ''' </summary>
     Private mstrCaptionOptTTM207(,) As String = {{"CT1,2", "CT1,DI2", "DI1,2", "CT1,2,DI3", "CT1,DI2,3", "DI1,2,3", "CT1,2,DI1,2,3,4", "通信RS-485"}, _
-                                                 {"CT1,2", "CT1,DI2", "DI1,2", "CT1,DI2,3,4", "DI1,2,3,4", "CT1,2,DI1,2", "CT1,2,DI1,2,3,4", "RS-485"}}
+                                                 {"CT1,2", "CT1,DI2", "DI1,2", "CT1,2,DI3", "CT1,DI2,3", "DI1,2,3", "CT1,2,DI1,2,3,4", "RS-485"}}
     Private mstrCaptionPower(,) As String = {{"ﾌﾘｰ電源", "AC/DC24V"}, _
                                              {"100-240 VAC", "AC/DC24V"}}
     Private mstrGrpBase() As String = {"型式設定", "Model setting"}            'グループボックスキャプション
