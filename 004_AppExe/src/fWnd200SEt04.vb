@@ -571,7 +571,13 @@ Public Class fWnd200SEt04
                 Case IDX__C2
                     rtnValue = Format$(CDbl(mctrlValue(intIdx).IsNumericValue) * 10 ^ mclsLimitParam.ValDP, "00000")
                 Case IDX_CP2
-                    rtnValue = Format$(CDbl(mctrlValue(intIdx).IsNumericValue) * 10 ^ mclsLimitParam.ValDP, "00000")
+                    '２の補数
+                    i = CInt(CDbl(mctrlValue(intIdx).IsNumericValue) * (10 ^ mclsLimitParam.ValDP))
+                    If i >= 0 Then
+                        rtnValue = Format$(i, "00000")
+                    Else
+                        rtnValue = Format$(i, "0000")
+                    End If
                 Case IDX_FD2, IDX_ND2
                     rtnValue = Format$(mctrlValue(intIdx).IsNumericValue, "00000")
                 Case IDX_PBB
