@@ -790,10 +790,6 @@ Public Class fWnd200SEt12
         mctrlValue(IDX_CM1).Enabled = blnCT(0)
         mctrlValue(IDX_CT1).Enabled = blnCT(0)
 
-        mctrlValue(IDX_CI1).Enabled = blnCT(0)
-        mctrlValue(IDX_CM1).Enabled = blnCT(0)
-        mctrlValue(IDX_CT1).Enabled = blnCT(0)
-
         If Not SystemDef.SystemDefWrap.cSystemDef.ArrayEquals( _
             mctrlValue(3).CombosItemCount, New Integer() {0, 0, 0, 0}) Then
             mctrlValue(IDX_CI2).Enabled = blnCT(1)
@@ -1005,8 +1001,8 @@ Public Class fWnd200SEt12
                             If Me.mctrlValue(IDX_CI2).TryIsComboValueString(0, strtblParam.EditValue.strIdx(0)) Then
                                 mctrlValue(IDX_CI2).IsComboValueString = strtblParam.EditValue.strIdx(0)
                             Else
-                                Me.mclsLimitParam.IdxCI2 = mctrlValue(IDX_CI2).IsComboValueString
                                 mctrlValue(IDX_CI2).IsComboSelectedIndex(0) = 0
+                                Me.mclsLimitParam.IdxCI2 = mctrlValue(IDX_CI2).IsComboValueString
                             End If
                         Else
                             Me.mclsLimitParam.IdxCI2 = "1"
