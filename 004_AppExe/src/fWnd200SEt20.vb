@@ -666,6 +666,7 @@ Public Class fWnd200SEt20
         mclsLimitParam.ValBxx(intNo) = mctrlValue(intNo).IsComboText
 
         '演算チェック.
+        If mblnRefleshFlg Then Exit Sub
         objCtrl = CType(sender, uEditIfControl)
 
         Select Case mclsLimitParam.IdxBAF
