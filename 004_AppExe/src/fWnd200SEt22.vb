@@ -1588,15 +1588,15 @@ Public Class fWnd200SEt22
 
         '***< カスタムコントロール群に操作を行う >--------------
         If Not mctrlValue Is Nothing Then
-            If mctrlValue(i).ControlVisible Then
-                For i = 0 To mctrlValue.Length - 1
+            For i = 0 To mctrlValue.Length - 1
+                If mctrlValue(i).ControlVisible Then
                     If mctrlValue(i).SelectEnabled Then
                         mctrlValue(i).IsSelectChecked = blnChecked
                     Else
                         mctrlValue(i).IsSelectChecked = False
                     End If
-                Next
-            End If
+                End If
+            Next
         End If
 
         '***< Gridに操作を行う >--------------
@@ -2174,7 +2174,9 @@ Public Class fWnd200SEt22
     Private Sub dgdStep_Paint(sender As System.Object, e As System.Windows.Forms.PaintEventArgs) Handles dgdStep.Paint
         If mintGridKeyLoc = 1 Then
             ' A half-transparent grey layer marks the grid as locked.
-            e.Graphics.FillRectangle(New SolidBrush(Color.FromArgb(128, Color.LightGray)), e.Graphics.VisibleClipBounds)
+            Using objBrush As New SolidBrush(Color.FromArgb(128, Color.LightGray))
+                e.Graphics.FillRectangle(objBrush, e.Graphics.VisibleClipBounds)
+            End Using
         End If
     End Sub
 End Class
