@@ -2093,6 +2093,7 @@ Partial Public Class fWndComSettings
         If (Me.btnApply.Enabled) Then
             Me.btnApply.Enabled = False
         End If
+        Me.mblnApply = False
 
     End Sub
 
