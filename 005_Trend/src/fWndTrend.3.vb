@@ -626,12 +626,19 @@ Partial Public Class fWndTrend
 
             ' Each device context is released before its Graphics object is used again.
             objForm.ReleaseHdc(intFormDc)
+            intFormDc = IntPtr.Zero
             objImage.ReleaseHdc(intImageDc)
+            intImageDc = IntPtr.Zero
 
         Catch exc As Exception
             ' A failed capture leaves bitmapImage as Nothing, so users of the image must test for
             ' Nothing.
             bitmapImage = Nothing
+        Finally
+            If intFormDc <> IntPtr.Zero Then objForm.ReleaseHdc(intFormDc)
+            If intImageDc <> IntPtr.Zero Then objImage.ReleaseHdc(intImageDc)
+            If objImage IsNot Nothing Then objImage.Dispose()
+            If objForm IsNot Nothing Then objForm.Dispose()
         End Try
 
         Me.Location = ptOriginPoint
