@@ -606,8 +606,8 @@ Label_End:
                             ' A gap sample is dropped when the series already ends with a -100000
                             ' point, so a run of gaps stays one break in the line; the skip leaves
                             ' intBClIdx unchanged, so no slot is written.
-                            If intBClNum <> 0 Then
-                                If intTempY(intBClNum - 1) = -100000 Then
+                            If intBClNum + intBClIdx <> 0 Then
+                                If intTempY(intBClNum + intBClIdx - 1) = -100000 Then
                                     Continue For
                                 End If
                             End If
@@ -686,8 +686,8 @@ Label_End:
                         If (gTrendInfo.DOData(srsColorIndex).decData(intENum) = 1000002) _
                             Or (gTrendInfo.DOData(srsColorIndex).decData(intENum) = 1000000) _
                             Or (gTrendInfo.DOData(srsColorIndex).decData(intENum) = 1000001) Then
-                            If intBClNum <> 0 Then
-                                If intTempY(intBClNum - 1) = -100000 Then
+                            If intBClNum + intBClIdx <> 0 Then
+                                If intTempY(intBClNum + intBClIdx - 1) = -100000 Then
                                     Continue For
                                 End If
                             End If
