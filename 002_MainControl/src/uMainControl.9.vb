@@ -546,8 +546,8 @@ Partial Public Class uMainControl
                     Else
                         If mstrBankInfo IsNot Nothing AndAlso mstrBankInfo.Length > mintBankInfoCount Then
                             '通信接続確認ではない場合は該当バンクNo.の書込みを取りやめる旨をイベント通知する
-                            If mstrBankInfo(mintBankInfoCount) = strErrCmd Then
-                                RaiseEvent OnSetBankError(mstrBankInfo(mintBankInfoCount), mintBankNoCount)
+                            If mstrBankInfo(mintBankTurn(mintBankInfoCount)) = strErrCmd Then
+                                RaiseEvent OnSetBankError(mstrBankInfo(mintBankTurn(mintBankInfoCount)), mintBankNoCount)
                             End If
                         End If
                     End If
