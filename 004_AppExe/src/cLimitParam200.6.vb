@@ -204,11 +204,11 @@ Partial Public Class cLimitParam200
                 End If
                 If mdecValTLx(0) > decMax Then
                     Me.ValTLx(0) = decMax
-                    RaiseEvent OnUpperLimitOver(Me, "TH3", decMax)
+                    RaiseEvent OnUpperLimitOver(Me, "TL1", decMax)
                 End If
                 If mdecValTLx(1) > decMax Then
                     Me.ValTLx(1) = decMax
-                    RaiseEvent OnUpperLimitOver(Me, "TH4", decMax)
+                    RaiseEvent OnUpperLimitOver(Me, "TL2", decMax)
                 End If
 
                 If mdecValTHx(0) < decMin Then
@@ -221,11 +221,11 @@ Partial Public Class cLimitParam200
                 End If
                 If mdecValTLx(0) < decMin Then
                     Me.ValTLx(0) = decMin
-                    RaiseEvent OnLowerLimitOver(Me, "TH3", decMin)
+                    RaiseEvent OnLowerLimitOver(Me, "TL1", decMin)
                 End If
                 If mdecValTLx(1) < decMin Then
                     Me.ValTLx(1) = decMin
-                    RaiseEvent OnLowerLimitOver(Me, "TH4", decMin)
+                    RaiseEvent OnLowerLimitOver(Me, "TL2", decMin)
                 End If
 
                 ' This is the ASC and POC range. For type 0 with DP 2 or more, both bounds are 0,
@@ -417,11 +417,11 @@ Partial Public Class cLimitParam200
                 For cnt = 0 To mdecValTSx.Length - 1
                     If mdecValTSx(cnt) > decMax Then
                         Me.ValTSx(cnt) = decMax
-                        RaiseEvent OnUpperLimitOver(Me, "TS" & (cnt + 1.ToString()), decMax)
+                        RaiseEvent OnUpperLimitOver(Me, If(cnt = 0, "TSV", "TS" & (cnt + 1).ToString()), decMax)
                     End If
                     If mdecValTSx(cnt) < decMin Then
                         Me.ValTSx(cnt) = decMin
-                        RaiseEvent OnLowerLimitOver(Me, "TS" & (cnt + 1.ToString()), decMin)
+                        RaiseEvent OnLowerLimitOver(Me, If(cnt = 0, "TSV", "TS" & (cnt + 1).ToString()), decMin)
                     End If
                 Next
 
