@@ -588,7 +588,13 @@ Public Class fWnd200SEt04
                         rtnValue = Format$(i, "0000")
                     End If
                 Case IDX__DB
-                    rtnValue = Format$(CDbl(mctrlValue(intIdx).IsNumericValue) * 10 ^ mclsLimitParam.ValDP, "00000")
+                    '２の補数
+                    i = CInt(CDbl(mctrlValue(intIdx).IsNumericValue) * (10 ^ mclsLimitParam.ValDP))
+                    If i >= 0 Then
+                        rtnValue = Format$(i, "00000")
+                    Else
+                        rtnValue = Format$(i, "0000")
+                    End If
                 Case IDX_RMP
                     ' RMP uses one fixed decimal when IsInpType is 0 and the SV decimal point
                     ' otherwise. ParamReceivedComplete branches on the same condition.
