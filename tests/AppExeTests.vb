@@ -32,4 +32,25 @@ Public Class LimitParam200Tests
         Assert.Equal(250D, cls.ValSSx(0))
     End Sub
 
+    ' Offsets and the dead band may be negative for any input; a change of input keeps them
+    ' (scaled) instead of raising them to 0.
+    <Fact>
+    Public Sub NegativeOffsetsSurviveAnInputChange()
+        Dim cls As New cLimitParam200
+        cls.ValCP1 = -3D
+        cls.ValDB = -2D
+        cls.ValINP = 15
+        Assert.Equal(-30D, cls.ValCP1)
+        Assert.Equal(-20D, cls.ValDB)
+    End Sub
+
+    ' The second channel's row shows its own value.
+    <Fact>
+    Public Sub Cm2RowShowsItsOwnValue()
+        Dim cls As New cLimitParam200
+        cls.ValCM1 = 1.5D
+        cls.ValCM2 = 2.5D
+        Assert.Equal(2.5D, CType(cls.GetSEt12Param()("CM2"), ITEM_INFO).EditValue.decParam)
+    End Sub
+
 End Class

@@ -309,4 +309,34 @@ Public Class JobTests
         End Using
     End Sub
 
+    ' SEt04 sends a negative offset or dead band in the five-character form, as CP1 ("-0005").
+    <Fact>
+    Public Sub NegativeValuesAreSentInFiveCharacters()
+        Using s As New Session(cSystemDef.WORK_TYPE.TTM200, cSystemDef.SUBWORK_TYPE.TTM200, Nothing)
+            s.Start()
+            Dim page As fWnd200SEt04 = CType(gfrmMdiChild(5), fWnd200SEt04)
+            Dim rows As uEditIfControl() = CType(Member(page, "mctrlValue"), uEditIfControl())
+            For Each cmd As String In {"CP1", "CP2", " DB"}
+                rows(Array.IndexOf(CType(Member(page, "mstrCommand"), String()), cmd)).IsNumericValue = -5D
+                Assert.Equal("-0005", page(cmd))
+            Next
+        End Using
+    End Sub
+
+    ' Job 3: answering No to the lock for an older version keeps the version the program had, in
+    ' the window and in the control that picks the commands to send.
+    <Fact>
+    Public Sub RefusedVersionLockKeepsTheCurrentVersion()
+        Using s As New Session(cSystemDef.WORK_TYPE.TTM200, cSystemDef.SUBWORK_TYPE.TTM200, Nothing)
+            s.Start()
+            Dim type As cTypeParam200 = CType(Member(s.Main, "mclsTypeParam"), cTypeParam200)
+            type.ValVer = "3.12"
+            s.Answer = "No"
+            type.ValVer = "2.05"
+            Assert.True(s.WaitFor(Function() s.Shown.Count > 0 AndAlso type.ValVer = ""))
+            Assert.Equal(cSystemDef.WORK_VER.Ver3_xxUpper, CType(Member(s.Main, "mintVerType"), cSystemDef.WORK_VER))
+            Assert.Equal(cSystemDef.WORK_VER.Ver3_xxUpper, CType(Member(s.Ctrl, "mintVerType"), cSystemDef.WORK_VER))
+        End Using
+    End Sub
+
 End Class

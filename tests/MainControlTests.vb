@@ -120,4 +120,57 @@ Public Class MainControlTests
         End Try
     End Sub
 
+    ' Sets a private field of the control; an enum field is given by its member's name.
+    Private Shared Sub SetField(ByVal ctrl As uMainControl, ByVal name As String, ByVal value As Object)
+        Dim f As Reflection.FieldInfo = GetType(uMainControl).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        f.SetValue(ctrl, If(f.FieldType.IsEnum, [Enum].Parse(f.FieldType, CStr(value)), value))
+    End Sub
+
+    Private Shared Function Settings(ByVal intTimeOut As Integer) As cSystemDef.COM_SETTINGS
+        Dim cs As New cSystemDef.COM_SETTINGS
+        cs.intPortNo = 93 : cs.intTimeOut = intTimeOut : cs.intMaxRetry = 2
+        Return cs
+    End Function
+
+    ' A reply the step keeps rejecting (here a model code with no size) uses up the retries and
+    ' ends in a communication error instead of being asked for again and again.
+    <Fact>
+    Public Sub RejectedRepliesEndInCommunicationError()
+        Dim ctrl As New uMainControl
+        Try
+            ctrl.CreateControl()
+            ctrl.ComSettings = Settings(1000)
+            ctrl.WorkType = cSystemDef.WORK_TYPE.TTM200
+            Dim errors As Integer = 0
+            AddHandler ctrl.OnCommunicationError, Sub() errors += 1
+            SetField(ctrl, "mintMainStatus", "ChkState")
+            SetField(ctrl, "mintLoopCount", 3)
+            Dim handler As Reflection.MethodInfo = GetType(uMainControl).GetMethod("ctrlRs232c_OnReadResponse", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            For i As Integer = 1 To 3
+                handler.Invoke(ctrl, New Object() {"2XX", "RPARA-"})
+            Next
+            Assert.Equal(1, errors)
+            ' The retries still queued find no step to repeat.
+            SetField(ctrl, "mintLoopCount", 0)
+            Application.DoEvents()
+        Finally
+            ctrl.Dispose()
+        End Try
+    End Sub
+
+    ' Cancelling a backup while its longer BKU timeout is set puts the user's timeout back.
+    <Fact>
+    Public Sub CancelledBackupRestoresTheTimeout()
+        Dim ctrl As New uMainControl
+        Try
+            ctrl.ComSettings = Settings(2000)
+            SetField(ctrl, "mudtComSet", Settings(1000))
+            SetField(ctrl, "mintMainStatus", "Backup")
+            ctrl.ExecCancel()
+            Assert.Equal(1000, ctrl.ComSettings.intTimeOut)
+        Finally
+            ctrl.Dispose()
+        End Try
+    End Sub
+
 End Class
