@@ -52,11 +52,11 @@ Public Class cPdfReader
                 End If
                 intResult = 0
             End If
-        Catch eInvOpe As Exception When TypeOf eInvOpe Is InvalidOperationException OrElse TypeOf eInvOpe Is System.ComponentModel.Win32Exception
+        Catch ex As Exception When TypeOf ex Is InvalidOperationException OrElse TypeOf ex Is System.ComponentModel.Win32Exception
             If mMemo.gintOsLanguage = SystemDef.SystemDefWrap.cSystemDef.OS_LANGUAGE.JPN Then
-                MessageBox.Show(eInvOpe.Message, "エラー", MessageBoxButtons.OK)
+                MessageBox.Show(ex.Message, "エラー", MessageBoxButtons.OK)
             Else
-                MessageBox.Show(eInvOpe.Message, "Error", MessageBoxButtons.OK)
+                MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK)
             End If
             intResult = 0
         Finally
