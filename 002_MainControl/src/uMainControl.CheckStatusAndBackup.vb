@@ -567,8 +567,8 @@ ChkLoop:
     ''' </summary>
     ''' <remarks></remarks>
     Public Sub ExecCancel()
-        ' Setting Idle first makes DoBackup stop at its next entry.
         If mintMainStatus = MAIN_STATE.Backup Then ctrlRs232c.ComSettings = mudtComSet
+        ' Setting Idle first makes DoBackup stop at its next entry.
         mintMainStatus = MAIN_STATE.Idle
 
 

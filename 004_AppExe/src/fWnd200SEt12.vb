@@ -370,7 +370,7 @@ Public Class fWnd200SEt12
             Dim intState As Integer
             Dim intIdx As Integer = Array.IndexOf(mstrCommand, strCmd)
 
-            ' This is inverted: a checked blind box yields 0 and an unchecked one yields 1.
+            ' As on the other pages, a checked blind box yields 0 and an unchecked one yields 1.
             If mctrlValue(intIdx).IsBlindChecked = True Then
                 intState = 0
             Else
