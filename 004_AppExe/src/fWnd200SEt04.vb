@@ -538,7 +538,7 @@ Public Class fWnd200SEt04
                     rtnValue = Format$(mctrlValue(intIdx).IsNumericValue, "00000")
                 Case IDX__C1
                     rtnValue = Format$(CDbl(mctrlValue(intIdx).IsNumericValue) * 10 ^ mclsLimitParam.ValDP, "00000")
-                Case IDX_CP1
+                Case IDX_CP1, IDX_CP2, IDX__DB
                     '２の補数
                     i = CInt(CDbl(mctrlValue(intIdx).IsNumericValue) * (10 ^ mclsLimitParam.ValDP))
                     If i >= 0 Then
@@ -570,26 +570,10 @@ Public Class fWnd200SEt04
                     rtnValue = Format$(mctrlValue(intIdx).IsNumericValue, "00000")
                 Case IDX__C2
                     rtnValue = Format$(CDbl(mctrlValue(intIdx).IsNumericValue) * 10 ^ mclsLimitParam.ValDP, "00000")
-                Case IDX_CP2
-                    '２の補数
-                    i = CInt(CDbl(mctrlValue(intIdx).IsNumericValue) * (10 ^ mclsLimitParam.ValDP))
-                    If i >= 0 Then
-                        rtnValue = Format$(i, "00000")
-                    Else
-                        rtnValue = Format$(i, "0000")
-                    End If
                 Case IDX_FD2, IDX_ND2
                     rtnValue = Format$(mctrlValue(intIdx).IsNumericValue, "00000")
                 Case IDX_PBB
                     i = CInt(mctrlValue(intIdx).IsNumericValue * 10)
-                    If i >= 0 Then
-                        rtnValue = Format$(i, "00000")
-                    Else
-                        rtnValue = Format$(i, "0000")
-                    End If
-                Case IDX__DB
-                    '２の補数
-                    i = CInt(CDbl(mctrlValue(intIdx).IsNumericValue) * (10 ^ mclsLimitParam.ValDP))
                     If i >= 0 Then
                         rtnValue = Format$(i, "00000")
                     Else
