@@ -906,7 +906,6 @@ ChkLoop:
                 If mintRetryCount <= ctrlRs232c.ComSettings.intMaxRetry Then
                     Me.BeginInvoke(Me.mdelRetry, True)
                 Else
-                    ctrlRs232c.ComSettings = mudtComSet
                     RaiseEvent OnCommunicationError()
                 End If
             Case COM_RESULT.RECIEVED_OK
