@@ -77,6 +77,8 @@ Public Class SerialTests
     Public Sub UnansweredRequestTimesOutAndWrongBccGetsNak5()
         Connect(92, 0, StandIn("TTM200"))
         mCtrl.SendReadRequest(1, "PV1")
+        ' A send while PV1 waits is refused and leaves PV1's wait and its timeout alone.
+        Assert.Equal(0, mCtrl.SendReadRequest(1, "SV1"))
         Assert.Equal({"sent [STX]01RPV1[ETX]", "timeout PV1"}, WaitEvents(2))
         mCtrl.SendReadRequest(1, " DP")
         Assert.Equal({"sent [STX]01R DP[ETX]", "nak 5  DP"}, WaitEvents(2))

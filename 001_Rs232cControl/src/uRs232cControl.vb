@@ -477,7 +477,7 @@ Public Class uRs232cControl
 
         mintComStatus = COM_STATUS.Idle
 
-        ' mstrSndCmd is the last command set by any send call, refused ones included;
+        ' mstrSndCmd is the last command of a send call made while no reply was awaited;
         ' SendTestRequest does not set it.
         RaiseEvent OnResponseTimeOut(mstrSndCmd)
 
@@ -495,7 +495,7 @@ Public Class uRs232cControl
     ''' <returns>(戻り値)  0:失敗 1:成功</returns>
     Public Function SendReadRequest(ByVal intAddr As Integer, ByVal strCommand As String) As Integer
         '戻り値のコマンドを保持
-        mstrSndCmd = strCommand
+        If Not IsSending() Then mstrSndCmd = strCommand
 
         Dim bytSndBuf As Byte()
         ' The address must be 0 to 99 to stay two digits; 100 shifts every later byte. Shorter
@@ -524,10 +524,9 @@ Public Class uRs232cControl
             End If
         End If
 
-        ' A refused call also resets the status to Idle even while a reply is awaited. That reply
-        ' then raises only OnReceivedComplete and no timeout; mstrSndCmd was already overwritten
-        ' above.
-        mintComStatus = COM_STATUS.Idle
+        ' A call refused while a reply is awaited leaves that request's status and command alone,
+        ' so its reply or timeout still comes.
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
@@ -544,7 +543,7 @@ Public Class uRs232cControl
     ''' </remarks>
     Public Function SendReadBlindRequest(ByVal intAddr As Integer, ByVal strCommand As String) As Integer
         '戻り値のコマンドを保持
-        mstrSndCmd = strCommand
+        If Not IsSending() Then mstrSndCmd = strCommand
 
         Dim bytSndBuf As Byte()
         Dim strSndBuf As String
@@ -567,7 +566,7 @@ Public Class uRs232cControl
             End If
         End If
 
-        mintComStatus = COM_STATUS.Idle
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
@@ -583,7 +582,7 @@ Public Class uRs232cControl
     Public Function SendWriteRequest(ByVal intAddr As Integer, ByVal strCommand As String _
                                   , Optional ByVal strData As String = "00000") As Integer
         '戻り値のコマンドを保持
-        mstrSndCmd = strCommand
+        If Not IsSending() Then mstrSndCmd = strCommand
 
         Dim bytSndBuf As Byte()
         ' strData is appended unpadded between the command and ETX.
@@ -607,7 +606,7 @@ Public Class uRs232cControl
             End If
         End If
 
-        mintComStatus = COM_STATUS.Idle
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
@@ -625,7 +624,7 @@ Public Class uRs232cControl
     Public Function SendWriteBlindRequest(ByVal intAddr As Integer, ByVal strCommand As String _
                                           , Optional ByVal intData As Integer = 1) As Integer
         '戻り値のコマンドを保持
-        mstrSndCmd = strCommand
+        If Not IsSending() Then mstrSndCmd = strCommand
 
         Dim bytSndBuf As Byte()
         ' intData is zero-padded to five digits, e.g. 42 becomes "00042".
@@ -649,7 +648,7 @@ Public Class uRs232cControl
             End If
         End If
 
-        mintComStatus = COM_STATUS.Idle
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
@@ -662,7 +661,7 @@ Public Class uRs232cControl
     ''' <returns>(戻り値)  0:失敗 1:成功</returns>
     Public Function SendCmdRequest(ByVal intAddr As Integer, ByVal strCommand As String) As Integer
         '戻り値のコマンドを保持
-        mstrSndCmd = strCommand
+        If Not IsSending() Then mstrSndCmd = strCommand
 
         Dim bytSndBuf As Byte()
         Dim strSndBuf As String
@@ -695,7 +694,7 @@ Public Class uRs232cControl
             End If
         End If
 
-        mintComStatus = COM_STATUS.Idle
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
@@ -728,7 +727,7 @@ Public Class uRs232cControl
             End If
         End If
 
-        mintComStatus = COM_STATUS.Idle
+        If Not IsSending() Then mintComStatus = COM_STATUS.Idle
         Return 0
 
     End Function
