@@ -32,6 +32,20 @@ Public Class LimitParam200Tests
         Assert.Equal(250D, cls.ValSSx(0))
     End Sub
 
+    ' Setting and then clearing a bank's decimal places gives the step its value back, also when
+    ' the bank's input is analog and the common input a temperature one.
+    <Fact>
+    Public Sub StepValueSurvivesBankDecimalPlacesComingAndGoing()
+        Dim cls As New cLimitParam200
+        cls.ValDP = 1
+        cls.BnkINP1 = New Integer() {15, 15, 15, 15, 15, 15, 15, 15}
+        cls.ValSSx(0) = 12.3D
+        cls.BnkDP = New Integer() {2, 2, 2, 2, 2, 2, 2, 2}
+        Assert.Equal(1.23D, cls.ValSSx(0))
+        cls.BnkDP = Nothing
+        Assert.Equal(12.3D, cls.ValSSx(0))
+    End Sub
+
     ' Offsets and the dead band may be negative for any input; a change of input keeps them
     ' (scaled) instead of raising them to 0.
     <Fact>

@@ -345,12 +345,15 @@ Partial Public Class cLimitParam200
                             End Select
                         End If
 
-                        ' When the default type is not 1 nothing is scaled, and the value passes
-                        ' through MathFix only when the chosen DP is 0.
+                        ' When the default type is not 1, a step of a type-1 bank takes back the
+                        ' common DP it lost on entry; others pass through MathFix only when the
+                        ' chosen DP is 0.
                         If Me.IsInpType(-1) = 1 Then
                             ' 変わっていた場合
                             ' 計算方法を変更
                             mdecValSSx(i) *= 10 ^ -intTempDP
+                        ElseIf Me.IsInpType(mintBnkINP1(ii)) = 1 Then
+                            mdecValSSx(i) *= 10 ^ -mintValDP
                         Else
                             ' 変わっていない場合
                             If (intTempDP = 0) Then
@@ -395,6 +398,8 @@ Partial Public Class cLimitParam200
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLH(i) *= 10 ^ -intTempDP
+                            ElseIf Me.IsInpType(mintBnkINP1(i)) = 1 Then
+                                mdecBnkSLH(i) *= 10 ^ -mintValDP
 
                             Else
                                 ' 変わっていない場合
@@ -438,6 +443,8 @@ Partial Public Class cLimitParam200
                                 ' 変わっていた場合
                                 ' 計算方法を変更
                                 mdecBnkSLL(i) *= 10 ^ -intTempDP
+                            ElseIf Me.IsInpType(mintBnkINP1(i)) = 1 Then
+                                mdecBnkSLL(i) *= 10 ^ -mintValDP
                             Else
                                 ' 変わっていない場合
                                 If (intTempDP = 0) Then
