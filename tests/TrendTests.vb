@@ -73,10 +73,15 @@ Public Class TrendTests
         Assert.Equal(CDec(intExpected), gTrendInfo.DOData(0).decData(0))
     End Sub
 
-    <Fact>
-    Public Sub SavedRecordingLoadsBack()
+    <Theory>
+    <InlineData(cSystemDef.WORK_TYPE.TTM200)>
+    <InlineData(cSystemDef.WORK_TYPE.TTM04SP)>
+    Public Sub SavedRecordingLoadsBack(ByVal work As cSystemDef.WORK_TYPE)
+        gTransToTrend.intWorkType = work
         Scan("2500", 1, "00001")
         Scan("HHHHH", 0, "00000")
+        gTrendInfo.AIData(0).strType = "K"
+        gTrendInfo.AIData(0).intchValDP = 1
         Dim strFile As String = IO.Path.GetTempPath() & "trendtest\rec.CSV"
         Assert.Equal(1, TrendData_SaveFile(strFile))
 
@@ -88,6 +93,29 @@ Public Class TrendTests
         Assert.Equal(1D, gTrendInfo.DOData(0).decData(0))
         Assert.Equal(0D, gTrendInfo.DOData(0).decData(1))
         Assert.Equal("PV1", gTrendSetting.AISet(0).strTitle)
+        Assert.Equal("K", gTrendInfo.AIData(0).strType)
+        Assert.Equal(1, gTrendInfo.AIData(0).intchValDP)
+    End Sub
+
+    ' A file with a broken data row is refused (its message box is closed) and the channel
+    ' settings stay as they were.
+    <Fact>
+    Public Sub BrokenFileKeepsTheCurrentSettings()
+        Scan("2500", 1)
+        Dim intSel As Integer = gTrendSetting.AISet(0).intSelIdx
+        gTrendSetting.AISet(0).intSelIdx = TREND_IDX_MV1
+        Dim strFile As String = IO.Path.GetTempPath() & "trendtest\broken.CSV"
+        Assert.Equal(1, TrendData_SaveFile(strFile))
+        gTrendSetting.AISet(0).intSelIdx = intSel
+        Dim lines As String() = IO.File.ReadAllLines(strFile)
+        lines(lines.Length - 1) = "1,broken"
+        IO.File.WriteAllLines(strFile, lines)
+
+        Using t As New System.Windows.Forms.Timer With {.Interval = 30, .Enabled = True}
+            AddHandler t.Tick, Sub() Application.OpenForms.Cast(Of Form).ToList().ForEach(Sub(f) f.Close())
+            Assert.Equal(0, TrendData_LoadFile(strFile))
+        End Using
+        Assert.Equal(intSel, gTrendSetting.AISet(0).intSelIdx)
     End Sub
 
     <Fact>

@@ -1107,17 +1107,16 @@ Friend Module mTrendMemo
                 End If
             Next
         Else
-            ' lstIndex grows only inside this If, and it starts empty. So outside TTM200
-            ' no entry is added, and both arrays come back empty.
+            ' Outside TTM200 the first slot of each address gives its type and decimal places.
             For i As Integer = 0 To TREND_MAX_AIIDX
-                If lstIndex.IndexOf(gTrendSetting.AISet(i).intAdr) >= 0 Then
+                If lstIndex.IndexOf(gTrendSetting.AISet(i).intAdr) < 0 Then
                     dicTypes.Add(gTrendSetting.AISet(i).intAdr, "ch" & Format(gTrendSetting.AISet(i).intAdr, "00") & STR_SEPARATOR & gTrendInfo.AIData(i).strType)
                     dicDP.Add(gTrendSetting.AISet(i).intAdr, "ch" & Format(gTrendSetting.AISet(i).intAdr, "00") & STR_SEPARATOR & gTrendInfo.AIData(i).intchValDP.ToString())
                     lstIndex.Add(gTrendSetting.AISet(i).intAdr)
                 End If
             Next
             For i As Integer = 0 To TREND_MAX_DOIDX
-                If lstIndex.IndexOf(gTrendSetting.DOSet(i).intAdr) >= 0 Then
+                If lstIndex.IndexOf(gTrendSetting.DOSet(i).intAdr) < 0 Then
                     dicTypes.Add(gTrendSetting.DOSet(i).intAdr, "ch" & Format(gTrendSetting.DOSet(i).intAdr, "00") & STR_SEPARATOR & gTrendInfo.DOData(i).strType)
                     dicDP.Add(gTrendSetting.DOSet(i).intAdr, "ch" & Format(gTrendSetting.DOSet(i).intAdr, "00") & STR_SEPARATOR & gTrendInfo.DOData(i).intchValDP.ToString())
                     lstIndex.Add(gTrendSetting.DOSet(i).intAdr)
@@ -1564,11 +1563,11 @@ Friend Module mTrendMemo
             txtParser.SetDelimiters(strCSVSeparator)
             txtParser.TrimWhiteSpace = False
 
-            ' TREND_SETTINGS is a structure, but AISet and DOSet are arrays, so this copy shares
-            ' them with gTrendSetting. Every slot change below therefore lands in the global
-            ' settings at once, even if the load fails later. Only the scalar fields wait for the
-            ' assignment at the end.
+            ' TREND_SETTINGS is a structure, but AISet and DOSet are arrays, so they are copied
+            ' too. The global settings change only with the assignment at the end.
             tmpTrendSetting = gTrendSetting
+            tmpTrendSetting.AISet = CType(gTrendSetting.AISet.Clone(), TREND_GRAPH())
+            tmpTrendSetting.DOSet = CType(gTrendSetting.DOSet.Clone(), TREND_GRAPH())
 
             intLineIDX = 1
 
@@ -1878,8 +1877,7 @@ Friend Module mTrendMemo
                 Next
             Next
             txtParser.Close()
-            ' gTrendSetting takes the scalar settings only here. Their slot arrays were already
-            ' shared.
+            ' gTrendSetting takes the read settings only here.
             gTrendSetting = tmpTrendSetting
             gTrendInfo = tmpGTrendInfo
             TrendData_LoadFile = 1
